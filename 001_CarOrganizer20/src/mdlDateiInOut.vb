@@ -110,18 +110,18 @@ Module mdlDateiInOut
     End Structure
 
     ''' <summary>
-    ''' Makes sure the root folder and its Costs, Driverlog and Preferences subfolders exist; an
+    ''' Makes sure the root folder and its Costs, DriverLog and Preferences subfolders exist; an
     ''' existing root only gets the missing subfolders added.
     ''' </summary>
     Public Sub Create_Ordner()
         If Not (IO.Directory.Exists(HomePfad)) Then
             System.IO.Directory.CreateDirectory(HomePfad)
             System.IO.Directory.CreateDirectory(HomePfad & "Costs")
-            System.IO.Directory.CreateDirectory(HomePfad & "Driverlog")
+            System.IO.Directory.CreateDirectory(HomePfad & "DriverLog")
             System.IO.Directory.CreateDirectory(HomePfad & "Preferences")
         Else
             If Not (IO.Directory.Exists(HomePfad & "Costs")) Then System.IO.Directory.CreateDirectory(HomePfad & "Costs")
-            If Not (IO.Directory.Exists(HomePfad & "Driverlog")) Then System.IO.Directory.CreateDirectory(HomePfad & "Driverlog")
+            If Not (IO.Directory.Exists(HomePfad & "DriverLog")) Then System.IO.Directory.CreateDirectory(HomePfad & "DriverLog")
             If Not (IO.Directory.Exists(HomePfad & "Preferences")) Then System.IO.Directory.CreateDirectory(HomePfad & "Preferences")
         End If
     End Sub
