@@ -164,7 +164,7 @@ Module mdlDateiInOut
     Public Sub Create_Ordner()
         Dim ApDatenOrdner As String = HomePfad
         Dim ApDaPre As String = HomePfad & "Preferences"
-        Dim ApDaDriv As String = HomePfad & "Driverlog"
+        Dim ApDaDriv As String = HomePfad & "DriverLog"
         Dim ApDaCost As String = HomePfad & "Costs"
         If Directory.Exists(ApDatenOrdner) = False Then
             Directory.CreateDirectory(ApDatenOrdner)

@@ -17,18 +17,4 @@ Module TestHilfe
         KostenVeraenderung = Nothing
     End Sub
 
-    ''' <summary>
-    ''' Schließt das nächste modale Fenster (MsgBox oder Dialog) über einen Timer, damit ein Test
-    ''' nicht hängen bleibt; Aktion bekommt das aktive Fenster, bevor es geschlossen wird.
-    ''' </summary>
-    Public Sub Modal_Schliessen(ByVal Taste As String)
-        Dim Zeitgeber As New Timer
-        Zeitgeber.Interval = 300
-        AddHandler Zeitgeber.Tick, Sub()
-                                       Zeitgeber.Stop()
-                                       SendKeys.SendWait(Taste)
-                                   End Sub
-        Zeitgeber.Start()
-    End Sub
-
 End Module

@@ -1,0 +1,3 @@
+Public Class frmAuswertung
+    Inherits System.Windows.Forms.Form
+End Class

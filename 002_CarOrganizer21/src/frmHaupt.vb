@@ -1,0 +1,4 @@
+Public Class frmHaupt
+    Inherits System.Windows.Forms.Form
+    Friend WithEvents grdKosten As New DataGridView
+End Class

@@ -1,0 +1,9 @@
+Public Class StartTests
+
+    <Fact>
+    Public Sub Create_Ordner_legt_DriverLog_an()
+        Neuer_HomePfad()
+        Assert.True(IO.Directory.Exists(HomePfad & "DriverLog"))
+    End Sub
+
+End Class
