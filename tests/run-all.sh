@@ -1,13 +1,18 @@
 #!/usr/bin/env bash
 # Baut beide Programmteile und ihre Tests und lässt die Tests unter Mono und Xvfb laufen.
 # Aufruf aus dem Wurzelordner: bash tests/run-all.sh
-set -eu
+set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
+log=$(mktemp)
 status=0
 for t in CarOrganizer*.Tests; do
   dotnet build "$t/$t.vbproj" -nologo -v:q
-  xvfb-run -a mono "$runner" "$t/bin/Debug/net48/$t.dll" || status=1
+  xvfb-run -a mono "$runner" "$t/bin/Debug/net48/$t.dll" -noappdomain 2>&1 | tee -a "$log" || status=1
 done
+# Schlusszeile: Summe über beide Testprojekte
+awk '/Total:/ { gsub(",", ""); for (i = 1; i <= NF; i++) { if ($i == "Total:") t += $(i+1); if ($i == "Errors:" || $i == "Failed:") f += $(i+1) } }
+     END { print "Tests: " t - f " passed, " f " failed"; exit (f > 0 || t == 0) }' "$log" || status=1
+rm -f "$log"
 exit $status

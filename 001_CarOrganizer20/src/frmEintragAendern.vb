@@ -32,10 +32,11 @@ Public Class frmEintragAendern
                     FormHaupt.grdKosten(1, SelGridZeile).Value = TabelleKostenGesamt.Rows(i).Item(1) And _
                     CSng(FormHaupt.grdKosten(3, SelGridZeile).Value) = CSng(TabelleKostenGesamt.Rows(i).Item(4)) And _
                     FormHaupt.grdKosten(4, SelGridZeile).Value = TabelleKostenGesamt.Rows(i).Item(5) Then
-                    ' An empty grid remark only matches a row whose columns 2 and 3 are both
-                    ' empty; otherwise the grid text only has to contain the row's column 2.
+                    ' An empty grid remark only matches a row whose column 2 is empty and whose
+                    ' column 3 is empty or "#", the placeholder 2.0 stores for a remark-less entry;
+                    ' otherwise the grid text only has to contain the row's column 2.
                     If FormHaupt.grdKosten(2, SelGridZeile).Value = "" Then
-                        If TabelleKostenGesamt.Rows(i).Item(2) = "" And TabelleKostenGesamt.Rows(i).Item(3) = "" Then
+                        If TabelleKostenGesamt.Rows(i).Item(2) = "" And (TabelleKostenGesamt.Rows(i).Item(3) = "" Or TabelleKostenGesamt.Rows(i).Item(3) = "#") Then
                             SelTabelleZeile = i
                             Exit For
                         End If
@@ -124,7 +125,7 @@ Public Class frmEintragAendern
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        Dim datZeile As DataRow, SelGridZeile As Integer, Abbruch As Boolean
+        Dim datZeile As DataRow, SelGridZeile As Integer, Abbruch As Boolean, AlteWerte As Object()
 
         ' With an empty price, OK does nothing and the dialog stays open.
         If txtBetrag.Text <> "" Then
@@ -148,14 +149,18 @@ Public Class frmEintragAendern
                 datZeile.Item(5) = lblWaehr.Text
             End If
             If TabelleKostenGesamt.Rows.Count > 0 Then
-                ' The first call lets the user cancel before the old row is removed, so a cancel
-                ' leaves the table unchanged.
+                ' The old row is removed first, so it is not its own mileage neighbour; a cancel
+                ' puts it back at its place and leaves the table unchanged.
+                AlteWerte = TabelleKostenGesamt.Rows(SelTabelleZeile).ItemArray
+                TabelleKostenGesamt.Rows.RemoveAt(SelTabelleZeile)
                 Call SelZeile_Einfuegen(SelGridZeile, datZeile, Abbruch)
-                If Abbruch Then Exit Sub
-                TabelleKostenGesamt.Rows.Remove(TabelleKostenGesamt.Rows.Item(SelTabelleZeile))
+                If Abbruch Then
+                    TabelleKostenGesamt.Rows.InsertAt(TabelleKostenGesamt.NewRow, SelTabelleZeile)
+                    TabelleKostenGesamt.Rows(SelTabelleZeile).ItemArray = AlteWerte
+                    Exit Sub
+                End If
                 ' SelGridZeile is then used as the insert position, and -1 appends the row at the
                 ' end.
-                Call SelZeile_Einfuegen(SelGridZeile, datZeile, Abbruch)
                 If SelGridZeile > -1 Then
                     TabelleKostenGesamt.Rows.InsertAt(datZeile, SelGridZeile)
                 Else

@@ -2,7 +2,7 @@ Public Class frmMiscZeitrBenDef
 
     Private Sub frmMiscZeitrBenDef_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Sprache_Einst_AuswZeitrBenDef()
-        If IsNothing(BenDefStartDatum) = True Or IsNothing(BenDefEndDatum) = True Then
+        If BenDefStartDatum = Nothing Or BenDefEndDatum = Nothing Then
             dtpStartDatum.Value = Datum
             dtpEndDatum.Value = Datum
             ZeigeAlleDaten = False
@@ -48,6 +48,7 @@ Public Class frmMiscZeitrBenDef
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         If chkAlleDaten.Checked = False Then
+            ZeigeAlleDaten = False
             BenDefStartDatum = dtpStartDatum.Value
             BenDefEndDatum = dtpEndDatum.Value
         Else

@@ -7,6 +7,7 @@
 Module TestHilfe
 
     Public Sub Neuer_HomePfad()
+        Modal_Aufraeumen()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         HomePfad = IO.Path.Combine(IO.Path.GetTempPath(), "co21test_" & Guid.NewGuid.ToString("N")) & "\"
         Create_Ordner()

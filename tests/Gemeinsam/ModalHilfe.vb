@@ -3,16 +3,21 @@
 ''' </summary>
 Module ModalHilfe
 
+    Private Wartende As New List(Of Timer)
+
     ''' <summary>
     ''' Ruft Aktion mit dem nächsten modalen Fenster (MsgBox oder Dialog) auf, sobald es offen ist,
-    ''' damit ein Test nicht hängen bleibt.
+    ''' damit ein Test nicht hängen bleibt. Fenster, die schon offen sind, zählen nicht, so dass
+    ''' auch ein Fenster über einem Dialog bedient wird.
     ''' </summary>
     Public Sub Modal_Bearbeiten(ByVal Aktion As Action(Of Form))
         Dim Zeitgeber As New Timer
+        Dim Vorher As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList
         Zeitgeber.Interval = 200
+        Wartende.Add(Zeitgeber)
         AddHandler Zeitgeber.Tick, Sub()
                                        For Each Fenster As Form In Application.OpenForms
-                                           If Fenster.Modal Then
+                                           If Fenster.Modal And Not Vorher.Contains(Fenster) Then
                                                Zeitgeber.Stop()
                                                Aktion(Fenster)
                                                Exit For
@@ -20,6 +25,16 @@ Module ModalHilfe
                                        Next
                                    End Sub
         Zeitgeber.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Hält die Zeitgeber an, deren Fenster nie erschien, damit sie keinen späteren Test bedienen.
+    ''' </summary>
+    Public Sub Modal_Aufraeumen()
+        For Each Zeitgeber As Timer In Wartende
+            Zeitgeber.Stop()
+        Next
+        Wartende.Clear()
     End Sub
 
     ''' <summary>
