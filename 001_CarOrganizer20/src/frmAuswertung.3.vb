@@ -184,6 +184,20 @@ Partial Public Class frmAuswertung
     End Sub
 #End Region
 
+    '**********************************************************
+    'Subroutine:    'Zeichne_Diagramm'                        *
+    'Aufruf durch:  'OnPaint'                                 *
+    '..........................................................
+    'Zeichnet die Grafik der gewählten Ansicht                *
+    '**********************************************************
+    Private Sub Zeichne_Diagramm()
+        If mnuKraftstVerbr.Checked = True Then
+            Call Zeichne_Kraftst()
+        Else
+            Call Zeichne_Gesamt()
+        End If
+    End Sub
+
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         Zeichne_Diagramm()
     End Sub

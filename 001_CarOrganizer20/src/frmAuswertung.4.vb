@@ -12,7 +12,7 @@ Partial Public Class frmAuswertung
 
 
 #Region "=== Print ==="
-    Private Sub prtDocAusw_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub prtDocAusw_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles prtDocAusw.PrintPage
 
         'Variablendeklaration und Werte zuweisen ------------------------------------------------------------
         Dim Texte(3) As String ' Array für die Ausgabetexte der einzelnen Zellen der Zeile
@@ -21,7 +21,7 @@ Partial Public Class frmAuswertung
         Dim ProzReiheBreiten(3) As Single 'Array für Spaltenbreiten für Kosten_Printing
         Dim ColumnPos, ZeilenHoehePos As Single 'Position des Spaltenbeginns/der Zeilenoberkante
         Dim Sortierung As Boolean
-        Dim CounterFaktor As Integer
+        Dim CounterFaktor As Single
         Dim Summe As Single
         Dim Ueberschrift As String
         ' The table starts empty so the month loop treats an empty TabelleKostenGesamt as a month
@@ -81,7 +81,7 @@ Partial Public Class frmAuswertung
                                EndDatumGraf(2) & "." & EndDatumGraf(1) & "." & EndDatumGraf(0) & ")"
             Case "English"
                 Ueberschrift = "Overview for " & Erm_FzgName(Optionen.DefFzgID) & " (" & _
-                               StartDatumGraf(2) & "." & StartDatumGraf(1) & "." & StartDatumGraf(0) & " bis " & _
+                               StartDatumGraf(2) & "." & StartDatumGraf(1) & "." & StartDatumGraf(0) & " to " & _
                                EndDatumGraf(2) & "." & EndDatumGraf(1) & "." & EndDatumGraf(0) & ")"
             Case Else
                 Ueberschrift = "Übersicht für " & Erm_FzgName(Optionen.DefFzgID) & " (" & _

@@ -54,7 +54,7 @@ Partial Public Class frmAuswertung
             Farben(2) = GrafikOptionen.Farbe_Saeule_FixeKosten
             Farben(3) = GrafikOptionen.Farbe_Saeule_Sonstiges
 
-            Summe = KostenUebersicht.SummeTanken + KostenUebersicht.SummeService + KostenUebersicht.SummeFixKosten + KostenUebersicht.SummeSonstiges
+            Summe = (KostenUebersicht.SummeTanken + KostenUebersicht.SummeService + KostenUebersicht.SummeFixKosten + KostenUebersicht.SummeSonstiges) / Optionen.StdWaehrung.Faktor
 
             Saeulenhoehe(0) = KostenUebersicht.SummeTanken / Optionen.StdWaehrung.Faktor
             Saeulenhoehe(1) = KostenUebersicht.SummeService / Optionen.StdWaehrung.Faktor
@@ -131,8 +131,8 @@ Partial Public Class frmAuswertung
                         Case Else
                             g.DrawString("Summe:", Font_Groesser, TextBrush_Schwarz, X_Pos + Rahmen.Width * 0.07, Y_Pos)
                     End Select
-                    ' The total is divided by the currency factor, the same as each single amount.
-                    g.DrawString(Format(Summe / Optionen.StdWaehrung.Faktor, "0.00"), Font_Groesser, TextBrush_Schwarz, X_Pos + Rahmen.Width * 0.33 - g.MeasureString(Format(Summe / Optionen.StdWaehrung.Faktor, "0.00"), Font_Groesser).Width, Y_Pos)
+                    ' The total is already in the default currency, the same as each single amount.
+                    g.DrawString(Format(Summe, "0.00"), Font_Groesser, TextBrush_Schwarz, X_Pos + Rahmen.Width * 0.33 - g.MeasureString(Format(Summe, "0.00"), Font_Groesser).Width, Y_Pos)
                     g.DrawString(Optionen.StdWaehrung.Name, Font_Groesser, TextBrush_Schwarz, X_Pos + Rahmen.Width * 0.34, Y_Pos)
 
                 End If

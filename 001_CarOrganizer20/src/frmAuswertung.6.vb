@@ -188,14 +188,14 @@ Partial Public Class frmAuswertung
                     ' White fill clears the bars behind the average text so it stays readable.
                     PinselBalken.Color = Color.White
                     'Durchschnittsverbrauch:
-                    Oberflaeche.FillRectangle(PinselBalken, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + Rahmen.Height * 0.43F - Kfz_KostenMittel / Skala_Hoechstwert * D4 - Oberflaeche.MeasureString("X", Schriftart).Height * 0.75F, Oberflaeche.MeasureString("Mittelwert: XX.XX l / 100 km", Schriftart).Width, Oberflaeche.MeasureString("X", Schriftart).Height * 1.5F)
+                    Oberflaeche.FillRectangle(PinselBalken, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + Rahmen.Height * 0.43F - Kfz_VerbrauchMittel / Skala_Hoechstwert * D4 - Oberflaeche.MeasureString("X", Schriftart).Height * 0.75F, Oberflaeche.MeasureString("Mittelwert: XX.XX l / 100 km", Schriftart).Width, Oberflaeche.MeasureString("X", Schriftart).Height * 1.5F)
                     Select Case Optionen.Sprache
                         Case "Deutsch"
-                            Oberflaeche.DrawString("Mittelwert: " & Format(Kfz_VerbrauchMittel, "0.00") & " " & Optionen.EinheitVerbrauch, Schriftart, PinselSchrift, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - Kfz_KostenMittel / Skala_Hoechstwert * D4 - Oberflaeche.MeasureString("X", Schriftart).Height / 2)
+                            Oberflaeche.DrawString("Mittelwert: " & Format(Kfz_VerbrauchMittel, "0.00") & " " & Optionen.EinheitVerbrauch, Schriftart, PinselSchrift, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - Kfz_VerbrauchMittel / Skala_Hoechstwert * D4 - Oberflaeche.MeasureString("X", Schriftart).Height / 2)
                         Case "English"
-                            Oberflaeche.DrawString("Average: " & Format(Kfz_VerbrauchMittel, "0.00") & " " & Optionen.EinheitVerbrauch, Schriftart, PinselSchrift, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - Kfz_KostenMittel / Skala_Hoechstwert * D4 - Oberflaeche.MeasureString("X", Schriftart).Height / 2)
+                            Oberflaeche.DrawString("Average: " & Format(Kfz_VerbrauchMittel, "0.00") & " " & Optionen.EinheitVerbrauch, Schriftart, PinselSchrift, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - Kfz_VerbrauchMittel / Skala_Hoechstwert * D4 - Oberflaeche.MeasureString("X", Schriftart).Height / 2)
                         Case Else
-                            Oberflaeche.DrawString("Mittelwert: " & Format(Kfz_VerbrauchMittel, "0.00") & " " & Optionen.EinheitVerbrauch, Schriftart, PinselSchrift, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - Kfz_KostenMittel / Skala_Hoechstwert * D4 - Oberflaeche.MeasureString("X", Schriftart).Height / 2)
+                            Oberflaeche.DrawString("Mittelwert: " & Format(Kfz_VerbrauchMittel, "0.00") & " " & Optionen.EinheitVerbrauch, Schriftart, PinselSchrift, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - Kfz_VerbrauchMittel / Skala_Hoechstwert * D4 - Oberflaeche.MeasureString("X", Schriftart).Height / 2)
                     End Select
                 End If
             End If
@@ -287,7 +287,7 @@ Partial Public Class frmAuswertung
                             ' right. The current entry needs litres and a known cost, and the
                             ' previous entry needs litres.
                             If KraftstVerbrauch(X).Liter > 0 And KraftstVerbrauch(X - 1).Liter > 0 And KraftstVerbrauch(X).Kosten > -1 Then
-                                Oberflaeche.DrawLine(roterStift, PosX, Rahmen.Top + Rahmen.Height * 0.9 - (KraftstVerbrauch(X - 1).Kosten / (KraftstVerbrauch(X - 1).Liter * Optionen.StdWaehrung.Faktor)) / Skala_Hoechstwert * D4, PosX + 2 * BreiteSaeule, Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(X).Kosten / (KraftstVerbrauch(X).Liter * Optionen.StdWaehrung.Faktor) / Skala_Hoechstwert * D4)
+                                Oberflaeche.DrawLine(roterStift, PosX, Rahmen.Top + Rahmen.Height * 0.9F - (KraftstVerbrauch(X - 1).Kosten / (KraftstVerbrauch(X - 1).Liter * Optionen.StdWaehrung.Faktor)) / Skala_Hoechstwert * D4, PosX + 2 * BreiteSaeule, Rahmen.Top + Rahmen.Height * 0.9F - KraftstVerbrauch(X).Kosten / (KraftstVerbrauch(X).Liter * Optionen.StdWaehrung.Faktor) / Skala_Hoechstwert * D4)
                             End If
                             PosX = PosX + 2 * BreiteSaeule
                         Next X

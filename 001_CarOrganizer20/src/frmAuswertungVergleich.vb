@@ -566,7 +566,7 @@ Public Class frmAuswertungVergleich
             AchseY = AchseX
 
             'Zeichnet die Beschriftung der Kostenart
-            Balken.Color = GrafikOptionen.Farbe_Saeule_KraftstVerbr
+            Balken.Color = GrafikOptionen.Farbe_Saeule_Tanken
             ' Legend boxes sit at y = 3 to 11, each 20 units wide. Each label is centred
             ' vertically on y = 7, the middle of its box.
             g.FillRectangle(Balken, AchseY, 3, 20, 8)
@@ -1087,7 +1087,7 @@ Public Class frmAuswertungVergleich
                                 If Waehrungsvar > 0 Then
 
                                     'Rechnet die Werte aus und speichert sie in das Array
-                                    Summe = Daten.Rows(x).Item(4) * Waehrungsvar
+                                    Summe = Daten.Rows(x).Item(4) * Waehrungsvar / Optionen.StdWaehrung.Faktor
 
                                 Else
 
@@ -1416,7 +1416,7 @@ Public Class frmAuswertungVergleich
                     SolidBalken.Color = GrafikOptionen.Farbe_Hintergrund_Vergleich
 
                     'Zeichnet den Name des Fahrzeugs an der unteren X-Achse mit dem Hintergund des Balkens
-                    e.Graphics.FillRectangle(SolidBalken, AchseX, FrameKraftstVerbr.Bottom - FrameKraftstVerbr.Height * 0.09, e.Graphics.MeasureString(Fahrzeuge(i).Name, FontLabel).Width, _
+                    e.Graphics.FillRectangle(SolidBalken, AchseX, FrameKraftstVerbr.Bottom - FrameKraftstVerbr.Height * 0.09F, e.Graphics.MeasureString(Fahrzeuge(i).Name, FontLabel).Width, _
                                              e.Graphics.MeasureString("X", FontLabel).Height)
 
                     'Zeichnet den Name des Fahrzeugs an der unteren X-Achse
@@ -1487,7 +1487,7 @@ Public Class frmAuswertungVergleich
                 ' of width × 0.1 / 3. For a width of 627, the spacing is about 133.2, the gap
                 ' about 20.9, and each box about 112.3 wide. The first box starts one gap to the
                 ' right of the y axis.
-                SolidBalken.Color = GrafikOptionen.Farbe_Saeule_KraftstVerbr
+                SolidBalken.Color = GrafikOptionen.Farbe_Saeule_Tanken
                 e.Graphics.FillRectangle(SolidBalken, AchseX, CSng(FrameGesamtKosten.Top + FrameGesamtKosten.Height * 0.08), CSng(0.85 * FrameGesamtKosten.Width / 4 - FrameKraftstVerbr.Width * 0.1 / 3), CSng(FrameGesamtKosten.Height * 0.09))
                 e.Graphics.DrawRectangle(StiftRahmen, AchseX, CSng(FrameGesamtKosten.Top + FrameGesamtKosten.Height * 0.08), CSng(0.85 * FrameGesamtKosten.Width / 4 - FrameKraftstVerbr.Width * 0.1 / 3), CSng(FrameGesamtKosten.Height * 0.09))
                 e.Graphics.DrawString(BeschArt(3), FontLabel, SolidText, AchseX, CSng(FrameGesamtKosten.Top + FrameGesamtKosten.Height * 0.08 + FrameGesamtKosten.Height * 0.09 / 2 - e.Graphics.MeasureString("X", FontLabel).Height / 2))
@@ -1567,7 +1567,7 @@ Public Class frmAuswertungVergleich
                         SolidBalken.Color = GrafikOptionen.Farbe_Hintergrund_Vergleich
 
                         'Zeichnet den Name des Fahrzeugs an der unteren X-Achse mit dem Hintergund des Balkens
-                        e.Graphics.FillRectangle(SolidBalken, AchseX, FrameGesamtKosten.Bottom - FrameGesamtKosten.Height * 0.09, _
+                        e.Graphics.FillRectangle(SolidBalken, AchseX, FrameGesamtKosten.Bottom - FrameGesamtKosten.Height * 0.09F, _
                                                  e.Graphics.MeasureString(Fahrzeuge(i).Name, FontLabel).Width, e.Graphics.MeasureString("X", FontLabel).Height)
 
                         'Zeichnet den Name des Fahrzeugs an der unteren X-Achse
@@ -1638,7 +1638,7 @@ Public Class frmAuswertungVergleich
                         SolidBalken.Color = GrafikOptionen.Farbe_Hintergrund_Vergleich
 
                         'Zeichnet den Name des Fahrzeugs an der unteren X-Achse mit dem Hintergund des Balkens
-                        e.Graphics.FillRectangle(SolidBalken, AchseX, FrameGesamtKosten.Bottom - FrameGesamtKosten.Height * 0.09, _
+                        e.Graphics.FillRectangle(SolidBalken, AchseX, FrameGesamtKosten.Bottom - FrameGesamtKosten.Height * 0.09F, _
                                                  e.Graphics.MeasureString(Fahrzeuge(i).Name, FontLabel).Width, e.Graphics.MeasureString("X", FontLabel).Height)
 
                         'Zeichnet den Name des Fahrzeugs an der unteren X-Achse

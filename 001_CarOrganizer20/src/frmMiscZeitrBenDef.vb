@@ -2,7 +2,7 @@ Public Class frmMiscZeitrBenDef
 
     Private Sub frmMiscZeitrBenDef_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Sprache_Einst_AuswZeitrBenDef()
-        If IsNothing(BenDefStartDatum) = True Or IsNothing(BenDefEndDatum) = True Then
+        If BenDefStartDatum = Nothing Or BenDefEndDatum = Nothing Then
             dtpStartDatum.Value = Datum
             dtpEndDatum.Value = Datum
             ZeigeAlleDaten = False
