@@ -612,8 +612,9 @@ Skip:
                 Try
                     Datei = HomePfad & "DriverLog\" & CStr(Optionen.DefFzgID) & "_Fahrtenbuch.co"
                     ' Each trip is eight lines and the file ends with "#". OpenOrCreate creates
-                    ' the file when it is missing. Any exception ends reading, and rows already
-                    ' added stay in the table.
+                    ' the file when it is missing; reading also ends at the end of the file, so an
+                    ' empty file is closed like a full one. Any exception ends reading, and rows
+                    ' already added stay in the table.
                     Dim Stream As New IO.FileStream(Datei, IO.FileMode.OpenOrCreate, IO.FileAccess.Read)
                     Dim Reader As New IO.StreamReader(Stream)
                     Dim FbAktuell As DataRow
@@ -621,7 +622,7 @@ Skip:
 
                     Do
                         Eingabe = Reader.ReadLine
-                        If Eingabe = "#" Then Exit Do
+                        If Eingabe = "#" Or IsNothing(Eingabe) Then Exit Do
                         FbAktuell = TabelleFahrtenbuchGesamt.NewRow
 
                         FbAktuell(0) = Eingabe
