@@ -247,22 +247,13 @@ Public Class frmOptionen
     ''' </summary>
     Private Sub Optionen_Uebernehmen()
         Dim Vollversion As Boolean = Optionen.Vollversion
-        Dim i As Integer
 
         Optionen = TempOptionen
         Optionen.Vollversion = Vollversion
         Waehrung = TempWaehrungen.Clone
         If IsNothing(TempFahrzeuge) Then Fahrzeuge = Nothing Else Fahrzeuge = TempFahrzeuge.Clone
-
-        'Standardwährung auffrischen (Faktor geändert) bzw. EUR, wenn sie gelöscht wurde
-        Optionen.StdWaehrung = Waehrung(0)
-        For i = 0 To UBound(Waehrung)
-            If Waehrung(i).Name = TempOptionen.StdWaehrung.Name Then
-                Optionen.StdWaehrung = Waehrung(i)
-                Exit For
-            End If
-        Next
-        TempOptionen.StdWaehrung = Optionen.StdWaehrung
+        ' TempOptionen.StdWaehrung already carries the current factor (or EUR, if it was deleted):
+        ' Waehr_Liste_Fuellen selects it again after every change of the currencies.
 
         Write_Optionen()
         Write_Waehrungen()
@@ -366,7 +357,7 @@ Public Class frmOptionen
                 chkHinwFahrtBuchAnz.Text = "Hinweis zum Fahrtenbuch anzeigen"
                 grpBemerkungen.Text = "Gespeicherte Bemerkungen"
                 cmdBemLoeschen.Text = "Bemerkungen löschen"
-                lblBemLoeschen.Text = "Die Bemerkungen werden mit OK gelöscht."
+                lblBemLoeschen.Text = "Die Bemerkungen werden mit OK / Übernehmen gelöscht."
 
                 cmdFzgNeu.Text = "Neu"
                 cmdFzgBearbeiten.Text = "Bearbeiten"
@@ -401,7 +392,7 @@ Public Class frmOptionen
                 chkHinwFahrtBuchAnz.Text = "Show the driver's log remark"
                 grpBemerkungen.Text = "Saved remarks"
                 cmdBemLoeschen.Text = "Delete remarks"
-                lblBemLoeschen.Text = "The remarks will be deleted with OK."
+                lblBemLoeschen.Text = "The remarks will be deleted with OK / Apply."
 
                 cmdFzgNeu.Text = "New"
                 cmdFzgBearbeiten.Text = "Edit"
@@ -435,7 +426,7 @@ Public Class frmOptionen
                 chkHinwFahrtBuchAnz.Text = "Hinweis zum Fahrtenbuch anzeigen"
                 grpBemerkungen.Text = "Gespeicherte Bemerkungen"
                 cmdBemLoeschen.Text = "Bemerkungen löschen"
-                lblBemLoeschen.Text = "Die Bemerkungen werden mit OK gelöscht."
+                lblBemLoeschen.Text = "Die Bemerkungen werden mit OK / Übernehmen gelöscht."
 
                 cmdFzgNeu.Text = "Neu"
                 cmdFzgBearbeiten.Text = "Bearbeiten"
