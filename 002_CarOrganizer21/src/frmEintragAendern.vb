@@ -224,19 +224,17 @@ Public Class frmEintragAendern
 
             'OK: Neue Zeile in Kostentabelle einfügen
             If mdlDateiInOut.TabelleKostenGesamt.Rows.Count > 0 Then
+                'Alter Eintrag wird zuerst entfernt, sonst ist er sein eigener Km-Nachbar
+                Dim AlteWerte() As Object = mdlDateiInOut.TabelleKostenGesamt.Rows(SelTabelleZeile).ItemArray
+                mdlDateiInOut.TabelleKostenGesamt.Rows.Remove(mdlDateiInOut.TabelleKostenGesamt.Rows(SelTabelleZeile))
                 'Aktuelle Datenbank Einfügeposition finden, und Eintrag in Datenbank einfügen
                 SelZeile_Einfuegen(InsertPos, TankRow, Ergebnis)
-                ' A True result stops before anything is removed, so the old entry stays and the
-                ' dialog stays open.
+                ' A True result (Cancel) puts the old entry back at its place, and the dialog stays open.
                 If Ergebnis = True Then 'Tabelleneintrag nicht möglich, da nicht alle Pflichtfelder gefüllt ?
+                    mdlDateiInOut.TabelleKostenGesamt.Rows.InsertAt(mdlDateiInOut.TabelleKostenGesamt.NewRow, SelTabelleZeile)
+                    mdlDateiInOut.TabelleKostenGesamt.Rows(SelTabelleZeile).ItemArray = AlteWerte
                     Exit Sub
                 Else
-                    'OK: Ersten alten Eintrag löschen, und neuen an Einfügeposition setzen
-                    'Alter Eintrag löschen
-                    mdlDateiInOut.TabelleKostenGesamt.Rows.Remove(mdlDateiInOut.TabelleKostenGesamt.Rows(SelTabelleZeile))
-                    ' The position is computed again after the removal, because removing the old
-                    ' row shifts every later row up by one.
-                    SelZeile_Einfuegen(InsertPos, TankRow, Ergebnis)
                     ' A position of -1 means the new row goes at the end of the table.
                     If InsertPos > -1 Then
                         'Neuen Eintrag an Einfügeposition setzen

@@ -537,7 +537,7 @@ Module mdlDateiInOut
         TabelleBemerkungen = New DataTable("Bemerkungen")
         TabelleBemerkungen.Columns.Add("Feldname", GetType(String))
         TabelleBemerkungen.Columns.Add("Stichwoerter", GetType(String))
-        Read_XML(TabelleBemerkungen, Pfad)
+        If File.Exists(Pfad) Then Read_XML(TabelleBemerkungen, Pfad)
     End Sub
     Public Sub Write_Bemerkungen()
         Dim Pfad As String = HomePfad & "\Preferences\Bemerkungen.xml"
@@ -1081,6 +1081,7 @@ Module mdlDateiInOut
                             TempZeile = Reader.ReadLine
                         Loop
                         DatenZeile.Item(3) = Reader.ReadLine
+                        If DatenZeile.Item(3) = "#" Then DatenZeile.Item(3) = "" '2.0 schreibt "#" für eine leere zweite Bemerkung, 2.1 ""
                         If DatenZeile.Item(0) = "Tanken" Or DatenZeile.Item(0) = "Fuel" Then
                             DatenZeile.Item(4) = True
                         Else
@@ -1128,6 +1129,7 @@ Module mdlDateiInOut
                                 TempZeile = Reader2.ReadLine
                             Loop
                             DatenZeile.Item(3) = Reader2.ReadLine
+                            If DatenZeile.Item(3) = "#" Then DatenZeile.Item(3) = "" '2.0 schreibt "#" für eine leere zweite Bemerkung, 2.1 ""
                             If DatenZeile.Item(0) = "Tanken" Or DatenZeile.Item(0) = "Fuel" Then
                                 DatenZeile.Item(4) = True
                             Else
