@@ -46,15 +46,6 @@ Public Class frmHaupt
         grdKosten.AutoGenerateColumns = False
         grdKosten.DataSource = TabelleKostenAnzeige
 
-        'Gespeicherte Sortierung (SortRichtung 2 = absteigend)
-        If Optionen.SpaltenLayOut.SortSpalte >= 0 And Optionen.SpaltenLayOut.SortSpalte < grdKosten.Columns.Count Then
-            If Optionen.SpaltenLayOut.SortRichtung = CInt(SortOrder.Descending) Then
-                grdKosten.Sort(grdKosten.Columns(Optionen.SpaltenLayOut.SortSpalte), System.ComponentModel.ListSortDirection.Descending)
-            Else
-                grdKosten.Sort(grdKosten.Columns(Optionen.SpaltenLayOut.SortSpalte), System.ComponentModel.ListSortDirection.Ascending)
-            End If
-        End If
-
         Sprache_Einstellen_Haupt()
 
         'Anzeige des aktuellen Monats
@@ -68,6 +59,16 @@ Public Class frmHaupt
     End Sub
 
     Private Sub frmHaupt_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        ' Gespeicherte Sortierung (SortRichtung 2 = absteigend); erst hier, da das Gitter in Load noch nicht gebunden ist.
+        If Optionen.SpaltenLayOut.SortSpalte >= 0 And Optionen.SpaltenLayOut.SortSpalte < grdKosten.Columns.Count Then
+            If Optionen.SpaltenLayOut.SortRichtung = CInt(SortOrder.Descending) Then
+                grdKosten.Sort(grdKosten.Columns(Optionen.SpaltenLayOut.SortSpalte), System.ComponentModel.ListSortDirection.Descending)
+            Else
+                grdKosten.Sort(grdKosten.Columns(Optionen.SpaltenLayOut.SortSpalte), System.ComponentModel.ListSortDirection.Ascending)
+            End If
+            grdKosten.ClearSelection()
+        End If
+
         'Saisonhinweise (Reifenwechsel)
         If Optionen.HinwAnz = True Then
             Hinweise_Anzeigen()
