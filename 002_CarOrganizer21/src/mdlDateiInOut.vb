@@ -765,9 +765,11 @@ Module mdlDateiInOut
                     DFzgID = CStr(DFzgID & Mid(FileName, Pos, 1))
                     Pos = Pos + 1
                 Loop
-                If CDbl(DFzgID) = LoeschenFzgID(0) Then
-                    File.Delete(HomePfad & OrdnerName & "\" & FileName)
-                End If
+                For Iterator = 0 To UBound(LoeschenFzgID)
+                    If CDbl(DFzgID) = LoeschenFzgID(Iterator) Then
+                        File.Delete(HomePfad & OrdnerName & "\" & FileName)
+                    End If
+                Next
                 While True
                     FileName = Dir()
                     If FileName = "" Then Exit While
