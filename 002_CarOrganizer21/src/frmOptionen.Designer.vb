@@ -413,7 +413,6 @@ Partial Class frmOptionen
         '
         'frmOptionen
         '
-        Me.AcceptButton = Me.cmdOK
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.CancelButton = Me.cmdAbbrechen
         Me.ClientSize = New System.Drawing.Size(400, 328)
