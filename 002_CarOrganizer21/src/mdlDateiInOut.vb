@@ -850,6 +850,7 @@ Module mdlDateiInOut
         TabelleFahrtenbuchGesamt.Columns.Add("km-Start")
         TabelleFahrtenbuchGesamt.Columns.Add("km-Ende")
         TabelleFahrtenbuchGesamt.Columns.Add("km-gefahren")
+        TabelleFahrtenbuchGesamt.Columns.Add("Art")
         TabelleFahrtenbuchGesamt.Columns.Add("Reiseziel")
         TabelleFahrtenbuchGesamt.Columns.Add("Reisezweck")
         TabelleFahrtenbuchGesamt.Columns.Add("Besuchte Personen")
@@ -887,9 +888,10 @@ Module mdlDateiInOut
                     DatenZeile.Item(2) = Reader1.ReadLine
                     DatenZeile.Item(3) = Reader1.ReadLine
                     DatenZeile.Item(4) = Reader1.ReadLine
-                    DatenZeile.Item(5) = Reader1.ReadLine
+                    DatenZeile.Item(5) = "Geschäftlich"
                     DatenZeile.Item(6) = Reader1.ReadLine
                     DatenZeile.Item(7) = Reader1.ReadLine
+                    DatenZeile.Item(8) = Reader1.ReadLine
                     TabelleFahrtenbuchGesamt.Rows.Add(DatenZeile)
                 End While
                 Reader1.Close()
@@ -907,6 +909,7 @@ Module mdlDateiInOut
                 TempTable.Columns.Add("km-Start")
                 TempTable.Columns.Add("km-Ende")
                 TempTable.Columns.Add("km-gefahren")
+                TempTable.Columns.Add("Art")
                 TempTable.Columns.Add("Reiseziel")
                 TempTable.Columns.Add("Reisezweck")
                 TempTable.Columns.Add("Besuchte Personen")
@@ -932,9 +935,10 @@ Module mdlDateiInOut
                         DatenZeile.Item(2) = Reader1.ReadLine
                         DatenZeile.Item(3) = Reader1.ReadLine
                         DatenZeile.Item(4) = Reader1.ReadLine
-                        DatenZeile.Item(5) = Reader1.ReadLine
+                        DatenZeile.Item(5) = "Geschäftlich"
                         DatenZeile.Item(6) = Reader1.ReadLine
                         DatenZeile.Item(7) = Reader1.ReadLine
+                        DatenZeile.Item(8) = Reader1.ReadLine
                         TempTable.Rows.Add(DatenZeile)
                     End While
                     Reader1.Close()
@@ -958,6 +962,7 @@ Module mdlDateiInOut
                                 DatenZeile.Item(5) = TempTable.Rows(Iterator2).Item(5)
                                 DatenZeile.Item(6) = TempTable.Rows(Iterator2).Item(6)
                                 DatenZeile.Item(7) = TempTable.Rows(Iterator2).Item(7)
+                                DatenZeile.Item(8) = TempTable.Rows(Iterator2).Item(8)
                                 TabelleFahrtenbuchGesamt.Rows.InsertAt(DatenZeile, Zielindex)
                                 Zielindex = Zielindex + 1
                             Next
@@ -972,6 +977,7 @@ Module mdlDateiInOut
                                 DatenZeile.Item(5) = TempTable.Rows(Iterator2).Item(5)
                                 DatenZeile.Item(6) = TempTable.Rows(Iterator2).Item(6)
                                 DatenZeile.Item(7) = TempTable.Rows(Iterator2).Item(7)
+                                DatenZeile.Item(8) = TempTable.Rows(Iterator2).Item(8)
                                 TabelleFahrtenbuchGesamt.Rows.Add(DatenZeile)
                             Next
                         End If
@@ -1029,14 +1035,7 @@ Module mdlDateiInOut
                         DatenZeile.Item(2) = Reader.ReadLine
                         DatenZeile.Item(3) = Reader.ReadLine
                         DatenZeile.Item(4) = Reader.ReadLine
-                        Select Case (Optionen.Sprache)
-                            Case "Deutsch"
-                                DatenZeile.Item(5) = "Geschäftlich"
-                            Case "English"
-                                DatenZeile.Item(5) = "Business"
-                            Case Else
-                                DatenZeile.Item(5) = "Geschäftlich"
-                        End Select
+                        DatenZeile.Item(5) = "Geschäftlich"
                         DatenZeile.Item(6) = Reader.ReadLine
                         DatenZeile.Item(7) = Reader.ReadLine
                         DatenZeile.Item(8) = Reader.ReadLine
