@@ -38,26 +38,6 @@ Public Class FahrtenbuchTests
     End Sub
 
     ''' <summary>
-    ''' Wie Modal_Bearbeiten, aber für ein modales Fenster, das beim Aufruf noch nicht offen ist (ein
-    ''' Dialog über einem anderen Dialog).
-    ''' </summary>
-    Private Shared Function Neues_Modal(ByVal Aktion As Action(Of Form)) As Timer
-        Dim Offen As New ArrayList(Application.OpenForms)
-        Dim Zeitgeber As New Timer With {.Interval = 200}
-        AddHandler Zeitgeber.Tick, Sub()
-                                       For Each Fenster As Form In Application.OpenForms
-                                           If Fenster.Modal And Not Offen.Contains(Fenster) Then
-                                               Zeitgeber.Stop()
-                                               Aktion(Fenster)
-                                               Exit For
-                                           End If
-                                       Next
-                                   End Sub
-        Zeitgeber.Start()
-        Return Zeitgeber
-    End Function
-
-    ''' <summary>
     ''' Bedient frmFahrtenbuchImport samt Dateiauswahl (Monos Dialog: Dateiname ins Eingabefeld,
     ''' dann Öffnen) und beantwortet eine folgende Meldung mit Antwort.
     ''' </summary>
@@ -65,14 +45,14 @@ Public Class FahrtenbuchTests
         Dim Datei As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".csv")
         Dim Meldung As String = Nothing
         IO.File.WriteAllText(Datei, Inhalt)
-        Neues_Modal(Sub(Fenster)
+        Modal_Bearbeiten(Sub(Fenster)
                         Dim Import As frmFahrtenbuchImport = Fenster
                         Import.rdbErsetzen.Checked = Ersetzen
-                        Neues_Modal(Sub(Dialog)
+                        Modal_Bearbeiten(Sub(Dialog)
                                         For Each Feld As Control In Dialog.Controls
                                             If TypeOf Feld Is ComboBox AndAlso CType(Feld, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then Feld.Text = Datei
                                         Next
-                                        Neues_Modal(Sub(Box)
+                                        Modal_Bearbeiten(Sub(Box)
                                                         Meldung = Box.Text
                                                         Box.DialogResult = Antwort
                                                     End Sub)
@@ -150,12 +130,12 @@ Public Class FahrtenbuchTests
         Assert.False(Optionen.HinwFahrtBuchAnz)
 
         Gezeigt = Nothing
-        Dim Zeitgeber = Neues_Modal(Sub(Fenster)
+        Modal_Bearbeiten(Sub(Fenster)
                                         Gezeigt = Fenster.Text
                                         Fenster.Close()
                                     End Sub)
         Oeffnen().Close()
-        Zeitgeber.Stop()
+        Modal_Aufraeumen()
         Assert.Null(Gezeigt)
     End Sub
 

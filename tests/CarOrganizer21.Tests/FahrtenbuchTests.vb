@@ -31,23 +31,7 @@ Public Class FahrtenbuchTests
         Return FormFahrtenbuch
     End Function
 
-    ''' <summary>
-    ''' Wie Modal_Bearbeiten, aber für ein Fenster, das ein modaler Dialog seinerseits öffnet: das
-    ''' zuletzt geöffnete sichtbare modale Fenster außer den genannten.
-    ''' </summary>
-    Private Sub Inneres_Modal_Bearbeiten(ByVal Aktion As Action(Of Form), ByVal ParamArray Ausser() As Form)
-        Dim Zeitgeber As New Timer With {.Interval = 200}
-        AddHandler Zeitgeber.Tick, Sub()
-                                       Dim Innen As Form = Nothing
-                                       For Each Fenster As Form In Application.OpenForms
-                                           If Fenster.Modal AndAlso Fenster.Visible AndAlso Array.IndexOf(Ausser, Fenster) < 0 Then Innen = Fenster
-                                       Next
-                                       If Innen IsNot Nothing Then
-                                           Zeitgeber.Stop()
-                                           Aktion(Innen)
-                                       End If
-                                   End Sub
-        Zeitgeber.Start()
+       Zeitgeber.Start()
     End Sub
 
     Private Function Csv_Zeilen() As String()
@@ -214,7 +198,7 @@ Public Class FahrtenbuchTests
         Dim F As frmFahrtenbuch = Fahrtenbuch_Oeffnen()
         Modal_Bearbeiten(Sub(Fenster)
                              Dim Import As frmFahrtenbuchImport = Fenster
-                             Inneres_Modal_Bearbeiten(Sub(Dialog) Datei_Waehlen(Dialog, Englisch), Import)
+                             Modal_Bearbeiten(Sub(Dialog) Datei_Waehlen(Dialog, Englisch))
                              Import.cmdOK.PerformClick()
                          End Sub)
         F.mnuImport.PerformClick()
@@ -229,10 +213,10 @@ Public Class FahrtenbuchTests
         Modal_Bearbeiten(Sub(Fenster)
                              Dim Import As frmFahrtenbuchImport = Fenster
                              Import.rdbErsetzen.Checked = True
-                             Inneres_Modal_Bearbeiten(Sub(Dialog)
-                                                          Datei_Waehlen(Dialog, Deutsch)
-                                                          Inneres_Modal_Bearbeiten(Sub(Frage) Frage.DialogResult = DialogResult.Yes, Import, Dialog)
-                                                      End Sub, Import)
+                             Modal_Bearbeiten(Sub(Dialog)
+                                                  Datei_Waehlen(Dialog, Deutsch)
+                                                  Modal_Beantworten(DialogResult.Yes)
+                                              End Sub)
                              Import.cmdOK.PerformClick()
                          End Sub)
         F.mnuImport.PerformClick()
@@ -255,7 +239,7 @@ Public Class FahrtenbuchTests
                              Drucken.chkBesPers.Checked = False
                              Drucken.chkReiseZweck.Checked = False
                              Drucken.prtDocFahrtenbuch.PrintController = Vorschau
-                             Inneres_Modal_Bearbeiten(Sub(Dialog) Dialog.DialogResult = DialogResult.OK, Drucken)
+                             Modal_Beantworten(DialogResult.OK)
                              Drucken.cmdDrucken.PerformClick()
                          End Sub)
         F.mnuDrucken.PerformClick()

@@ -36,16 +36,11 @@ Public Class HauptTests
     End Function
 
     ''' <summary>
-    ''' Nach Modal_Beantworten: True, wenn kein modales Fenster kam (dann schließt der Zeitgeber
-    ''' dieses leere, damit er keinem späteren Test bleibt).
+    ''' Nach Modal_Beantworten: True, wenn kein modales Fenster kam; dessen Zeitgeber wird angehalten.
     ''' </summary>
     Private Function Kein_Modal_Erschienen(ByVal Titel As Func(Of String)) As Boolean
-        If Titel() Is Nothing Then
-            Dim Leer As New Form
-            Leer.Text = "leer"
-            Leer.ShowDialog()
-        End If
-        Return Titel() = "leer"
+        Modal_Aufraeumen()
+        Return Titel() Is Nothing
     End Function
 
     ''' <summary>
