@@ -88,6 +88,8 @@ Partial Public Class frmAuswertung
             End If
             'die momentanen Kraftstoffwerte ermitteln
             Kraftstoffverbrauch(KraftstVerbrauch, y, o1Koord, r, ymax, MaxWert, StartDatumGraf, EndDatumGraf)
+            'Die Skala reicht bis zum größeren der beiden Werte (in km/l liefert 2.1 den größten als Minimum)
+            If MaxWert > ymax Then ymax = MaxWert
             'Die Achsenbeschriftung unter Berücksichtigung des maximalen Wertes durchführen
             'Die Ticks der Achse und die TextHoehe der Beschriftung ermitteln
             If ymax > 0 And ymax <= 5 Then 'Der Werte-Bereich auf der y-Achse geht jeweils bis 5, 10, 15 oder 20. und jedesmal

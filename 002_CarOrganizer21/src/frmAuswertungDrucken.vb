@@ -177,7 +177,7 @@ Public Class frmAuswertungDrucken
         If Optionen.Sprache = "Deutsch" Then
             AngezeigterZeitraum = "Übersicht für " & Erm_FzgName(Optionen.DefFzgID) & " (" & StartDatumGraf(2) & "." & StartDatumGraf(1) & "." & StartDatumGraf(0) & " bis " & EndDatumGraf(2) & "." & EndDatumGraf(1) & "." & EndDatumGraf(0) & ")"
         ElseIf Optionen.Sprache = "English" Then
-            AngezeigterZeitraum = "Overview for " & Erm_FzgName(Optionen.DefFzgID) & " (" & StartDatumGraf(2) & "." & StartDatumGraf(1) & "." & StartDatumGraf(0) & " bis " & EndDatumGraf(2) & "." & EndDatumGraf(1) & "." & EndDatumGraf(0) & ")"
+            AngezeigterZeitraum = "Overview for " & Erm_FzgName(Optionen.DefFzgID) & " (" & StartDatumGraf(2) & "." & StartDatumGraf(1) & "." & StartDatumGraf(0) & " to " & EndDatumGraf(2) & "." & EndDatumGraf(1) & "." & EndDatumGraf(0) & ")"
         Else
             AngezeigterZeitraum = "Übersicht für " & Erm_FzgName(Optionen.DefFzgID) & " (" & StartDatumGraf(2) & "." & StartDatumGraf(1) & "." & StartDatumGraf(0) & " bis " & EndDatumGraf(2) & "." & EndDatumGraf(1) & "." & EndDatumGraf(0) & ")"
         End If
@@ -370,15 +370,14 @@ Public Class frmAuswertungDrucken
                                     End If
                                     If Eintragen = True Then
                                         'Betrag umrechnen
-                                        Dim Faktor As Integer = 0
+                                        Dim Faktor As Single = 0
                                         ' Each amount is scaled by its currency factor relative to
-                                        ' the standard currency. Two cases set the whole sum to -1
-                                        ' and stop summing: a currency name not found in Waehrung,
-                                        ' or a ratio that rounds to 0 as an Integer. A sum of -1
-                                        ' prints as the error text instead of a number.
+                                        ' the standard currency. A currency name not found in
+                                        ' Waehrung sets the whole sum to -1 and stops summing. A sum
+                                        ' of -1 prints as the error text instead of a number.
                                         For k As Integer = 0 To UBound(Waehrung)
                                             If Waehrung(k).Name = TabelleKostenFilterTemp.Rows(i).Item(6) Then
-                                                Faktor = CInt(Waehrung(k).Faktor / Optionen.StdWaehrung.Faktor)
+                                                Faktor = Waehrung(k).Faktor / Optionen.StdWaehrung.Faktor
                                                 Exit For
                                             End If
                                         Next
@@ -710,7 +709,7 @@ Public Class frmAuswertungDrucken
             FarbeKostenart(1) = GrafikOptionen.Farbe_Saeule_Service
             FarbeKostenart(2) = GrafikOptionen.Farbe_Saeule_FixeKosten
             FarbeKostenart(3) = GrafikOptionen.Farbe_Saeule_Sonstiges
-            DatenBreite = KostenUebersicht.SummeTanken + KostenUebersicht.SummeService + KostenUebersicht.SummeFixKosten + KostenUebersicht.SummeSonstiges
+            DatenBreite = (KostenUebersicht.SummeTanken + KostenUebersicht.SummeService + KostenUebersicht.SummeFixKosten + KostenUebersicht.SummeSonstiges) / Optionen.StdWaehrung.Faktor
             BetragKostenart(0) = KostenUebersicht.SummeTanken / Optionen.StdWaehrung.Faktor
             BetragKostenart(1) = KostenUebersicht.SummeService / Optionen.StdWaehrung.Faktor
             BetragKostenart(2) = KostenUebersicht.SummeFixKosten / Optionen.StdWaehrung.Faktor
@@ -778,7 +777,7 @@ Public Class frmAuswertungDrucken
                     Else
                         xGf.DrawString("Summe:", SchriftArielF12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.07), WertRechts)
                     End If
-                    xGf.DrawString(Format(DatenBreite / Optionen.StdWaehrung.Faktor, "0.00"), SchriftArielF12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.33 - xGf.MeasureString(Format(DatenBreite / Optionen.StdWaehrung.Faktor, "0.00"), SchriftArielF12).Width), WertRechts)
+                    xGf.DrawString(Format(DatenBreite, "0.00"), SchriftArielF12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.33 - xGf.MeasureString(Format(DatenBreite, "0.00"), SchriftArielF12).Width), WertRechts)
                     xGf.DrawString(Optionen.StdWaehrung.Name, SchriftArielF12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.34), WertRechts)
                 End If
             Else
@@ -891,6 +890,8 @@ Public Class frmAuswertungDrucken
             End If
             'Skalieren
             Kraftstoffverbrauch(KraftstVerbrauch, HilfsWert1, MittelWertKosten, MittelwertKraftst, SkalaMax, HilfsWert2, AnzeigeStartDatum, AnzeigeEndDatum)
+            'In km/l ist der größte Wert das Minimum des Verbrauchs: die Skala reicht bis zum größeren der beiden
+            If HilfsWert2 > SkalaMax Then SkalaMax = HilfsWert2
 
             'Y-Skala zeichnen
             Zeichne_YSkalaDiagramm(g, SkalaAnzeige, SkalaMax, CSng(Rahmen.Top + Rahmen.Height * 0.45), CSng(Rahmen.Top + Rahmen.Height * 0.15), Rahmen.Left + BreiteMaßstab, StiftSchwarz, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Width * 0.01))
@@ -920,14 +921,14 @@ Public Class frmAuswertungDrucken
                 If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And g.MeasureString("XX.XX", SchriftArielN12).Width > 2 * ZeilenHoehe Then
                     'Mittelwert, aber nur, wenn schön groß:
                     PinselGrau.Color = Color.White
-                    g.FillRectangle(PinselGrau, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelWertKosten / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN12).Height * 0.75), g.MeasureString("Mittelwert: XX.XX l / 100 km", SchriftArielN12).Width, CSng(g.MeasureString("X", SchriftArielN12).Height * 1.5))
+                    g.FillRectangle(PinselGrau, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelwertKraftst / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN12).Height * 0.75), g.MeasureString("Mittelwert: XX.XX l / 100 km", SchriftArielN12).Width, CSng(g.MeasureString("X", SchriftArielN12).Height * 1.5))
                     'Mittelwert zeichnen:
                     If Optionen.Sprache = "Deutsch" Then
-                        g.DrawString("Mittelwert: " & Format(MittelwertKraftst, "0.00") & " " & Optionen.EinheitVerbrauch, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelWertKosten / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN12).Height / 2))
+                        g.DrawString("Mittelwert: " & Format(MittelwertKraftst, "0.00") & " " & Optionen.EinheitVerbrauch, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelwertKraftst / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN12).Height / 2))
                     ElseIf Optionen.Sprache = "English" Then
-                        g.DrawString("Average: " & Format(MittelwertKraftst, "0.00") & " " & Optionen.EinheitVerbrauch, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelWertKosten / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN12).Height / 2))
+                        g.DrawString("Average: " & Format(MittelwertKraftst, "0.00") & " " & Optionen.EinheitVerbrauch, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelwertKraftst / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN12).Height / 2))
                     Else
-                        g.DrawString("Mittelwert: " & Format(MittelwertKraftst, "0.00") & " " & Optionen.EinheitVerbrauch, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelWertKosten / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN12).Height / 2))
+                        g.DrawString("Mittelwert: " & Format(MittelwertKraftst, "0.00") & " " & Optionen.EinheitVerbrauch, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelwertKraftst / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN12).Height / 2))
                     End If
                 End If
             End If
@@ -1057,7 +1058,7 @@ Public Class frmAuswertungDrucken
         If Optionen.Sprache = "Deutsch" Then
             g.DrawString("Fahrtstrecke in km", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
         ElseIf Optionen.Sprache = "English" Then
-            g.DrawString("Milegae in km", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
+            g.DrawString("Mileage in km", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
         Else
             g.DrawString("Fahrtstrecke in km", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
         End If

@@ -209,8 +209,8 @@ Module mdlBerechnungen
                             If VorherigerKm > -1 And GlobalVerbrauch(x).KmStand > 0 Then
                                 'Ja
 
-                                'Wurden die dazwischen liegenden Ltr. fortlaufendAddiert?
-                                If Liter > -1 Then
+                                'Wurden die dazwischen liegenden Ltr. fortlaufendAddiert und hat das Volltanken Liter?
+                                If Liter > -1 And GlobalVerbrauch(x).Liter > -1 Then
                                     'Ja, Tankmenge hinzuzählen
                                     Liter += GlobalVerbrauch(x).Liter
 
@@ -395,6 +395,11 @@ Module mdlBerechnungen
         End If
     End Sub
 
+    'Kraftstoffverbrauch mit den Daten als (Jahr, Monat, Tag), wie StartDatumGraf / EndDatumGraf der Auswertung
+    Sub Kraftstoffverbrauch(ByVal Daten() As Verbrauch, ByRef Kosten As Single, ByRef KostProLit As Single, ByRef DurchSchnVerbr As Single, ByRef MaxVerbr As Single, ByRef MinVerbr As Single, ByVal StartDatum() As Integer, ByVal EndDatum() As Integer)
+        Call Kraftstoffverbrauch(Daten, Kosten, KostProLit, DurchSchnVerbr, MaxVerbr, MinVerbr, New Date(StartDatum(0), StartDatum(1), StartDatum(2)), New Date(EndDatum(0), EndDatum(1), EndDatum(2)))
+    End Sub
+
     'Alles Durchschnitts werte für die Übersicht ------------------------------------------------------------------------
     Sub DurchschnittsWerte_Gesamt(ByRef Ergebnis As Single, ByVal StartDatum As Date, ByVal EndDatum As Date)
 
@@ -536,6 +541,11 @@ Module mdlBerechnungen
             'Ab einem Tag Betrag geteilt durch Tage ergibt Durchschnitt
             If AnzahlTage > 0 Then Ergebnis = Betrag / AnzahlTage
         End If
+    End Sub
+
+    'DurchschnittsWerte_Gesamt mit den Daten als (Jahr, Monat, Tag), wie StartDatumGraf / EndDatumGraf der Auswertung
+    Sub DurchschnittsWerte_Gesamt(ByRef Ergebnis As Single, ByVal StartDatum() As Integer, ByVal EndDatum() As Integer)
+        Call DurchschnittsWerte_Gesamt(Ergebnis, New Date(StartDatum(0), StartDatum(1), StartDatum(2)), New Date(EndDatum(0), EndDatum(1), EndDatum(2)))
     End Sub
 
     'Alles Durchschnitts werte für die Fahrstrecken Ansicht -------------------------------------------------------------

@@ -302,6 +302,11 @@ Module mdlMisc
 
     End Function
 
+    'Erm_Anzahl_Abgeschl_Monate mit den Daten als (Jahr, Monat, Tag), wie StartDatumGraf / EndDatumGraf der Auswertung
+    Function Erm_Anzahl_Abgeschl_Monate(ByVal StartDatum() As Integer, ByVal EndDatum() As Integer) As Integer
+        Return Erm_Anzahl_Abgeschl_Monate(New Date(StartDatum(0), StartDatum(1), StartDatum(2)), New Date(EndDatum(0), EndDatum(1), EndDatum(2)))
+    End Function
+
     Sub Drucken_Zeile(ByVal X_Start As Single, ByRef Y_Start As Single, ByVal Font As System.Drawing.Font, ByVal Daten() As String, ByVal SpaltenBreite() As Single, ByVal Shaded As Boolean, ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
 
         Dim SpaltenNr As Integer

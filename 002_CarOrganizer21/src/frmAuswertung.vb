@@ -1,3 +1,0 @@
-Public Class frmAuswertung
-    Inherits System.Windows.Forms.Form
-End Class
