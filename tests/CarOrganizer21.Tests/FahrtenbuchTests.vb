@@ -31,9 +31,6 @@ Public Class FahrtenbuchTests
         Return FormFahrtenbuch
     End Function
 
-       Zeitgeber.Start()
-    End Sub
-
     Private Function Csv_Zeilen() As String()
         Return IO.File.ReadAllLines(HomePfad & "DriverLog/0_Fahrtenbuch.csv")
     End Function
