@@ -155,14 +155,6 @@ Partial Public Class frmAuswertung
 #End Region
 
 #Region "Menü und Buttons"
-    Private Sub mnuMonat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMonat.Click
-        Call Zeitraum_Waehlen(mnuMonat)
-    End Sub
-
-    Private Sub mnuJahr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuJahr.Click
-        Call Zeitraum_Waehlen(mnuJahr)
-    End Sub
-
     Private Sub mnuBenutzerdef_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBenutzerdef.Click
         Dim FormZeitraum As New frmMiscZeitrBenDef
         FormZeitraum.StartDatum = AnzeigeStartDatum
@@ -174,44 +166,10 @@ Partial Public Class frmAuswertung
         Call Zeitraum_Waehlen(mnuBenutzerdef)
     End Sub
 
-    'Nur ein Zeitraum ist gewählt
-    Private Sub Zeitraum_Waehlen(ByVal Eintrag As ToolStripMenuItem)
-        Me.mnuMonat.Checked = (Eintrag Is Me.mnuMonat)
-        Me.mnuJahr.Checked = (Eintrag Is Me.mnuJahr)
-        Me.mnuBenutzerdef.Checked = (Eintrag Is Me.mnuBenutzerdef)
-        Call Zeitraum_Einstellen()
-        Call Daten_Ermitteln()
-        Call Anzeige_Erneuern()
-    End Sub
-
-    Private Sub mnuKraftstVerbr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuKraftstVerbr.Click
-        Me.mnuKraftstVerbr.Checked = True
-        Me.mnuGesamt.Checked = False
-        Call Anzeige_Erneuern()
-    End Sub
-
-    Private Sub mnuGesamt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuGesamt.Click
-        Me.mnuGesamt.Checked = True
-        Me.mnuKraftstVerbr.Checked = False
-        Call Anzeige_Erneuern()
-    End Sub
-
-    'Nach den Diagrammoptionen neu darstellen und die Farben speichern
-    Private Sub mnuOptionen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOptionen.Click
-        Dim FormOptionen As New frmAuswertungOptionen
-        FormOptionen.ShowDialog()
-        Call Anzeige_Erneuern()
-        Call Write_GrafikOptionen()
-    End Sub
-
     'Drucken über frmAuswertungDrucken (druckt aus den globalen Daten des Zeitraums)
     Private Sub mnuDrucken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDrucken.Click, cmdDrucken.Click
         Dim FormDrucken As New frmAuswertungDrucken
         FormDrucken.ShowDialog()
-    End Sub
-
-    Private Sub mnuBeenden_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBeenden.Click, cmdOK.Click
-        Me.Close()
     End Sub
 #End Region
 
