@@ -179,9 +179,10 @@ Module mdlDateiInOut
     End Sub
     Public Sub Read_Optionen()
         Dim Pfad As String = HomePfad & "\Preferences\Optionen.km"
+        Dim Reader As StreamReader = Nothing
         Try
             Dim InFile As New FileStream(Pfad, FileMode.Open, FileAccess.Read)
-            Dim Reader As New StreamReader(InFile)
+            Reader = New StreamReader(InFile)
             Optionen.StdWaehrung.Name = Reader.ReadLine
             Optionen.StdWaehrung.Faktor = CSng(Reader.ReadLine)
             Optionen.StdWaehrung.Datum = CDate(Reader.ReadLine)
@@ -273,6 +274,7 @@ Module mdlDateiInOut
             Optionen.AnzMarkierteDigitsAutom = True
             Optionen.AnzMarkierteDigits = 2
         Finally
+            If Not Reader Is Nothing Then Reader.Close() 'auch wenn eine Zeile nicht umgewandelt werden konnte
             If ApplicationType = "CD" Or ApplicationType = "ST" Then
                 Optionen.Vollversion = True
             End If
@@ -1037,7 +1039,14 @@ Module mdlDateiInOut
                         DatenZeile.Item(2) = Reader.ReadLine
                         DatenZeile.Item(3) = Reader.ReadLine
                         DatenZeile.Item(4) = Reader.ReadLine
-                        DatenZeile.Item(5) = "Geschäftlich"
+                        Select Case (Optionen.Sprache)
+                            Case "Deutsch"
+                                DatenZeile.Item(5) = "Geschäftlich"
+                            Case "English"
+                                DatenZeile.Item(5) = "Geschäftlich"
+                            Case Else
+                                DatenZeile.Item(5) = "Geschäftlich"
+                        End Select
                         DatenZeile.Item(6) = Reader.ReadLine
                         DatenZeile.Item(7) = Reader.ReadLine
                         DatenZeile.Item(8) = Reader.ReadLine
