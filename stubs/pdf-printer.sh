@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
-# Stand-in for a real printer (taken from shared/pdf-printer.sh): CUPS with cups-pdf from Debian's packages
-# as the default printer "PDF", so that the print jobs of both parts run under Mono and land as PDFs
-# in $HOME/PDF. Idempotent; needs root. Usage: bash stubs/pdf-printer.sh
+# Stand-in for a real printer: CUPS with cups-pdf from Debian's packages as the default printer
+# "PDF", so that the print jobs of both parts run under Mono and land as PDFs in $HOME/PDF.
+# Idempotent; needs root. Usage: bash stubs/pdf-printer.sh
 set -eu
 if ! command -v cupsd >/dev/null || [ ! -e /usr/lib/cups/backend/cups-pdf ]; then
   apt-get update -qq >/dev/null

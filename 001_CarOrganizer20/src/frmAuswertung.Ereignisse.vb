@@ -3,19 +3,6 @@ Partial Public Class frmAuswertung
 
 #Region "Laden und Daten"
     '**********************************************************
-    'Subroutine:    'frmAuswertung_Load'                      *
-    '..........................................................
-    'Monatsübersicht in der Gesamtansicht                     *
-    '**********************************************************
-    Private Sub frmAuswertung_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.mnuMonat.Checked = True
-        Me.mnuGesamt.Checked = True
-        Call Zeitraum_Einstellen()
-        Call Daten_Ermitteln()
-        Call Anzeige_Erneuern()
-    End Sub
-
-    '**********************************************************
     'Subroutine:    'Zeitraum_Einstellen'                     *
     '..........................................................
     'Zeitraum nach Menü in StartDatumGraf / EndDatumGraf      *

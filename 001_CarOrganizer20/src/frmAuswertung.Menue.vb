@@ -1,8 +1,21 @@
 ''' <summary>
-''' Menü und Buttons der Auswertung, die 2.0 und 2.1 gleich haben; Zeitraum_Einstellen,
+''' Laden, Menü und Buttons der Auswertung, die 2.0 und 2.1 gleich haben; Zeitraum_Einstellen,
 ''' Daten_Ermitteln und Anzeige_Erneuern stellt jeder Teil selbst.
 ''' </summary>
 Partial Public Class frmAuswertung
+
+    '**********************************************************
+    'Subroutine:    'frmAuswertung_Load'                      *
+    '..........................................................
+    'Monatsübersicht in der Gesamtansicht                     *
+    '**********************************************************
+    Private Sub frmAuswertung_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.mnuMonat.Checked = True
+        Me.mnuGesamt.Checked = True
+        Call Zeitraum_Einstellen()
+        Call Daten_Ermitteln()
+        Call Anzeige_Erneuern()
+    End Sub
 
     Private Sub mnuMonat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMonat.Click
         Call Zeitraum_Waehlen(mnuMonat)

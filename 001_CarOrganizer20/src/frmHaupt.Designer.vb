@@ -37,15 +37,15 @@ Partial Class frmHaupt
         Me.grdKosten = New System.Windows.Forms.DataGridView
         Me.grpEingabe = New System.Windows.Forms.GroupBox
         Me.lblKostenart = New System.Windows.Forms.Label
-        Me.cboKostenart = New System.Windows.Forms.ComboBox
+        Me.cmbKostenart = New System.Windows.Forms.ComboBox
         Me.lblBem_1 = New System.Windows.Forms.Label
         Me.txtKmStand = New System.Windows.Forms.TextBox
-        Me.cboBemerkungen = New System.Windows.Forms.ComboBox
+        Me.cmbBemerkungen = New System.Windows.Forms.ComboBox
         Me.lblBem_2 = New System.Windows.Forms.Label
         Me.txtKraftstMenge = New System.Windows.Forms.TextBox
         Me.lblBetrag = New System.Windows.Forms.Label
         Me.txtBetrag = New System.Windows.Forms.TextBox
-        Me.cboWaehrung = New System.Windows.Forms.ComboBox
+        Me.cmbWaehrung = New System.Windows.Forms.ComboBox
         Me.cmdEintragen = New System.Windows.Forms.Button
         Me.mnuHaupt.SuspendLayout()
         CType(Me.grdKosten, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -146,15 +146,15 @@ Partial Class frmHaupt
         Me.grpEingabe.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.grpEingabe.Controls.Add(Me.lblKostenart)
-        Me.grpEingabe.Controls.Add(Me.cboKostenart)
+        Me.grpEingabe.Controls.Add(Me.cmbKostenart)
         Me.grpEingabe.Controls.Add(Me.lblBem_1)
         Me.grpEingabe.Controls.Add(Me.txtKmStand)
-        Me.grpEingabe.Controls.Add(Me.cboBemerkungen)
+        Me.grpEingabe.Controls.Add(Me.cmbBemerkungen)
         Me.grpEingabe.Controls.Add(Me.lblBem_2)
         Me.grpEingabe.Controls.Add(Me.txtKraftstMenge)
         Me.grpEingabe.Controls.Add(Me.lblBetrag)
         Me.grpEingabe.Controls.Add(Me.txtBetrag)
-        Me.grpEingabe.Controls.Add(Me.cboWaehrung)
+        Me.grpEingabe.Controls.Add(Me.cmbWaehrung)
         Me.grpEingabe.Controls.Add(Me.cmdEintragen)
         Me.grpEingabe.Location = New System.Drawing.Point(12, 332)
         Me.grpEingabe.Name = "grpEingabe"
@@ -171,13 +171,13 @@ Partial Class frmHaupt
         Me.lblKostenart.TabIndex = 0
         Me.lblKostenart.Text = "Kostenart"
         '
-        'cboKostenart
+        'cmbKostenart
         '
-        Me.cboKostenart.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboKostenart.Location = New System.Drawing.Point(8, 44)
-        Me.cboKostenart.Name = "cboKostenart"
-        Me.cboKostenart.Size = New System.Drawing.Size(120, 21)
-        Me.cboKostenart.TabIndex = 1
+        Me.cmbKostenart.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbKostenart.Location = New System.Drawing.Point(8, 44)
+        Me.cmbKostenart.Name = "cmbKostenart"
+        Me.cmbKostenart.Size = New System.Drawing.Size(120, 21)
+        Me.cmbKostenart.TabIndex = 1
         '
         'lblBem_1
         '
@@ -194,13 +194,13 @@ Partial Class frmHaupt
         Me.txtKmStand.Size = New System.Drawing.Size(96, 20)
         Me.txtKmStand.TabIndex = 3
         '
-        'cboBemerkungen
+        'cmbBemerkungen
         '
-        Me.cboBemerkungen.Location = New System.Drawing.Point(140, 44)
-        Me.cboBemerkungen.Name = "cboBemerkungen"
-        Me.cboBemerkungen.Size = New System.Drawing.Size(204, 21)
-        Me.cboBemerkungen.TabIndex = 3
-        Me.cboBemerkungen.Visible = False
+        Me.cmbBemerkungen.Location = New System.Drawing.Point(140, 44)
+        Me.cmbBemerkungen.Name = "cmbBemerkungen"
+        Me.cmbBemerkungen.Size = New System.Drawing.Size(204, 21)
+        Me.cmbBemerkungen.TabIndex = 3
+        Me.cmbBemerkungen.Visible = False
         '
         'lblBem_2
         '
@@ -233,13 +233,13 @@ Partial Class frmHaupt
         Me.txtBetrag.TabIndex = 7
         Me.txtBetrag.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
-        'cboWaehrung
+        'cmbWaehrung
         '
-        Me.cboWaehrung.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboWaehrung.Location = New System.Drawing.Point(434, 44)
-        Me.cboWaehrung.Name = "cboWaehrung"
-        Me.cboWaehrung.Size = New System.Drawing.Size(64, 21)
-        Me.cboWaehrung.TabIndex = 8
+        Me.cmbWaehrung.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbWaehrung.Location = New System.Drawing.Point(434, 44)
+        Me.cmbWaehrung.Name = "cmbWaehrung"
+        Me.cmbWaehrung.Size = New System.Drawing.Size(64, 21)
+        Me.cmbWaehrung.TabIndex = 8
         '
         'cmdEintragen
         '
@@ -287,14 +287,14 @@ Partial Class frmHaupt
     Friend WithEvents grdKosten As System.Windows.Forms.DataGridView
     Friend WithEvents grpEingabe As System.Windows.Forms.GroupBox
     Friend WithEvents lblKostenart As System.Windows.Forms.Label
-    Friend WithEvents cboKostenart As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbKostenart As System.Windows.Forms.ComboBox
     Friend WithEvents lblBem_1 As System.Windows.Forms.Label
     Friend WithEvents txtKmStand As System.Windows.Forms.TextBox
-    Friend WithEvents cboBemerkungen As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbBemerkungen As System.Windows.Forms.ComboBox
     Friend WithEvents lblBem_2 As System.Windows.Forms.Label
     Friend WithEvents txtKraftstMenge As System.Windows.Forms.TextBox
     Friend WithEvents lblBetrag As System.Windows.Forms.Label
     Friend WithEvents txtBetrag As System.Windows.Forms.TextBox
-    Friend WithEvents cboWaehrung As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbWaehrung As System.Windows.Forms.ComboBox
     Friend WithEvents cmdEintragen As System.Windows.Forms.Button
 End Class

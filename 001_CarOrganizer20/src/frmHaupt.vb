@@ -85,6 +85,7 @@ Public Class frmHaupt
     Private Sub mnuFahrtenbuch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFahrtenbuch.Click
         FormFahrtenbuch = New frmFahrtenbuch
         FormFahrtenbuch.ShowDialog()
+        dtpDatum.Value = Datum 'Das Fahrtenbuch stellt Datum mit seinem eigenen Datumsfeld
         Anzeige_Fuellen()
     End Sub
 
@@ -121,7 +122,7 @@ Public Class frmHaupt
         Anzeige_Fuellen()
     End Sub
 
-    Private Sub cboKostenart_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboKostenart.SelectedIndexChanged
+    Private Sub cmbKostenart_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbKostenart.SelectedIndexChanged
         Eingabe_Einstellen()
     End Sub
 
@@ -166,17 +167,17 @@ Public Class frmHaupt
         If txtBetrag.Text = "" Then Exit Sub
 
         datZeile = TabelleKostenGesamt.NewRow()
-        datZeile.Item(0) = cboKostenart.Text
+        datZeile.Item(0) = cmbKostenart.Text
         datZeile.Item(1) = dtpDatum.Value.Date
-        If cboKostenart.SelectedIndex = 0 Then                  'Tanken
+        If cmbKostenart.SelectedIndex = 0 Then                  'Tanken
             datZeile.Item(2) = txtKmStand.Text
             datZeile.Item(3) = txtKraftstMenge.Text
         Else
-            datZeile.Item(2) = cboBemerkungen.Text
+            datZeile.Item(2) = cmbBemerkungen.Text
             datZeile.Item(3) = "#"
         End If
         datZeile.Item(4) = Format(CSng(txtBetrag.Text), "0.00")
-        datZeile.Item(5) = cboWaehrung.Text
+        datZeile.Item(5) = cmbWaehrung.Text
 
         ' SelZeile_Einfuegen kann das Datum korrigieren; Abbrechen fügt nichts ein.
         Call SelZeile_Einfuegen(SelZeile, datZeile, Abbruch)
@@ -189,17 +190,17 @@ Public Class frmHaupt
         Call Aktualisiere_KostenVeraenderung(CDate(datZeile.Item(1)).Year, CDate(datZeile.Item(1)).Month)
 
         If Optionen.BemSpeichern Then
-            Select Case cboKostenart.SelectedIndex
-                Case 1 : Bemerkung_Merken(Bemerkungen.Service, cboBemerkungen.Text)
-                Case 2 : Bemerkung_Merken(Bemerkungen.FixeKosten, cboBemerkungen.Text)
-                Case 3 : Bemerkung_Merken(Bemerkungen.Sonstiges, cboBemerkungen.Text)
+            Select Case cmbKostenart.SelectedIndex
+                Case 1 : Bemerkung_Merken(Bemerkungen.Service, cmbBemerkungen.Text)
+                Case 2 : Bemerkung_Merken(Bemerkungen.FixeKosten, cmbBemerkungen.Text)
+                Case 3 : Bemerkung_Merken(Bemerkungen.Sonstiges, cmbBemerkungen.Text)
             End Select
         End If
 
         txtKmStand.Text = ""
         txtKraftstMenge.Text = ""
         txtBetrag.Text = ""
-        cboBemerkungen.Text = ""
+        cmbBemerkungen.Text = ""
         Eingabe_Einstellen()
         Anzeige_Fuellen()
     End Sub
@@ -281,19 +282,19 @@ Public Class frmHaupt
     ''' Standardfahrzeug kann nichts gespeichert werden, also wird keine Eingabe angeboten.
     ''' </summary>
     Private Sub Eingabe_Einstellen()
-        Dim Tanken As Boolean = (cboKostenart.SelectedIndex = 0)
+        Dim Tanken As Boolean = (cmbKostenart.SelectedIndex = 0)
 
         grpEingabe.Enabled = (Optionen.DefFzgID > -1)
         cmdAendern.Enabled = (Optionen.DefFzgID > -1)
         txtKmStand.Visible = Tanken
         txtKraftstMenge.Visible = Tanken
         lblBem_2.Visible = Tanken
-        cboBemerkungen.Visible = Not Tanken
-        cboBemerkungen.Items.Clear()
-        Select Case cboKostenart.SelectedIndex
-            Case 1 : If Not IsNothing(Bemerkungen.Service) Then cboBemerkungen.Items.AddRange(Bemerkungen.Service)
-            Case 2 : If Not IsNothing(Bemerkungen.FixeKosten) Then cboBemerkungen.Items.AddRange(Bemerkungen.FixeKosten)
-            Case 3 : If Not IsNothing(Bemerkungen.Sonstiges) Then cboBemerkungen.Items.AddRange(Bemerkungen.Sonstiges)
+        cmbBemerkungen.Visible = Not Tanken
+        cmbBemerkungen.Items.Clear()
+        Select Case cmbKostenart.SelectedIndex
+            Case 1 : If Not IsNothing(Bemerkungen.Service) Then cmbBemerkungen.Items.AddRange(Bemerkungen.Service)
+            Case 2 : If Not IsNothing(Bemerkungen.FixeKosten) Then cmbBemerkungen.Items.AddRange(Bemerkungen.FixeKosten)
+            Case 3 : If Not IsNothing(Bemerkungen.Sonstiges) Then cmbBemerkungen.Items.AddRange(Bemerkungen.Sonstiges)
         End Select
 
         Select Case Optionen.Sprache
@@ -380,16 +381,16 @@ Public Class frmHaupt
             grdKosten.Columns(i).HeaderText = TabelleKostenAnzeige.Columns(i).Caption
         Next i
 
-        cboKostenart.Items.Clear()
-        cboKostenart.Items.AddRange(Kostenarten)
-        cboKostenart.SelectedIndex = 0
+        cmbKostenart.Items.Clear()
+        cmbKostenart.Items.AddRange(Kostenarten)
+        cmbKostenart.SelectedIndex = 0
 
-        cboWaehrung.Items.Clear()
+        cmbWaehrung.Items.Clear()
         For i = 0 To UBound(Waehrung)
-            cboWaehrung.Items.Add(Waehrung(i).Name)
+            cmbWaehrung.Items.Add(Waehrung(i).Name)
         Next i
-        cboWaehrung.SelectedItem = Optionen.StdWaehrung.Name
-        If cboWaehrung.SelectedIndex = -1 Then cboWaehrung.SelectedIndex = 0
+        cmbWaehrung.SelectedItem = Optionen.StdWaehrung.Name
+        If cmbWaehrung.SelectedIndex = -1 Then cmbWaehrung.SelectedIndex = 0
 
         Eingabe_Einstellen()
     End Sub

@@ -241,15 +241,12 @@ Public Class frmOptionen
     'Prozeduren
     '######################################################################
     ''' <summary>
-    ''' Copies the Temp* values back (Optionen.Vollversion stays as it is, only frmAnmeldung sets
-    ''' it), writes the files and deletes the files of removed vehicles and, if asked for, the
-    ''' stored remarks. The Temp* values stay separate copies, so the window can go on.
+    ''' Copies the Temp* values back, writes the files and deletes the files of removed vehicles
+    ''' and, if asked for, the stored remarks. The Temp* values stay separate copies, so the
+    ''' window can go on.
     ''' </summary>
     Private Sub Optionen_Uebernehmen()
-        Dim Vollversion As Boolean = Optionen.Vollversion
-
         Optionen = TempOptionen
-        Optionen.Vollversion = Vollversion
         Waehrung = TempWaehrungen.Clone
         If IsNothing(TempFahrzeuge) Then Fahrzeuge = Nothing Else Fahrzeuge = TempFahrzeuge.Clone
         ' TempOptionen.StdWaehrung already carries the current factor (or EUR, if it was deleted):

@@ -28,15 +28,12 @@ Partial Class frmFahrtenbuch
         Me.mnuDrucken = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuTrenner1 = New System.Windows.Forms.ToolStripSeparator
         Me.mnuSchliessen = New System.Windows.Forms.ToolStripMenuItem
-        Me.mnuBearbeiten = New System.Windows.Forms.ToolStripMenuItem
-        Me.mnuAendern = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuZeitraum = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuMonat = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuJahr = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuBenutzerdef = New System.Windows.Forms.ToolStripMenuItem
         Me.lblDatum = New System.Windows.Forms.Label
         Me.dtpDatum = New System.Windows.Forms.DateTimePicker
-        Me.lblFahrzeug = New System.Windows.Forms.Label
         Me.grdFahrtenbuch = New System.Windows.Forms.DataGridView
         Me.grpNeuerEintrag = New System.Windows.Forms.GroupBox
         Me.cmdAendern = New System.Windows.Forms.Button
@@ -71,7 +68,7 @@ Partial Class frmFahrtenbuch
         '
         'mnuFahrtenbuch
         '
-        Me.mnuFahrtenbuch.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuDatei, Me.mnuBearbeiten, Me.mnuZeitraum})
+        Me.mnuFahrtenbuch.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuDatei, Me.mnuZeitraum})
         Me.mnuFahrtenbuch.Location = New System.Drawing.Point(0, 0)
         Me.mnuFahrtenbuch.Size = New System.Drawing.Size(800, 24)
         Me.mnuFahrtenbuch.Name = "mnuFahrtenbuch"
@@ -101,17 +98,6 @@ Partial Class frmFahrtenbuch
         '
         Me.mnuSchliessen.Text = "Schließen"
         Me.mnuSchliessen.Name = "mnuSchliessen"
-        '
-        'mnuBearbeiten
-        '
-        Me.mnuBearbeiten.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuAendern})
-        Me.mnuBearbeiten.Text = "Bearbeiten"
-        Me.mnuBearbeiten.Name = "mnuBearbeiten"
-        '
-        'mnuAendern
-        '
-        Me.mnuAendern.Text = "Eintrag ändern..."
-        Me.mnuAendern.Name = "mnuAendern"
         '
         'mnuZeitraum
         '
@@ -150,14 +136,6 @@ Partial Class frmFahrtenbuch
         Me.dtpDatum.Size = New System.Drawing.Size(200, 20)
         Me.dtpDatum.Name = "dtpDatum"
         Me.dtpDatum.TabIndex = 2
-        '
-        'lblFahrzeug
-        '
-        Me.lblFahrzeug.Location = New System.Drawing.Point(296, 34)
-        Me.lblFahrzeug.Size = New System.Drawing.Size(490, 20)
-        Me.lblFahrzeug.Text = "Fahrzeug:"
-        Me.lblFahrzeug.Name = "lblFahrzeug"
-        Me.lblFahrzeug.TabIndex = 3
         '
         'grdFahrtenbuch
         '
@@ -414,7 +392,6 @@ Partial Class frmFahrtenbuch
         Me.Controls.Add(Me.cmdAendern)
         Me.Controls.Add(Me.grpNeuerEintrag)
         Me.Controls.Add(Me.grdFahrtenbuch)
-        Me.Controls.Add(Me.lblFahrzeug)
         Me.Controls.Add(Me.dtpDatum)
         Me.Controls.Add(Me.lblDatum)
         Me.Controls.Add(Me.mnuFahrtenbuch)
@@ -438,15 +415,12 @@ Partial Class frmFahrtenbuch
     Friend WithEvents mnuDrucken As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuTrenner1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuSchliessen As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuBearbeiten As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuAendern As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuZeitraum As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuMonat As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuJahr As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuBenutzerdef As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents lblDatum As System.Windows.Forms.Label
     Friend WithEvents dtpDatum As System.Windows.Forms.DateTimePicker
-    Friend WithEvents lblFahrzeug As System.Windows.Forms.Label
     Friend WithEvents grdFahrtenbuch As System.Windows.Forms.DataGridView
     Friend WithEvents grpNeuerEintrag As System.Windows.Forms.GroupBox
     Friend WithEvents cmdAendern As System.Windows.Forms.Button

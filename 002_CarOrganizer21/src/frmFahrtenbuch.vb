@@ -77,7 +77,6 @@ Public Class frmFahrtenbuch
         Else
             grpNeuerEintrag.Enabled = False
             cmdAendern.Enabled = False
-            mnuAendern.Enabled = False
             mnuImport.Enabled = False
         End If
 
@@ -287,7 +286,7 @@ Public Class frmFahrtenbuch
 
 #Region "Ändern / Import / Drucken / Schließen"
 
-    Private Sub cmdAendern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAendern.Click, mnuAendern.Click
+    Private Sub cmdAendern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAendern.Click
         Dim FahrtenbuchAendern As New frmFahrtenbuchAendern
         FahrtenbuchAendern.ShowDialog()
         Call Write_Fahrtenbuch()
@@ -360,14 +359,11 @@ Public Class frmFahrtenbuch
                 mnuImport.Text = "Importieren..."
                 mnuDrucken.Text = "Drucken..."
                 mnuSchliessen.Text = "Schließen"
-                mnuBearbeiten.Text = "Bearbeiten"
-                mnuAendern.Text = "Eintrag ändern..."
                 mnuZeitraum.Text = "Zeitraum"
                 mnuMonat.Text = "Monat"
                 mnuJahr.Text = "Jahr"
                 mnuBenutzerdef.Text = "Benutzerdefiniert..."
                 lblDatum.Text = "Datum"
-                lblFahrzeug.Text = "Fahrzeug: " & Erm_FzgName(Optionen.DefFzgID)
                 grpNeuerEintrag.Text = "Neue Fahrt"
                 lblStart.Text = "Start"
                 lblEnde.Text = "Ende"
@@ -401,14 +397,11 @@ Public Class frmFahrtenbuch
                 mnuImport.Text = "Import..."
                 mnuDrucken.Text = "Print..."
                 mnuSchliessen.Text = "Close"
-                mnuBearbeiten.Text = "Edit"
-                mnuAendern.Text = "Change entry..."
                 mnuZeitraum.Text = "Period"
                 mnuMonat.Text = "Month"
                 mnuJahr.Text = "Year"
                 mnuBenutzerdef.Text = "User-defined..."
                 lblDatum.Text = "Date"
-                lblFahrzeug.Text = "Vehicle: " & Erm_FzgName(Optionen.DefFzgID)
                 grpNeuerEintrag.Text = "New trip"
                 lblStart.Text = "Start"
                 lblEnde.Text = "Finish"
@@ -442,14 +435,11 @@ Public Class frmFahrtenbuch
                 mnuImport.Text = "Importieren..."
                 mnuDrucken.Text = "Drucken..."
                 mnuSchliessen.Text = "Schließen"
-                mnuBearbeiten.Text = "Bearbeiten"
-                mnuAendern.Text = "Eintrag ändern..."
                 mnuZeitraum.Text = "Zeitraum"
                 mnuMonat.Text = "Monat"
                 mnuJahr.Text = "Jahr"
                 mnuBenutzerdef.Text = "Benutzerdefiniert..."
                 lblDatum.Text = "Datum"
-                lblFahrzeug.Text = "Fahrzeug: " & Erm_FzgName(Optionen.DefFzgID)
                 grpNeuerEintrag.Text = "Neue Fahrt"
                 lblStart.Text = "Start"
                 lblEnde.Text = "Ende"

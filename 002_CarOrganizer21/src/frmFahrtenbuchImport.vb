@@ -125,7 +125,14 @@ Public Class frmFahrtenbuchImport
                         Zeile_Fahrtenbuch.Item(2) = 0
                         Zeile_Fahrtenbuch.Item(3) = 0
                         Zeile_Fahrtenbuch.Item(4) = 0
-                        Zeile_Fahrtenbuch.Item(5) = "Geschäftlich"
+                        Select Case Optionen.Sprache
+                            Case "Deutsch"
+                                Zeile_Fahrtenbuch.Item(5) = "Geschäftlich"
+                            Case "English"
+                                Zeile_Fahrtenbuch.Item(5) = "Geschäftlich"
+                            Case Else
+                                Zeile_Fahrtenbuch.Item(5) = "Geschäftlich"
+                        End Select
                         Zeile_Fahrtenbuch.Item(6) = ""
                         Zeile_Fahrtenbuch.Item(7) = ""
                         Zeile_Fahrtenbuch.Item(8) = ""

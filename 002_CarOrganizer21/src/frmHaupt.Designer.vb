@@ -61,7 +61,6 @@ Partial Class frmHaupt
         Me.txtBetrag = New System.Windows.Forms.TextBox
         Me.cmbWaehrung = New System.Windows.Forms.ComboBox
         Me.cmdEintragen = New System.Windows.Forms.Button
-        Me.lblKeinFzg = New System.Windows.Forms.Label
         Me.mnuHaupt.SuspendLayout()
         CType(Me.grdKosten, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.grpEintrag.SuspendLayout()
@@ -261,7 +260,6 @@ Partial Class frmHaupt
         Me.grpEintrag.Controls.Add(Me.txtBetrag)
         Me.grpEintrag.Controls.Add(Me.cmbWaehrung)
         Me.grpEintrag.Controls.Add(Me.cmdEintragen)
-        Me.grpEintrag.Controls.Add(Me.lblKeinFzg)
         Me.grpEintrag.Location = New System.Drawing.Point(12, 350)
         Me.grpEintrag.Name = "grpEintrag"
         Me.grpEintrag.Size = New System.Drawing.Size(616, 150)
@@ -387,15 +385,6 @@ Partial Class frmHaupt
         Me.cmdEintragen.TabIndex = 14
         Me.cmdEintragen.Text = "Eintragen"
         '
-        'lblKeinFzg
-        '
-        Me.lblKeinFzg.Location = New System.Drawing.Point(10, 115)
-        Me.lblKeinFzg.Name = "lblKeinFzg"
-        Me.lblKeinFzg.Size = New System.Drawing.Size(595, 28)
-        Me.lblKeinFzg.TabIndex = 15
-        Me.lblKeinFzg.Text = "Bitte legen Sie zuerst unter Extras / Optionen ein Fahrzeug an."
-        Me.lblKeinFzg.Visible = False
-        '
         'frmHaupt
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -469,5 +458,4 @@ Partial Class frmHaupt
     Friend WithEvents txtBetrag As System.Windows.Forms.TextBox
     Friend WithEvents cmbWaehrung As System.Windows.Forms.ComboBox
     Friend WithEvents cmdEintragen As System.Windows.Forms.Button
-    Friend WithEvents lblKeinFzg As System.Windows.Forms.Label
 End Class

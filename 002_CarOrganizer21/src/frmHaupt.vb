@@ -425,7 +425,6 @@ Public Class frmHaupt
                 lblBemerkung.Text = "Bemerkungen"
                 lblBetrag.Text = "Betrag"
                 cmdEintragen.Text = "Eintragen"
-                lblKeinFzg.Text = "Bitte legen Sie zuerst unter Extras / Optionen ein Fahrzeug an."
                 TabelleKostenAnzeige.Columns(0).Caption = "Kostenart"
                 TabelleKostenAnzeige.Columns(1).Caption = "Datum"
                 TabelleKostenAnzeige.Columns(2).Caption = "Bemerkungen"
@@ -455,7 +454,6 @@ Public Class frmHaupt
                 lblBemerkung.Text = "Remarks"
                 lblBetrag.Text = "Price"
                 cmdEintragen.Text = "Enter"
-                lblKeinFzg.Text = "Please create a vehicle under Extras / Options first."
                 TabelleKostenAnzeige.Columns(0).Caption = "Category"
                 TabelleKostenAnzeige.Columns(1).Caption = "Date"
                 TabelleKostenAnzeige.Columns(2).Caption = "Remarks"
@@ -485,7 +483,6 @@ Public Class frmHaupt
                 lblBemerkung.Text = "Bemerkungen"
                 lblBetrag.Text = "Betrag"
                 cmdEintragen.Text = "Eintragen"
-                lblKeinFzg.Text = "Bitte legen Sie zuerst unter Extras / Optionen ein Fahrzeug an."
                 TabelleKostenAnzeige.Columns(0).Caption = "Kostenart"
                 TabelleKostenAnzeige.Columns(1).Caption = "Datum"
                 TabelleKostenAnzeige.Columns(2).Caption = "Bemerkungen"
@@ -518,7 +515,6 @@ Public Class frmHaupt
 
         'Ohne Standardfahrzeug kann nichts gespeichert werden: keine Eingabe anbieten
         grpEintrag.Enabled = (Optionen.DefFzgID > -1)
-        lblKeinFzg.Visible = (Optionen.DefFzgID = -1)
         Me.Text = MsgTitle
         If Optionen.DefFzgID > -1 Then
             Me.Text = MsgTitle & " - " & Erm_FzgName(Optionen.DefFzgID)

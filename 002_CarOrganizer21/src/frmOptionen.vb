@@ -227,8 +227,8 @@ Public Class frmOptionen
     'Prozeduren
     '######################################################################
     ''' <summary>
-    ''' Copies the Temp* values back, keeping Optionen.Vollversion (only frmAnmeldung sets it),
-    ''' writes the files and deletes the files of the deleted vehicles.
+    ''' Copies the Temp* values back, writes the files and deletes the files of the deleted
+    ''' vehicles.
     ''' </summary>
     Private Sub Optionen_Uebernehmen()
         Dim i As Integer
@@ -255,7 +255,6 @@ Public Class frmOptionen
         Next
         TempOptionen.StdWaehrung = StdWaehrung
 
-        TempOptionen.Vollversion = Optionen.Vollversion
         Optionen = TempOptionen
         Waehrung = TempWaehrungen.Clone
         If IsNothing(TempFahrzeuge) Then

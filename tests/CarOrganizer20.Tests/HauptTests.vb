@@ -40,8 +40,8 @@ Public Class HauptTests
         Eintragen(Haupt, #3/10/2024#, 1, "Ölwechsel", "120")
         Assert.Equal("#", TabelleKostenGesamt.Rows(0)(3))
         Assert.Equal({"Ölwechsel"}, Bemerkungen.Service)
-        Haupt.cboKostenart.SelectedIndex = 1
-        Assert.Equal(1, Haupt.cboBemerkungen.Items.Count)
+        Haupt.cmbKostenart.SelectedIndex = 1
+        Assert.Equal(1, Haupt.cmbBemerkungen.Items.Count)
         Haupt.Close()
         Assert.Equal({"Ölwechsel", "#", "#", "#"}, IO.File.ReadAllLines(HomePfad & "Preferences\Bemerkungen.km"))
     End Sub
@@ -183,15 +183,23 @@ Public Class HauptTests
         Neuer_HomePfad() : Fahrzeug_Anlegen()
         Dim Haupt = Haupt_Oeffnen(#3/1/2024#)
         Eintragen(Haupt, #3/5/2024#, 3, "Wäsche", "8")
-        Modal_Beantworten(DialogResult.Cancel)
+        Dim Geoeffnet As New List(Of Type)
+        Dim Schliessen = Sub(Fenster As Form)
+                             Geoeffnet.Add(Fenster.GetType)
+                             If TypeOf Fenster Is frmFahrtenbuch Then CType(Fenster, frmFahrtenbuch).dtpDatum.Value = #2/10/2024#
+                             Fenster.Close()
+                         End Sub
+        Modal_Bearbeiten(Schliessen)
         Haupt.mnuOptionen.PerformClick()
         Assert.True(IO.File.Exists(HomePfad & "Costs\0_Kosten_2024_3.km"))
         Assert.Equal({"Wäsche"}, Texte(2))
-        Modal_Beantworten(DialogResult.Cancel)
+        Modal_Bearbeiten(Schliessen)
         Haupt.mnuFahrtenbuch.PerformClick()
-        Modal_Beantworten(DialogResult.Cancel)
+        Assert.Equal(2, Haupt.dtpDatum.Value.Month)                   'Datumsfeld und Liste folgen dem Fahrtenbuch
+        Assert.Empty(Texte(2))
+        Modal_Bearbeiten(Schliessen)
         Haupt.mnuAuswertung.PerformClick()
-        Assert.NotNull(FormOptionen) : Assert.NotNull(FormFahrtenbuch) : Assert.NotNull(FormAuswertung)
+        Assert.Equal({GetType(frmOptionen), GetType(frmFahrtenbuch), GetType(frmAuswertung)}, Geoeffnet.ToArray)
         Haupt.mnuBeenden.PerformClick()
         Assert.False(Haupt.Visible)
     End Sub

@@ -212,7 +212,7 @@ Public Class OptionenTests
     End Sub
 
     <Fact>
-    Public Sub Einstellungen_werden_gespeichert_Vollversion_bleibt()
+    Public Sub Einstellungen_werden_gespeichert()
         Neuer_HomePfad()
         Dim F = Oeffnen()
         F.rdbKmProLiter.PerformClick()
@@ -224,7 +224,6 @@ Public Class OptionenTests
         Assert.False(Optionen.BemSpeichern)
         Assert.False(Optionen.HinwAnz)
         Assert.True(Optionen.HinwFahrtBuchAnz)
-        Assert.False(Optionen.Vollversion)
         Assert.Equal(10, Zeilen("Optionen.km").Length)
     End Sub
 

@@ -1,20 +1,7 @@
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+Partial Module TestHilfe
 
-''' <summary>
-''' Gemeinsame Vorbereitung der Tests: jeder Test bekommt einen eigenen, leeren HomePfad und die
-''' deutsche Kultur, in der das Programm Zahlen und Daten schreibt.
-''' </summary>
-Module TestHilfe
-
-    Public Sub Neuer_HomePfad()
-        Modal_Aufraeumen()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        HomePfad = IO.Path.Combine(IO.Path.GetTempPath(), "co20test_" & Guid.NewGuid.ToString("N")) & "\"
-        Create_Ordner()
-        Read_Optionen()
-        Read_FzgListe()
-        Read_Waehrungen()
-        Establish_Kostenarten()
+    'Globale Werte von 2.0, die nur ein Programmstart leer vorfindet
+    Private Sub Zustand_Zuruecksetzen()
         KostenVeraenderung = Nothing
         Bemerkungen = New Bemerk
         ZeigeAlleDaten = False
@@ -47,12 +34,12 @@ Module TestHilfe
     ''' </summary>
     Public Sub Eintragen(ByVal Haupt As frmHaupt, ByVal Tag As Date, ByVal Art As Integer, ByVal Bemerkung As String, ByVal Betrag As String)
         Haupt.dtpDatum.Value = Tag
-        Haupt.cboKostenart.SelectedIndex = Art
+        Haupt.cmbKostenart.SelectedIndex = Art
         If Art = 0 Then
             Haupt.txtKmStand.Text = Split(Bemerkung, ";")(0)
             Haupt.txtKraftstMenge.Text = Split(Bemerkung, ";")(1)
         Else
-            Haupt.cboBemerkungen.Text = Bemerkung
+            Haupt.cmbBemerkungen.Text = Bemerkung
         End If
         Haupt.txtBetrag.Text = Betrag
         Haupt.cmdEintragen.PerformClick()

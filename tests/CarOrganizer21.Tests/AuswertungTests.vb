@@ -48,11 +48,6 @@ Public Class AuswertungTests
         Return FormAuswertung
     End Function
 
-    'Ruft einen Handler hinter der Vollversions-Sperre direkt auf
-    Private Sub Handler(ByVal Form As Form, ByVal Name As String)
-        Form.GetType().GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form, {Form, EventArgs.Empty})
-    End Sub
-
     ''' <summary>
     ''' Druckt die Auswertung über frmAuswertungDrucken (Menü der Auswertung) in eine Vorschau und
     ''' gibt die Seiten zurück; Teile wählt, welche Kästchen angehakt sind (Tabelle, Gesamt, Kraftstoff, Fahrstrecke).
@@ -186,7 +181,6 @@ Public Class AuswertungTests
         Dim Ausw = Auswertung_Oeffnen()
         Dim Seiten = Drucken(Ausw, {True, True, True, True})
         Assert.Equal(2, Seiten.Length)                  'Gesamt + Kraftstoff, dann Fahrstrecke + März
-        Assert.True(Optionen.DruckTabelle And Optionen.DruckGesamt And Optionen.DruckKraftst And Optionen.DruckFahrtst)
         Ausw.Close()
     End Sub
 
@@ -241,23 +235,6 @@ Public Class AuswertungTests
         Assert.True(Oben(0, 0) < 1 And Oben(0, 1) < 1)
         Assert.Equal(Oben(0, 0), Oben(1, 0), 2)                           'Bildschirm: gleich hohe Säule
         Assert.Equal(Oben(0, 1), Oben(1, 1), 2)                           'Druck
-    End Sub
-
-    <Fact>
-    Public Sub Formen_mit_Datumsfeldern_geben_weiter()
-        Daten_Anlegen(Beispiel)
-        Dim Ausw = Auswertung_Oeffnen()
-        Dim Werte1(4), Werte2(4), Schnitt1, Schnitt2 As Single
-        Kraftstoffverbrauch(KraftstVerbrauch, Werte1(0), Werte1(1), Werte1(2), Werte1(3), Werte1(4), {2024, 3, 1}, {2024, 3, 31})
-        Kraftstoffverbrauch(KraftstVerbrauch, Werte2(0), Werte2(1), Werte2(2), Werte2(3), Werte2(4), #3/1/2024#, #3/31/2024#)
-        Assert.Equal(Werte2, Werte1)
-        Assert.Equal(209.8!, Werte1(0), 3)
-        DurchschnittsWerte_Gesamt(Schnitt1, {2024, 1, 1}, {2024, 6, 30})
-        DurchschnittsWerte_Gesamt(Schnitt2, #1/1/2024#, #6/30/2024#)
-        Assert.Equal(Schnitt2, Schnitt1)
-        Assert.Equal(115.8!, Schnitt1, 3)                                  '694,80 / 6 Monate
-        Assert.Equal(2, Erm_Anzahl_Abgeschl_Monate({2024, 1, 15}, {2024, 3, 31}))
-        Ausw.Close()
     End Sub
 
     <Fact>

@@ -247,13 +247,15 @@ Public Class HauptTests
         Haupt.txtBetrag.Text = "15"
         Haupt.cmdEintragen.PerformClick()
         Dim Gespeichert As String = ""
+        Dim Geoeffnet As Type = Nothing
         Modal_Bearbeiten(Sub(f)
+                             Geoeffnet = f.GetType
                              Gespeichert = IO.File.ReadAllText(HomePfad & "Costs\1_Kosten.csv")
                              Kosten_Schreiben("Sonstiges;" & Tag(Today) & ";Parken;;False;3;EUR")
                              f.Close()
                          End Sub)
         Haupt.mnuOptionen.PerformClick()
-        Assert.NotNull(FormOptionen)
+        Assert.Equal(GetType(frmOptionen), Geoeffnet)
         Assert.Contains(";15;EUR", Gespeichert)
         Assert.Equal(1, TabelleKostenGesamt.Rows.Count)
         Assert.Equal("Parken", Haupt.grdKosten.Item(2, 0).Value)

@@ -121,24 +121,6 @@ Public Class OptionenTests
     End Sub
 
     <Fact>
-    Public Sub Waehrung_anlegen_und_als_Standard_waehlen()
-        Neuer_HomePfad()
-        Dim Fenster = Optionen_Oeffnen()
-        Fenster.tabOptionen.SelectedTab = Fenster.tabWaehrungen
-        Fenster.txtWaehrName.Text = "USD"
-        Fenster.txtWaehrFaktor.Text = "0,92"
-        Fenster.cmdWaehrNeu.PerformClick()
-        Fenster.cmbStdWaehr.SelectedItem = "USD"
-        Fenster.cmdOK.PerformClick()
-        Assert.Equal("USD", Optionen.StdWaehrung.Name)
-        Assert.Equal(0.92F, Optionen.StdWaehrung.Faktor)
-        Read_Waehrungen()
-        Assert.Equal(1, UBound(Waehrung))
-        Assert.Equal("USD", Waehrung(1).Name)
-        Assert.Equal(0.92F, Waehrung(1).Faktor)
-    End Sub
-
-    <Fact>
     Public Sub Waehrung_braucht_Namen_und_Faktor_ueber_0()
         Neuer_HomePfad()
         Dim Fenster = Optionen_Oeffnen()
@@ -157,7 +139,7 @@ Public Class OptionenTests
     End Sub
 
     <Fact>
-    Public Sub Standardwaehrung_wird_aufgefrischt_und_faellt_auf_EUR()
+    Public Sub Waehrung_anlegen_als_Standard_auffrischen_und_auf_EUR_zurueck()
         Neuer_HomePfad()
         Dim Fenster = Optionen_Oeffnen()
         Fenster.tabOptionen.SelectedTab = Fenster.tabWaehrungen
@@ -165,6 +147,12 @@ Public Class OptionenTests
         Fenster.txtWaehrFaktor.Text = "0,92"
         Fenster.cmdWaehrNeu.PerformClick()
         Fenster.cmbStdWaehr.SelectedItem = "USD"
+        Fenster.cmdUebernehmen.PerformClick()
+        Assert.Equal("USD", Optionen.StdWaehrung.Name)
+        Assert.Equal(0.92F, Optionen.StdWaehrung.Faktor)
+        Read_Waehrungen()
+        Assert.Equal("USD", Waehrung(1).Name)
+        Assert.Equal(0.92F, Waehrung(1).Faktor)
         Fenster.lstWaehr.SelectedIndex = 1
         Fenster.txtWaehrFaktor.Text = "0,95"
         Fenster.cmdWaehrAendern.PerformClick()
@@ -192,7 +180,6 @@ Public Class OptionenTests
         Assert.False(Optionen.BemSpeichern Or Optionen.HinwAnz Or Optionen.HinwFahrtBuchAnz)
         Assert.Equal("km/l", Optionen.EinheitVerbrauch)
         Assert.Equal(0, Optionen.StdFahrtPrivGesch)
-        Assert.False(Optionen.Vollversion)
         Fenster.Close()
         Read_Optionen()
         Assert.Equal("km/l", Optionen.EinheitVerbrauch)
