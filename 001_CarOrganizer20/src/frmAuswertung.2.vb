@@ -134,43 +134,28 @@ Partial Public Class frmAuswertung
                 ' as the km reference for the second.
                 If KraftstVerbrauch(0).Datum.Year > StartDatumGraf(0) Or KraftstVerbrauch(0).Datum.Year = StartDatumGraf(0) And KraftstVerbrauch(0).Datum.Month > StartDatumGraf(1) Or KraftstVerbrauch(0).Datum.Year = StartDatumGraf(0) And KraftstVerbrauch(0).Datum.Month = StartDatumGraf(1) And KraftstVerbrauch(0).Datum.Day >= StartDatumGraf(2) Then
                     e = 0
-                    ' With e = 0, index 0 gets no bar because it has no previous reading, so its
-                    ' slot is left empty and the first bar starts at slot 3.
-                    XPos = HintergrundLinks + 3 * Diff
                 Else
                     e = 1
-                    XPos = HintergrundLinks + Diff
                 End If 'e=0: die erste Säule beginnt oben, e=1: die erste Säule beginnt in der zweiten Zeile
+                XPos = HintergrundLinks + Diff
                 Saeulb.Color = GrafikOptionen.Farbe_Saeule_KraftstVerbr
-                ' A bar needs two readings, so a single entry draws none.
-                If UBound(KraftstVerbrauch) > 0 Then
-                    For ii = e To UBound(KraftstVerbrauch)
-                        If ii > 0 Then
-                            ' The gap to the previous reading must be positive, or a division by
-                            ' zero or a negative bar would result. If the check fails the slot
-                            ' stays empty, but XPos still advances, so the bars stay aligned with
-                            ' the dates below.
-                            If KraftstVerbrauch(ii).KmStand > 0 And KraftstVerbrauch(ii).Liter > 0 And KraftstVerbrauch(ii - 1).KmStand > 0 And KraftstVerbrauch(ii).KmStand > KraftstVerbrauch(ii - 1).KmStand Then
-                                If Optionen.EinheitVerbrauch = "l/100km" Then
-                                    ' Example: 45 l over 600 km gives 7.5 l/100km. Otherwise 600 /
-                                    ' 45 ≈ 13.33 km/l.
-                                    r = KraftstVerbrauch(ii).Liter / (KraftstVerbrauch(ii).KmStand - KraftstVerbrauch(ii - 1).KmStand) * 100
-                                Else
-                                    r = (KraftstVerbrauch(ii).KmStand - KraftstVerbrauch(ii - 1).KmStand) / KraftstVerbrauch(ii).Liter
-                                End If
-                                'Die Säulen zeichnen
-                                taf.FillRectangle(Saeulb, XPos, 45 - ((r / Faktor_Abstand) * stdAbstand), Diff, ((r / Faktor_Abstand) * stdAbstand))
-                                taf.DrawRectangle(p, XPos, 45 - ((r / Faktor_Abstand) * stdAbstand), Diff, ((r / Faktor_Abstand) * stdAbstand))
-                                ' Values are written only when "X.XX" fits into two slot widths,
-                                ' so labels of neighbouring bars do not overlap.
-                                If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And taf.MeasureString("X.XX", Schrf2).Width <= 2 * Diff Then
-                                    taf.DrawString(Format(r, "0.00"), Schrf2, Schrb, XPos, 45 - ((r / Faktor_Abstand) * stdAbstand) - taf.MeasureString("X", Schrf2).Height)
-                                End If
-                            End If
-                            XPos = XPos + 2 * Diff
+                For ii = e To UBound(KraftstVerbrauch)
+                    ' SaeulenWert gives -1 where there is no bar (in 2.0 for index 0, which has no
+                    ' previous reading). The slot then stays empty, but XPos still advances, so the
+                    ' bars stay aligned with the dates below.
+                    r = SaeulenWert(KraftstVerbrauch, ii)
+                    If r > -1 Then
+                        'Die Säulen zeichnen
+                        taf.FillRectangle(Saeulb, XPos, 45 - ((r / Faktor_Abstand) * stdAbstand), Diff, ((r / Faktor_Abstand) * stdAbstand))
+                        taf.DrawRectangle(p, XPos, 45 - ((r / Faktor_Abstand) * stdAbstand), Diff, ((r / Faktor_Abstand) * stdAbstand))
+                        ' Values are written only when "X.XX" fits into two slot widths,
+                        ' so labels of neighbouring bars do not overlap.
+                        If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And taf.MeasureString("X.XX", Schrf2).Width <= 2 * Diff Then
+                            taf.DrawString(Format(r, "0.00"), Schrf2, Schrb, XPos, 45 - ((r / Faktor_Abstand) * stdAbstand) - taf.MeasureString("X", Schrf2).Height)
                         End If
-                    Next
-                End If
+                    End If
+                    XPos = XPos + 2 * Diff
+                Next
             End If
             'Die Axenbeschriftung für den Kostenbetrag durchführen
             'Zunächst den maximalen Wert ermitteln

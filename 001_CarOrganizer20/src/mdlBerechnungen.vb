@@ -66,6 +66,28 @@ Module mdlBerechnungen
     End Sub
 
     '**********************************************************
+    'Funktion:      'SaeulenWert'                             *
+    'Aufruf durch:  'Zeichne_Kraftst'                         *
+    '..........................................................
+    'Verbrauch der Säule von Daten(ii), -1: keine Säule       *
+    '**********************************************************
+    Public Function SaeulenWert(ByVal Daten() As Vebrauch, ByVal ii As Integer) As Single
+        SaeulenWert = -1
+        If ii > 0 Then
+            ' The gap to the previous reading must be positive, or a division by zero or a
+            ' negative bar would result.
+            If Daten(ii).KmStand > 0 And Daten(ii).Liter > 0 And Daten(ii - 1).KmStand > 0 And Daten(ii).KmStand > Daten(ii - 1).KmStand Then
+                If Optionen.EinheitVerbrauch = "l/100km" Then
+                    ' Example: 45 l over 600 km gives 7.5 l/100km. Otherwise 600 / 45 ≈ 13.33 km/l.
+                    SaeulenWert = Daten(ii).Liter / (Daten(ii).KmStand - Daten(ii - 1).KmStand) * 100
+                Else
+                    SaeulenWert = (Daten(ii).KmStand - Daten(ii - 1).KmStand) / Daten(ii).Liter
+                End If
+            End If
+        End If
+    End Function
+
+    '**********************************************************
     'Subroutine:    'DurchschnittsWerte_Gesamt'               *
     'Aufruf durch:  'Fenster_Einstellen_Auswertung'           *
     '..........................................................

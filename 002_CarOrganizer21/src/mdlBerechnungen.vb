@@ -400,6 +400,11 @@ Module mdlBerechnungen
         Call Kraftstoffverbrauch(Daten, Kosten, KostProLit, DurchSchnVerbr, MaxVerbr, MinVerbr, New Date(StartDatum(0), StartDatum(1), StartDatum(2)), New Date(EndDatum(0), EndDatum(1), EndDatum(2)))
     End Sub
 
+    'Säulenwert der Auswertung: der Verbrauch von Daten(ii) aus Berechne_GlobalKraftstVerbr, -1 = keine Säule
+    Public Function SaeulenWert(ByVal Daten() As Verbrauch, ByVal ii As Integer) As Single
+        SaeulenWert = Daten(ii).KraftstVerbr
+    End Function
+
     'Alles Durchschnitts werte für die Übersicht ------------------------------------------------------------------------
     Sub DurchschnittsWerte_Gesamt(ByRef Ergebnis As Single, ByVal StartDatum As Date, ByVal EndDatum As Date)
 

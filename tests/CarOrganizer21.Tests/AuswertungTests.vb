@@ -244,6 +244,36 @@ Public Class AuswertungTests
     End Sub
 
     <Fact>
+    Public Sub Kraftstoffsaeulen_je_Tankung_wie_im_Druck()
+        'Säulen vom Bildschirm: je Tankung die Höhe in der Mitte ihres Platzes (Raster 135 x 100, Platz 119 / 21,
+        'Grundlinie 45, 30 hoch bis zur Skala), -1 = keine Säule. Soll: KraftstVerbr aus Berechne_GlobalKraftstVerbr
+        '(wie im Druck): 01.03. 40 l, 15.03. 45 l, 30.03. 20 + 28 l auf je 600 km; 29.03. nicht voll. Skala bis 10 bzw. 15
+        Dim Soll = {New Single() {6.667, 7.5, -1, 8}, New Single() {15, 13.333, -1, 12.5}}
+        Dim Ist(3) As Single
+        For Einheit As Integer = 0 To 1
+            Daten_Anlegen(Beispiel)
+            If Einheit = 1 Then Optionen.EinheitVerbrauch = "km/l"
+            GrafikOptionen.Farbe_Saeule_KraftstVerbr = Drawing.Color.Lime
+            Dim Ausw = Auswertung_Oeffnen()
+            Ausw.mnuKraftstVerbr.PerformClick()
+            Application.DoEvents()
+            Dim Bild As New Drawing.Bitmap(Ausw.picGrafik.Width, Ausw.picGrafik.Height)
+            Drawing.Graphics.FromImage(Bild).CopyFromScreen(Ausw.picGrafik.PointToScreen(Drawing.Point.Empty), Drawing.Point.Empty, Bild.Size)
+            Ausw.Close()
+            For i As Integer = 0 To 3
+                Ist(i) = -1
+                For y As Integer = 0 To Bild.Height * 0.45
+                    If Bild.GetPixel((11 + 119 / 21 * (1.5 + 2 * i)) * Bild.Width / 135, y).ToArgb = Drawing.Color.Lime.ToArgb Then
+                        Ist(i) = (45 - y * 100 / Bild.Height) / 30 * If(Einheit = 0, 10, 15)
+                        Exit For
+                    End If
+                Next
+                Assert.InRange(Ist(i), Soll(Einheit)(i) - 0.2!, Soll(Einheit)(i) + 0.2!)
+            Next
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Formen_mit_Datumsfeldern_geben_weiter()
         Daten_Anlegen(Beispiel)
         Dim Ausw = Auswertung_Oeffnen()
