@@ -77,6 +77,13 @@ Public Class AuswertungTests
         Return Bytes
     End Function
 
+    'Die Grafik der Auswertung, wie sie auf dem Bildschirm steht (gezeichnet wird mit CreateGraphics)
+    Private Function Grafik_vom_Bildschirm(ByVal Ausw As frmAuswertung) As Drawing.Bitmap
+        Dim Bild As New Drawing.Bitmap(Ausw.picGrafik.Width, Ausw.picGrafik.Height)
+        Drawing.Graphics.FromImage(Bild).CopyFromScreen(Ausw.picGrafik.PointToScreen(Drawing.Point.Empty), Drawing.Point.Empty, Bild.Size)
+        Return Bild
+    End Function
+
     'Oberste Zeile (relativ zur Bildhöhe), in der die Farbe vorkommt
     Private Function Oberste_Zeile(ByVal Bild As Drawing.Bitmap, ByVal Farbe As Drawing.Color) As Single
         For y As Integer = 0 To Bild.Height - 1
@@ -226,8 +233,7 @@ Public Class AuswertungTests
             Dim Ausw = Auswertung_Oeffnen()
             Ausw.mnuKraftstVerbr.PerformClick()
             Application.DoEvents()
-            Dim Bild As New Drawing.Bitmap(Ausw.picGrafik.Width, Ausw.picGrafik.Height)
-            Drawing.Graphics.FromImage(Bild).CopyFromScreen(Ausw.picGrafik.PointToScreen(Drawing.Point.Empty), Drawing.Point.Empty, Bild.Size)
+            Dim Bild = Grafik_vom_Bildschirm(Ausw)
             Oben(Einheit, 0) = Oberste_Zeile(Bild, Drawing.Color.Lime)
             Oben(Einheit, 1) = Oberste_Zeile(New Drawing.Bitmap(Drucken(Ausw, {False, False, True, False})(0).Image), Drawing.Color.Lime)
             Ausw.Close()
@@ -235,6 +241,35 @@ Public Class AuswertungTests
         Assert.True(Oben(0, 0) < 1 And Oben(0, 1) < 1)
         Assert.Equal(Oben(0, 0), Oben(1, 0), 2)                           'Bildschirm: gleich hohe Säule
         Assert.Equal(Oben(0, 1), Oben(1, 1), 2)                           'Druck
+    End Sub
+
+    <Fact>
+    Public Sub Kraftstoffsaeulen_je_Tankung_wie_im_Druck()
+        'Säulen vom Bildschirm: je Tankung die Höhe in der Mitte ihres Platzes (Raster 135 x 100, Platz 119 / 21,
+        'Grundlinie 45, 30 hoch bis zur Skala), -1 = keine Säule. Soll: KraftstVerbr aus Berechne_GlobalKraftstVerbr
+        '(wie im Druck): 01.03. 40 l, 15.03. 45 l, 30.03. 20 + 28 l auf je 600 km; 29.03. nicht voll. Skala bis 10 bzw. 15
+        Dim Soll = {New Single() {6.667, 7.5, -1, 8}, New Single() {15, 13.333, -1, 12.5}}
+        Dim Ist(3) As Single
+        For Einheit As Integer = 0 To 1
+            Daten_Anlegen(Beispiel)
+            If Einheit = 1 Then Optionen.EinheitVerbrauch = "km/l"
+            GrafikOptionen.Farbe_Saeule_KraftstVerbr = Drawing.Color.Lime
+            Dim Ausw = Auswertung_Oeffnen()
+            Ausw.mnuKraftstVerbr.PerformClick()
+            Application.DoEvents()
+            Dim Bild = Grafik_vom_Bildschirm(Ausw)
+            Ausw.Close()
+            For i As Integer = 0 To 3
+                Ist(i) = -1
+                For y As Integer = 0 To Bild.Height * 0.45
+                    If Bild.GetPixel((11 + 119 / 21 * (1.5 + 2 * i)) * Bild.Width / 135, y).ToArgb = Drawing.Color.Lime.ToArgb Then
+                        Ist(i) = (45 - y * 100 / Bild.Height) / 30 * If(Einheit = 0, 10, 15)
+                        Exit For
+                    End If
+                Next
+                Assert.InRange(Ist(i), Soll(Einheit)(i) - 0.2!, Soll(Einheit)(i) + 0.2!)
+            Next
+        Next
     End Sub
 
     <Fact>
