@@ -85,8 +85,8 @@ Public Class frmHaupt
     Private Sub mnuFahrtenbuch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFahrtenbuch.Click
         FormFahrtenbuch = New frmFahrtenbuch
         FormFahrtenbuch.ShowDialog()
-        dtpDatum.Value = Datum 'Das Fahrtenbuch stellt Datum mit seinem eigenen Datumsfeld
-        Anzeige_Fuellen()
+        'Das Fahrtenbuch stellt Datum mit seinem eigenen Datumsfeld; dtpDatum_ValueChanged füllt dann die Liste
+        If dtpDatum.Value <> Datum Then dtpDatum.Value = Datum Else Anzeige_Fuellen()
     End Sub
 
     Private Sub mnuOptionen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOptionen.Click
