@@ -259,6 +259,9 @@ Partial Public Class frmAuswertung
                 End If
             End If
         End If
+        'Zeichenmittel freigeben
+        taf.Dispose() : p.Dispose() : p2.Dispose()
+        Schrf1.Dispose() : Schrf2.Dispose() : Schrb.Dispose() : Saeulb.Dispose()
     End Sub
 
 #End Region

@@ -181,6 +181,9 @@ Partial Public Class frmAuswertung
         End If
 
 
+        'Zeichenmittel freigeben
+        g.Dispose() : Stiftfarbe.Dispose() : Stiftfarbe2.Dispose()
+        Schriftart.Dispose() : Schriftart2.Dispose() : SchriftFarbeB.Dispose() : SaeulenFarbeB.Dispose()
     End Sub
 #End Region
 
@@ -199,6 +202,7 @@ Partial Public Class frmAuswertung
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        MyBase.OnPaint(e)
         Zeichne_Diagramm()
     End Sub
 

@@ -473,6 +473,9 @@ Partial Public Class frmAuswertung
             PageCount += 1
             e.HasMorePages = True
         End If
+        'Zeichenmittel freigeben
+        FontText.Dispose() : FontTabText.Dispose() : FontTabHead.Dispose() : FontGrafText.Dispose() : FontGrafHead.Dispose()
+        BrushSchwarz.Dispose() : BrushGrau.Dispose() : MyPen.Dispose()
     End Sub
 #End Region
 

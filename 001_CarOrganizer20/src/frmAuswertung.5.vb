@@ -188,6 +188,9 @@ Partial Public Class frmAuswertung
 
         End If
 
+        'Zeichenmittel freigeben
+        R_Stift.Dispose() : Font_Headline.Dispose() : Font_Kleiner.Dispose() : Font_Groesser.Dispose()
+        TextBrush_Schwarz.Dispose() : R_Fuellung.Dispose()
     End Sub
 
 End Class

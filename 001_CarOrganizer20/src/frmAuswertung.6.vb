@@ -284,9 +284,8 @@ Partial Public Class frmAuswertung
                     If StartBalken = 0 And UBound(KraftstVerbrauch) > 0 Or StartBalken = 1 And UBound(KraftstVerbrauch) > 1 Then
                         For X = StartBalken + 1 To UBound(KraftstVerbrauch)
                             ' A segment joins entry X-1 to entry X, going two columns to the
-                            ' right. The current entry needs litres and a known cost, and the
-                            ' previous entry needs litres.
-                            If KraftstVerbrauch(X).Liter > 0 And KraftstVerbrauch(X - 1).Liter > 0 And KraftstVerbrauch(X).Kosten > -1 Then
+                            ' right. Both entries need litres and a known cost, as on screen.
+                            If KraftstVerbrauch(X).Liter > 0 And KraftstVerbrauch(X - 1).Liter > 0 And KraftstVerbrauch(X).Kosten > -1 And KraftstVerbrauch(X - 1).Kosten > -1 Then
                                 Oberflaeche.DrawLine(roterStift, PosX, Rahmen.Top + Rahmen.Height * 0.9F - (KraftstVerbrauch(X - 1).Kosten / (KraftstVerbrauch(X - 1).Liter * Optionen.StdWaehrung.Faktor)) / Skala_Hoechstwert * D4, PosX + 2 * BreiteSaeule, Rahmen.Top + Rahmen.Height * 0.9F - KraftstVerbrauch(X).Kosten / (KraftstVerbrauch(X).Liter * Optionen.StdWaehrung.Faktor) / Skala_Hoechstwert * D4)
                             End If
                             PosX = PosX + 2 * BreiteSaeule
@@ -315,5 +314,8 @@ Partial Public Class frmAuswertung
                     End If
                 End If
         End If
+        'Zeichenmittel freigeben
+        schwarzerStift.Dispose() : roterStift.Dispose()
+        SchriftartTitel.Dispose() : Schriftart.Dispose() : SchriftartFett.Dispose() : PinselSchrift.Dispose() : PinselBalken.Dispose()
     End Sub
 End Class

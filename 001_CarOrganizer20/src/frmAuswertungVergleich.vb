@@ -461,6 +461,9 @@ Public Class frmAuswertungVergleich
 
         End If
 
+        'Zeichenmittel freigeben
+        g.Dispose() : BalkenRand.Dispose() : StartWert.Dispose() : BalkenText.Dispose() : Beschriftung.Dispose()
+        Text.Dispose() : Balken.Dispose()
     End Sub
 
     ''' <summary>
@@ -797,6 +800,9 @@ Public Class frmAuswertungVergleich
 
         End If
 
+        'Zeichenmittel freigeben
+        g.Dispose() : BalkenRand.Dispose() : StartWert.Dispose() : BalkenText.Dispose() : Beschriftung.Dispose()
+        Text.Dispose() : Balken.Dispose() : Automatischtext.Dispose()
     End Sub
     ''' <summary>
     ''' Rebuilds both per-vehicle arrays. For each vehicle in Fahrzeuge it loads the cost entries
@@ -1174,6 +1180,16 @@ Public Class frmAuswertungVergleich
         Dim MargRechts As Integer = prtDocVergl.DefaultPageSettings.Margins.Right
         Dim MargOben As Integer = prtDocVergl.DefaultPageSettings.Margins.Top
         Dim MargUnten As Integer = prtDocVergl.DefaultPageSettings.Margins.Bottom
+        Dim PgBreiteHelp As Integer
+
+        'Tauscht Breite und Höhe, wenn im Querformat gedruckt wird
+        If prtDocVergl.DefaultPageSettings.Landscape Then
+            ' PaperSize gives the sheet in portrait, so for landscape the width and height are
+            ' swapped before the frames are sized and the title is centred.
+            PgBreiteHelp = PgWeite
+            PgWeite = PgHoehe
+            PgHoehe = PgBreiteHelp
+        End If
         'Erstellt die Rechtecke für den Kopfbereich und die beiden Diagramme
         Dim FrameHintergrund As New Rectangle(MargLinks, MargOben, PgWeite - MargLinks - MargRechts, CInt(PgHoehe * 0.05))
         ' The header is 5% of the page height, each chart 30%, with 2% gaps. Take an 827 × 1169
@@ -1197,22 +1213,12 @@ Public Class frmAuswertungVergleich
         Dim Faktor As Single, HintergrundDurchschVebr As Single, HintergrundGesamtkost As Single
         Dim AchsenAbstand As Single, AchseY As Single, AchseX As Single
         Dim AbstandBalken As Single, Balken As SolidBrush, BalkenStartX As Single
-        Dim PgBreiteHelp As Integer
         Dim AchseY2 As Single
         Dim HintergrundKosten As Single
 
 
         'Überprüft, ob Fahrzeugliste größer als 0 ist
         If Not IsNothing(Fahrzeuge) Then
-
-            'Tauscht Breite und Höhe, wenn im Querformat gedruckt wird
-            If prtDocVergl.DefaultPageSettings.Landscape Then
-                ' PaperSize gives the sheet in portrait, so for landscape the width and height are
-                ' swapped before the title is centred.
-                PgBreiteHelp = PgWeite
-                PgWeite = PgHoehe
-                PgHoehe = PgBreiteHelp
-            End If
 
             'Stellt fest, welche Sprache eingestellt wurde
             Select Case Optionen.Sprache
@@ -1655,6 +1661,9 @@ Public Class frmAuswertungVergleich
 
         End If
 
+        'Zeichenmittel freigeben
+        FontLabel.Dispose() : FontText.Dispose() : FontUeberschr.Dispose() : StiftRahmen.Dispose()
+        SolidText.Dispose() : SolidBalken.Dispose() : SolidHintergrund.Dispose() : SolidAutomatic.Dispose()
     End Sub
 
     ''' <summary>
@@ -1663,6 +1672,8 @@ Public Class frmAuswertungVergleich
     ''' covered or restored.
     ''' </summary>
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+
+        MyBase.OnPaint(e)
 
         'Ruft die Unterprozedur auf, um den Kraftstoffverbrauch zu zeichnen
         Call Zeichne_Kraftstoffverbrauch()

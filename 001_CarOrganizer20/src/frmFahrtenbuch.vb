@@ -30,8 +30,7 @@ Public Class frmFahrtenbuch
         grdFahrtenbuch.Columns(0).DefaultCellStyle.Format = "g"
         grdFahrtenbuch.Columns(1).DefaultCellStyle.Format = "g"
 
-        ' Empty old yearly files are removed first: an empty first file would make
-        ' Konvertiere_AltesFahrtenbuch skip all later ones and then delete them.
+        ' Empty old yearly files are removed first.
         Del_LeereDateien("DriverLog")
         Read_Fahrtenbuch()
         'Ein altes Fahrtenbuch wurde konvertiert und wird gleich als .co gespeichert.

@@ -124,6 +124,10 @@ Public Class frmFahrtenbuchAendern
         ' just closes.
         Dim SelZeile As Integer = Erm_SelZeile_Grd(FormFahrtenbuch.grdFahrtenbuch, TabelleFahrtenbuchAnzeige)
 
+        ' Without two numeric km readings the distance cannot be computed: OK does nothing, the
+        ' dialog stays open and the trip is left as it was.
+        If Not (IsNumeric(txtKmStart.Text) And IsNumeric(txtKmEnde.Text)) Then Exit Sub
+
         If SelZeile > -1 Then
 
             If TabelleFahrtenbuchGesamt.Rows.Count > 0 Then
@@ -161,8 +165,7 @@ Public Class frmFahrtenbuchAendern
                     TabelleFahrtenbuchGesamt.Rows(FahrtGefunden).Item(2) = txtKmStart.Text
                     TabelleFahrtenbuchGesamt.Rows(FahrtGefunden).Item(3) = txtKmEnde.Text
                     ' The distance is recomputed from the two km readings and stored as text, for
-                    ' example 12735 - 12500 gives "235". Both fields must hold whole numbers for
-                    ' CInt.
+                    ' example 12735 - 12500 gives "235". Both fields are numeric, checked above.
                     TabelleFahrtenbuchGesamt.Rows(FahrtGefunden).Item(4) = CStr(CInt(txtKmEnde.Text) - CInt(txtKmStart.Text))
                     TabelleFahrtenbuchGesamt.Rows(FahrtGefunden).Item(5) = txtReiseZiel.Text
                     TabelleFahrtenbuchGesamt.Rows(FahrtGefunden).Item(6) = txtReiseZweck.Text
@@ -190,11 +193,12 @@ Public Class frmFahrtenbuchAendern
                             BenDefStartDatum = CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(1))
                         End If
 
-                        ' This mirrors the lower bound. The end date is checked only when the
-                        ' start date did not already raise the upper bound.
+                        ' This mirrors the lower bound, but the end date is checked also when the
+                        ' start date already raised the upper bound, as a trip may end days later.
                         If CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(0)).Year > BenDefEndDatum.Year Or (CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(0)).Year = BenDefEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(0)).Month > BenDefEndDatum.Month) Or (CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(0)).Year = BenDefEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(0)).Month = BenDefEndDatum.Month And CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(0)).Day > BenDefEndDatum.Day) Then
                             BenDefEndDatum = CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(0))
-                        ElseIf CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(1)).Year > BenDefEndDatum.Year Or (CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(1)).Year = BenDefEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(1)).Month > BenDefEndDatum.Month) Or (CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(1)).Year = BenDefEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(1)).Month = BenDefEndDatum.Month And CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(1)).Day > BenDefEndDatum.Day) Then
+                        End If
+                        If CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(1)).Year > BenDefEndDatum.Year Or (CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(1)).Year = BenDefEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(1)).Month > BenDefEndDatum.Month) Or (CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(1)).Year = BenDefEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(1)).Month = BenDefEndDatum.Month And CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(1)).Day > BenDefEndDatum.Day) Then
                             BenDefEndDatum = CDate(TabelleFahrtenbuchGesamt.Rows(i).Item(1))
                         End If
                     Next i

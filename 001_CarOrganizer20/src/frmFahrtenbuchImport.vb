@@ -31,6 +31,7 @@ Public Class frmFahrtenbuchImport
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Dim eingabezeile1(), eingabezeile2() As String
         Dim Quellpfad As String
+        Dim AltesFahrtenbuch As DataTable = TabelleFahrtenbuchGesamt
 
         opnFahrtenbuchImport.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
 
@@ -62,8 +63,9 @@ Public Class frmFahrtenbuchImport
                     End Select
                     If antwort = MsgBoxResult.No Then Exit Sub
                 End If
-                ' The table is replaced before the file is opened. Only in this mode are the
-                ' columns recreated; appending relies on the existing table's columns.
+                ' The table is replaced before the file is opened; a file that cannot be read
+                ' puts the old one back. Only in this mode are the columns recreated; appending
+                ' relies on the existing table's columns.
                 TabelleFahrtenbuchGesamt = New DataTable("Fahrtenbuch")
                 TabelleFahrtenbuchGesamt.Columns.Add("Start")
                 TabelleFahrtenbuchGesamt.Columns.Add("Ende")
@@ -118,7 +120,7 @@ Public Class frmFahrtenbuchImport
                                     If eingabezeile1(i).ToLower = "start" Then
                                         ' CDate and CSng parse with the current culture. A value
                                         ' that fails throws, the import stops with the read error,
-                                        ' and rows added from earlier lines stay in the table.
+                                        ' and when appending, rows added from earlier lines stay.
                                         newRowPosition(0) = CDate(eingabezeile2(i))
                                     ElseIf eingabezeile1(i).ToLower = "ende" Or eingabezeile1(i).ToLower = "end" Then
                                         newRowPosition(1) = CDate(eingabezeile2(i))
@@ -152,6 +154,8 @@ Public Class frmFahrtenbuchImport
                             Case Else
                                 MsgBox("Inhalt der Datei kann nicht gelesen werden! Die erste Zeile enthält keine Daten.", MsgBoxStyle.OkOnly, MsgTitle)
                         End Select
+                        sr.Close()
+                        TabelleFahrtenbuchGesamt = AltesFahrtenbuch
                         Exit Sub
                     End If
                 Catch ex As Exception
@@ -163,6 +167,8 @@ Public Class frmFahrtenbuchImport
                         Case Else
                             MsgBox("Inhalt der Datei kann nicht gelesen werden!", MsgBoxStyle.OkOnly, MsgTitle)
                     End Select
+                    sr.Close()
+                    TabelleFahrtenbuchGesamt = AltesFahrtenbuch
                     Exit Sub
                 End Try
                 sr.Close()
@@ -175,6 +181,7 @@ Public Class frmFahrtenbuchImport
                     Case Else
                         MsgBox("Inhalt der Datei kann nicht gelesen werden!", MsgBoxStyle.OkOnly, MsgTitle)
                 End Select
+                TabelleFahrtenbuchGesamt = AltesFahrtenbuch
                 Exit Sub
             End Try
             ' The change flag is set only when the whole file was read without error.

@@ -23,7 +23,7 @@ Public Class frmHaupt
         Read_Bemerkungen()                              'hängt an, also nur einmal
         Read_HinwZeitGest()
         Establish_Kostenarten()
-        Del_LeereDateien("Costs")                       'eine leere erste Monatsdatei verdeckt sonst alle Kosten
+        Del_LeereDateien("Costs")                       'leere Monatsdateien entfernen
         Read_KostenGesamt(TabelleKostenGesamt, Optionen.DefFzgID)
 
         ' TabelleKostenAnzeige wird nur einmal aufgebaut und danach nur geleert und neu gefüllt.

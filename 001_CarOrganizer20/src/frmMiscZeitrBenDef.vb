@@ -71,7 +71,8 @@ Public Class frmMiscZeitrBenDef
                         End If
                         If CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(0)).Year > BenDefEndDatum.Year Or (CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(0)).Year = BenDefEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(0)).Month > BenDefEndDatum.Month) Or (CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(0)).Year = BenDefEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(0)).Month = BenDefEndDatum.Month And CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(0)).Day > BenDefEndDatum.Day) Then
                             BenDefEndDatum = CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(0))
-                        ElseIf CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(1)).Year > BenDefEndDatum.Year Or (CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(1)).Year = BenDefEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(1)).Month > BenDefEndDatum.Month) Or (CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(1)).Year = BenDefEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(1)).Month = BenDefEndDatum.Month And CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(1)).Day > BenDefEndDatum.Day) Then
+                        End If
+                        If CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(1)).Year > BenDefEndDatum.Year Or (CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(1)).Year = BenDefEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(1)).Month > BenDefEndDatum.Month) Or (CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(1)).Year = BenDefEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(1)).Month = BenDefEndDatum.Month And CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(1)).Day > BenDefEndDatum.Day) Then
                             BenDefEndDatum = CDate(TabelleFahrtenbuchGesamt.Rows(I).Item(1))
                         End If
                     Next

@@ -133,10 +133,11 @@ Module mdlDateiInOut
     ''' </summary>
     Public Sub Read_Optionen()
         Dim Datei As String
+        Dim Reader As IO.StreamReader = Nothing
         Datei = HomePfad & "\Preferences\Optionen.km"
         Try
             Dim Stream As New IO.FileStream(Datei, IO.FileMode.Open, IO.FileAccess.Read)
-            Dim Reader As New IO.StreamReader(Stream)
+            Reader = New IO.StreamReader(Stream)
             Optionen.StdWaehrung.Name = Reader.ReadLine
             ' Number and date lines are converted with the current culture, the same one CStr used
             ' when writing, so a file written under another regional setting can fail here and
@@ -160,6 +161,7 @@ Module mdlDateiInOut
 
             Reader.Close()
         Catch ex As Exception
+            If Not Reader Is Nothing Then Reader.Close() 'sonst bleibt die Datei für Write_Optionen gesperrt
             Optionen.StdWaehrung.Name = "EUR"
             Optionen.StdWaehrung.Faktor = 1
             Optionen.StdWaehrung.Datum = Today.Date
@@ -229,10 +231,11 @@ Module mdlDateiInOut
     ''' </summary>
     Public Sub Read_GrafikOptionen()
         Dim Datei As String
+        Dim Reader As IO.StreamReader = Nothing
         Datei = HomePfad & "\Preferences\GrafikOptionen.km"
         Try
             Dim Stream As New IO.FileStream(Datei, IO.FileMode.Open, IO.FileAccess.Read)
-            Dim Reader As New IO.StreamReader(Stream)
+            Reader = New IO.StreamReader(Stream)
             GrafikOptionen.Farbe_Hintergrund_Kraftst = ColorTranslator.FromHtml(Reader.ReadLine.TrimEnd)
             GrafikOptionen.Farbe_Saeule_KraftstVerbr = ColorTranslator.FromHtml(Reader.ReadLine.TrimEnd)
             GrafikOptionen.Farbe_Linie_Mittelwert = ColorTranslator.FromHtml(Reader.ReadLine.TrimEnd)
@@ -255,6 +258,7 @@ Module mdlDateiInOut
 
             Reader.Close()
         Catch ex As Exception
+            If Not Reader Is Nothing Then Reader.Close() 'sonst bleibt die Datei für Write_GrafikOptionen gesperrt
             GrafikOptionen.Farbe_Hintergrund_Kraftst = Color.White
             GrafikOptionen.Farbe_Saeule_KraftstVerbr = Color.Gray
             GrafikOptionen.Farbe_Linie_Mittelwert = Color.Red
@@ -838,7 +842,7 @@ Skip:
                         ' appended if none is later. Example: with October 2020 already in the
                         ' table, February 2020 is inserted before it. Only the first row of a file
                         ' is compared, so each file must hold a single month.
-                        If TempTabelle.Rows.Count > 0 And Tabelle.Rows.Count > 0 Then       'Tabelle sieht noch Pärchenweise sortiert aus,
+                        If TempTabelle.Rows.Count > 0 Then                                  'Tabelle sieht noch Pärchenweise sortiert aus,
                             i = -1                                                          'was nicht der Fall bleiben soll.
                             For ii = 0 To (Tabelle.Rows.Count - 1)
                                 If CDate(TempTabelle.Rows(0).Item(1)).Year < CDate(Tabelle.Rows(ii).Item(1)).Year Or _
@@ -1138,7 +1142,7 @@ Skip:
                         Loop
                         Reader.Close()
 
-                        If Konvertierung.Rows.Count > 0 And TabelleFahrtenbuchGesamt.Rows.Count > 0 Then
+                        If Konvertierung.Rows.Count > 0 Then
                             i = -1
                             For ii = 0 To (TabelleFahrtenbuchGesamt.Rows.Count - 1)
                                 ' Without parentheses And binds tighter than Or: the file goes
@@ -1181,7 +1185,8 @@ Skip:
                             End If
                         End If
                     Catch ex As Exception
-                        Exit Do
+                        ' As for the first file: the old files stay and conversion is tried again.
+                        Exit Sub
                     End Try
                 Loop
                 ' The listing is exhausted at this point, so Dir is started again with the pattern

@@ -24,6 +24,7 @@ Module mdlHinweise
                 HinwText(1) = "Have you already had your tires changed to summer tires?" & "..." & "When the temperatures are steadily above 10°C your winter tires will be weared off more quickly."
 
             Case Else
+                HinwFrm.Dispose()
                 Exit Sub
 
         End Select
@@ -50,6 +51,8 @@ Module mdlHinweise
             mdlDateiInOut.HinwZeitGest(1) = True
 
         End If
+
+        HinwFrm.Dispose()
 
     End Sub
 

@@ -64,11 +64,13 @@ Module mdlMisc
         For j = 0 To UBound(Daten)
             i = 1
             k = 0
+            n_Pos = 0
             StringTempZeile = ""
             Do
                 If i = Len(Daten(j)) + 1 Then Exit Do
                 ' Alle Wörter bleiben zusammen in einer Zeile (nach einem Wort ist kein automat. Umbruch)
-                If Mid(Daten(j), i, 1) = " " Or Mid(Daten(j), i, 1) = "-" Then n_Pos = i
+                ' n_Pos zählt in der angefangenen Zeile, nicht im ganzen Text
+                If Mid(Daten(j), i, 1) = " " Or Mid(Daten(j), i, 1) = "-" Then n_Pos = Len(StringTempZeile) + 1
 
                 If StringTempZeile = "" Then
                     StringTempZeile = Mid(Daten(j), i, 1)
@@ -170,7 +172,8 @@ Module mdlMisc
                     End If
 
 
-                    If Mid(Daten(j), i, 1) = " " Or Mid(Daten(j), i, 1) = "-" Then n_Pos = i
+                    ' n_Pos zählt in der angefangenen Zeile, nicht im ganzen Text
+                    If Mid(Daten(j), i, 1) = " " Or Mid(Daten(j), i, 1) = "-" Then n_Pos = Len(StringTempZeile) + 1
 
                     If StringTempZeile = "" Then
                         StringTempZeile = Mid(Daten(j), i, 1)
@@ -201,6 +204,7 @@ Module mdlMisc
         ' Y_Start is ByRef so the caller's next row starts right below this one.
         Y_Start = Y_Start + ZeilenHoehe
 
+        ShadeBrush.Dispose() : TextBrush.Dispose() : TextPen.Dispose()
     End Sub
 
     ''' <summary>

@@ -615,6 +615,9 @@ Public Class frmAuswertungDrucken
                 e.HasMorePages = True
             End If
         End If
+        'Zeichenmittel freigeben
+        SchriftArielN10.Dispose() : SchriftArielN12.Dispose() : SchriftArielF12.Dispose() : SchriftArielN14.Dispose() : SchriftArielF16.Dispose()
+        PinselSchwarz.Dispose() : PinselGrau.Dispose() : StiftSchwarz.Dispose()
     End Sub
 
 
@@ -820,6 +823,9 @@ Public Class frmAuswertungDrucken
                 End If
             End If
         End If
+        'Zeichenmittel freigeben
+        StiftSchwarz.Dispose() : SchriftArielF14.Dispose() : SchriftArielN12.Dispose() : SchriftArielF12.Dispose()
+        PinselSchwarz.Dispose() : PinselAusfuellen.Dispose()
     End Sub
 
     'SUB 1.b
@@ -978,7 +984,7 @@ Public Class frmAuswertungDrucken
                     ' Each line runs from the centre of entry i - 1 to the centre of entry i, two
                     ' slots to the right. A missing value on either side leaves a gap.
                     For i = 1 To UBound(KraftstVerbrauch)
-                        If KraftstVerbrauch(i).Liter > 0 And KraftstVerbrauch(i - 1).Liter > 0 And KraftstVerbrauch(i).Kosten > -1 Then
+                        If KraftstVerbrauch(i).Liter > 0 And KraftstVerbrauch(i - 1).Liter > 0 And KraftstVerbrauch(i).Kosten > -1 And KraftstVerbrauch(i - 1).Kosten > -1 Then
                             g.DrawLine(Stiftrot, x, CSng(Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(i - 1).Kosten / (KraftstVerbrauch(i - 1).Liter * Optionen.StdWaehrung.Faktor) / SkalaAnzeige * MaxHoeche), x + 2 * ZeilenHoehe, CSng(Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(i).Kosten / (KraftstVerbrauch(i).Liter * Optionen.StdWaehrung.Faktor) / SkalaAnzeige * MaxHoeche))
                         End If
                         x += 2 * ZeilenHoehe
@@ -1006,6 +1012,9 @@ Public Class frmAuswertungDrucken
                 End If
             End If
         End If
+        'Zeichenmittel freigeben
+        StiftSchwarz.Dispose() : Stiftrot.Dispose() : SchriftArielF14.Dispose() : SchriftArielN12.Dispose() : SchriftArielF12.Dispose() : SchriftArielN10.Dispose()
+        PinselSchwarz.Dispose() : PinselGrau.Dispose()
     End Sub
 
     'SUB 1.c
@@ -1216,5 +1225,8 @@ Public Class frmAuswertungDrucken
                 Next i
             End If
         End If
+        'Zeichenmittel freigeben
+        StiftSchwarz.Dispose() : SchriftArielF14.Dispose() : SchriftArielN12.Dispose() : SchriftArielF12.Dispose() : SchriftArielN10.Dispose()
+        PinselSchwarz.Dispose() : PinselGrau.Dispose()
     End Sub
 End Class

@@ -308,18 +308,23 @@ Public Class frmFahrtenbuchAendern
         Dim KeyString As String = ""
         Dim SelZeile As Integer
 
+        ' Without both km readings the distance cannot be computed: OK does nothing and the dialog
+        ' stays open with the edit.
+        If txtKmStart.Text = "" Or txtKmEnde.Text = "" Then Exit Sub
+
         ' A value of -1 means no trip is selected. The dialog then closes without saving.
         SelZeile = Erm_SelZeile_Grd(FormFahrtenbuch.grdFahrtenbuch, TabelleFahrtenbuchAnzeige)
         If SelZeile > -1 Then
             If TabelleFahrtenbuchGesamt.Rows.Count > 0 Then
                 For x As Integer = 0 To TabelleFahrtenbuchGesamt.Rows.Count - 1
-                    ' Only columns 0 to 7 are compared here, so column 8 does not decide which row
-                    ' is taken. The display row must still hold the values from before the edit,
+                    ' All nine columns are compared, as in Fenster_Anzeigen, so the row shown is the
+                    ' row changed. The display row must still hold the values from before the edit,
                     ' because this search runs before the full table is changed.
                     If CDate(TabelleFahrtenbuchAnzeige.Rows(SelZeile).Item(0)) = CDate(TabelleFahrtenbuchGesamt.Rows(x).Item(0)) And CDate(TabelleFahrtenbuchAnzeige.Rows(SelZeile).Item(1)) = CDate(TabelleFahrtenbuchGesamt.Rows(x).Item(1)) And _
                         TabelleFahrtenbuchAnzeige.Rows(SelZeile).Item(2) = TabelleFahrtenbuchGesamt.Rows(x).Item(2) And TabelleFahrtenbuchAnzeige.Rows(SelZeile).Item(3) = TabelleFahrtenbuchGesamt.Rows(x).Item(3) And _
                         TabelleFahrtenbuchAnzeige.Rows(SelZeile).Item(4) = TabelleFahrtenbuchGesamt.Rows(x).Item(4) And TabelleFahrtenbuchAnzeige.Rows(SelZeile).Item(5) = TabelleFahrtenbuchGesamt.Rows(x).Item(5) And _
-                        TabelleFahrtenbuchAnzeige.Rows(SelZeile).Item(6) = TabelleFahrtenbuchGesamt.Rows(x).Item(6) And TabelleFahrtenbuchAnzeige.Rows(SelZeile).Item(7) = TabelleFahrtenbuchGesamt.Rows(x).Item(7) Then
+                        TabelleFahrtenbuchAnzeige.Rows(SelZeile).Item(6) = TabelleFahrtenbuchGesamt.Rows(x).Item(6) And TabelleFahrtenbuchAnzeige.Rows(SelZeile).Item(7) = TabelleFahrtenbuchGesamt.Rows(x).Item(7) And _
+                        TabelleFahrtenbuchAnzeige.Rows(SelZeile).Item(8) = TabelleFahrtenbuchGesamt.Rows(x).Item(8) Then
                         GefundeneZeile = x
                         Exit For
                     End If
@@ -346,8 +351,7 @@ Public Class frmFahrtenbuchAendern
                     TabelleFahrtenbuchGesamt.Rows(GefundeneZeile).Item(2) = txtKmStart.Text
                     TabelleFahrtenbuchGesamt.Rows(GefundeneZeile).Item(3) = txtKmEnde.Text
                     ' The distance is stored as text, for example start 12500 and end 12620 give
-                    ' "120". Both km fields must hold digits here, because CInt of an empty text
-                    ' raises InvalidCastException.
+                    ' "120". Both km fields hold digits here: an empty one ends OK above.
                     TabelleFahrtenbuchGesamt.Rows(GefundeneZeile).Item(4) = CStr(CInt(txtKmEnde.Text) - CInt(txtKmStart.Text))
                     TabelleFahrtenbuchGesamt.Rows(GefundeneZeile).Item(5) = cmbPrivGesch.Text
                     TabelleFahrtenbuchGesamt.Rows(GefundeneZeile).Item(6) = txtReiseZiel.Text
@@ -412,14 +416,15 @@ Public Class frmFahrtenbuchAendern
 
                             AnzeigeEndDatum = CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(0))
 
-                        Else
-                            If CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(1)).Year > AnzeigeEndDatum.Year _
-                                Or (CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(1)).Year = AnzeigeEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(1)).Month > AnzeigeEndDatum.Month) _
-                                Or (CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(1)).Year = AnzeigeEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(1)).Month = AnzeigeEndDatum.Month And CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(1)).Day > AnzeigeEndDatum.Day) Then
+                        End If
+                        ' The end date is checked also when the start date already raised the
+                        ' bound, as a trip may end days after it starts.
+                        If CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(1)).Year > AnzeigeEndDatum.Year _
+                            Or (CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(1)).Year = AnzeigeEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(1)).Month > AnzeigeEndDatum.Month) _
+                            Or (CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(1)).Year = AnzeigeEndDatum.Year And CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(1)).Month = AnzeigeEndDatum.Month And CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(1)).Day > AnzeigeEndDatum.Day) Then
 
-                                AnzeigeEndDatum = CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(1))
+                            AnzeigeEndDatum = CDate(TabelleFahrtenbuchGesamt.Rows(t).Item(1))
 
-                            End If
                         End If
                     Next t
                 End If

@@ -268,6 +268,9 @@ Public Class frmFahrtenbuchDrucken
             Seite += 1
             e.HasMorePages = True
         End If
+        'Zeichenmittel freigeben
+        Font_FuerErm_Standard.Dispose() : Font_Header_Standard.Dispose() : Font_Header_Fett.Dispose() : Font_Kopfzeile.Dispose() : Font_FuerErm_Fett.Dispose()
+        Schreibfarbe.Dispose() : Hintergrundfarbe.Dispose() : Linienstift.Dispose() : Formater.Dispose()
     End Sub
 
     ''' <summary>

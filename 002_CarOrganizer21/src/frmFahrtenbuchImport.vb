@@ -30,7 +30,7 @@ Public Class frmFahrtenbuchImport
         Dim Kopf() As String = Nothing
         Dim Inhalt() As String = Nothing
         Dim Zeile_Fahrtenbuch As DataRow
-
+        Dim AltesFahrtenbuch As DataTable = TabelleFahrtenbuchGesamt
 
         opnFahrtenbuchImport.InitialDirectory = System.Environment.GetFolderPath(Environment.SpecialFolder.Personal)
 
@@ -63,8 +63,8 @@ Public Class frmFahrtenbuchImport
                         Exit Sub
                     End If
                 End If
-                ' From here the previous rows are no longer in the table, even if the file below
-                ' cannot be opened or read.
+                ' From here the previous rows are no longer in the table; a file below that cannot
+                ' be opened or read puts them back.
                 TabelleFahrtenbuchGesamt = New DataTable("Fahrtenbuch")
                 'Tabelle versorgen
                 TabelleFahrtenbuchGesamt.Columns.Add("Start")
@@ -105,6 +105,8 @@ Public Class frmFahrtenbuchImport
                             Case Else
                                 MsgBox("Inhalt der Datei kann nicht gelesen werden! Die erste Zeile enthält keine Daten.", MsgBoxStyle.OkOnly, MsgTitle)
                         End Select
+                        Lese.Close()
+                        TabelleFahrtenbuchGesamt = AltesFahrtenbuch
                         Exit Sub
                     End If
 
@@ -169,8 +171,8 @@ Public Class frmFahrtenbuchImport
                             End If
                         Next
 
-                        ' Rows are added one at a time, so when a later line throws, the rows
-                        ' added before it stay in the log.
+                        ' Rows are added one at a time, so when appending and a later line throws,
+                        ' the rows added before it stay in the log.
                         TabelleFahrtenbuchGesamt.Rows.Add(Zeile_Fahrtenbuch)
                     Loop
                 Catch ex As Exception
@@ -182,6 +184,8 @@ Public Class frmFahrtenbuchImport
                         Case Else
                             MsgBox("Inhalt der Datei kann nicht gelesen werden!", MsgBoxStyle.OkOnly, MsgTitle)
                     End Select
+                    Lese.Close()
+                    TabelleFahrtenbuchGesamt = AltesFahrtenbuch
                     Exit Sub
                 End Try
                 Lese.Close() 'FileStream schließen
@@ -194,6 +198,7 @@ Public Class frmFahrtenbuchImport
                     Case Else
                         MsgBox("Inhalt der Datei kann nicht gelesen werden!", MsgBoxStyle.OkOnly, MsgTitle)
                 End Select
+                TabelleFahrtenbuchGesamt = AltesFahrtenbuch
                 Exit Sub
             End Try
             ' The dialog closes only after a complete import. On a cancelled dialog, a refused

@@ -21,7 +21,7 @@ Public Class frmHaupt
         Read_HinwZeitGest()
         Establish_Kostenarten()
 
-        'Leere alte Monatsdateien löschen, sonst bricht die Konvertierung nach ihnen ab
+        'Leere alte Monatsdateien löschen
         Del_LeereDateien("Costs")
         Del_LeereDateien("DriverLog")
 

@@ -139,15 +139,15 @@ Public Class frmMiscZeitrBenDef
                         'Vergleich von EndDatum mit VonDatum
                         If CType(TabelleFahrtenbuchGesamt.Rows(z).Item(0), Date).Year > EndDatum.Year Or CType(TabelleFahrtenbuchGesamt.Rows(z).Item(0), Date).Year = EndDatum.Year And CType(TabelleFahrtenbuchGesamt.Rows(z).Item(0), Date).Month > EndDatum.Month Or CType(TabelleFahrtenbuchGesamt.Rows(z).Item(0), Date).Year = EndDatum.Year And CType(TabelleFahrtenbuchGesamt.Rows(z).Item(0), Date).Month = EndDatum.Month And CType(TabelleFahrtenbuchGesamt.Rows(z).Item(0), Date).Day > EndDatum.Day Then
                             EndDatum = CType(TabelleFahrtenbuchGesamt.Rows(z).Item(0), Date)
-                        Else 'Vergleich von EndDatum mit BisDatum
-                            If CType(TabelleFahrtenbuchGesamt.Rows(z).Item(1), Date).Year > EndDatum.Year Or CType(TabelleFahrtenbuchGesamt.Rows(z).Item(1), Date).Year = EndDatum.Year And CType(TabelleFahrtenbuchGesamt.Rows(z).Item(1), Date).Month > EndDatum.Month Or CType(TabelleFahrtenbuchGesamt.Rows(z).Item(1), Date).Year = EndDatum.Year And CType(TabelleFahrtenbuchGesamt.Rows(z).Item(1), Date).Month = EndDatum.Month And CType(TabelleFahrtenbuchGesamt.Rows(z).Item(1), Date).Day > EndDatum.Day Then
-                                EndDatum = CType(TabelleFahrtenbuchGesamt.Rows(z).Item(1), Date)
-                            End If
+                        End If
+                        'Vergleich von EndDatum mit BisDatum, auch wenn VonDatum EndDatum schon erhöht hat
+                        If CType(TabelleFahrtenbuchGesamt.Rows(z).Item(1), Date).Year > EndDatum.Year Or CType(TabelleFahrtenbuchGesamt.Rows(z).Item(1), Date).Year = EndDatum.Year And CType(TabelleFahrtenbuchGesamt.Rows(z).Item(1), Date).Month > EndDatum.Month Or CType(TabelleFahrtenbuchGesamt.Rows(z).Item(1), Date).Year = EndDatum.Year And CType(TabelleFahrtenbuchGesamt.Rows(z).Item(1), Date).Month = EndDatum.Month And CType(TabelleFahrtenbuchGesamt.Rows(z).Item(1), Date).Day > EndDatum.Day Then
+                            EndDatum = CType(TabelleFahrtenbuchGesamt.Rows(z).Item(1), Date)
                         End If
                     Next
                 End If
             Else
-                If TabelleKostenGesamt.Rows.Count > 0 Then
+                If Not TabelleKostenGesamt Is Nothing AndAlso TabelleKostenGesamt.Rows.Count > 0 Then
                     ' This takes the first and last rows as the earliest and latest costs, so it
                     ' depends on TabelleKostenGesamt being sorted by the date in column 1.
                     StartDatum = TabelleKostenGesamt.Rows(0).Item(1)

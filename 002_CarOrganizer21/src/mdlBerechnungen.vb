@@ -491,9 +491,9 @@ Module mdlBerechnungen
                                 'Betrag aufzählen und Faktor anpassen
                                 Betrag += TabelleKostenGesamt.Rows.Item(CountA).Item(5) * WaehrungFaktor
                             Else
-                                ' -1 marks an unknown currency and ends the sum.
-                                Betrag = -1
-                                Exit For
+                                ' -1 marks an unknown currency and is the result, not divided.
+                                Ergebnis = -1
+                                Exit Sub
                             End If
                         End If
                     End If
@@ -654,17 +654,17 @@ Module mdlBerechnungen
                                 If Daten(CountA).KmStand > 0 Then
                                     'KM Stand enthalten
                                     VorherigergGero = Daten(CountA).KmStand
-                                    ' An entry without a reading moves the window start to the
-                                    ' month after StartDatum and counts one month fewer. The
-                                    ' window start is worked out again from StartDatum each time.
+                                    ' An entry without a reading moves the window start one month
+                                    ' on and counts one month fewer, so further entries of the
+                                    ' month it left no longer count.
                                     Exit For
                                 Else
                                     'Nochmal versuchen:
                                     'KM-Stand nächster Monat
-                                    If StartDatum.Month = 12 Then
-                                        MonatJahr(0) = StartDatum.Year + 1 : MonatJahr(1) = 1
+                                    If MonatJahr(1) = 12 Then
+                                        MonatJahr(0) = MonatJahr(0) + 1 : MonatJahr(1) = 1
                                     Else
-                                        MonatJahr(0) = StartDatum.Year : MonatJahr(1) = StartDatum.Month + 1
+                                        MonatJahr(1) = MonatJahr(1) + 1
                                     End If
                                     'Monat von Anzeige abziehen, da er leider nicht als vollmonat erwähnt werden konnte
                                     AnzahlMonate -= 1
@@ -676,8 +676,9 @@ Module mdlBerechnungen
                     'Ermitteln des Letzten vorherigen KM-Stands bzw. anfangskm - Idiotensicherung (Dies: Ich)
                     Gero = 0
                     ' Searches backwards for the last entry in the window with a reading. Index 0
-                    ' is not checked. Each entry without a reading pulls the window end back one
-                    ' month and counts one month fewer.
+                    ' is not checked. An entry without a reading pulls the window end back one
+                    ' month and counts one month fewer, so further entries of the month it left no
+                    ' longer count.
                     If VorherigergGero > 0 Then
                         'Beginenden Km-stand enthalten
                         For CountA = UBound(Daten) To 1 Step -1
@@ -691,10 +692,10 @@ Module mdlBerechnungen
                                         Exit For
                                     Else
                                         'KM-Stand vorheriger Monat
-                                        If EndDatum.Month = 1 Then
-                                            EndMonatJahr(0) = EndDatum.Year - 1 : EndMonatJahr(1) = 12
+                                        If EndMonatJahr(1) = 1 Then
+                                            EndMonatJahr(0) = EndMonatJahr(0) - 1 : EndMonatJahr(1) = 12
                                         Else
-                                            EndMonatJahr(0) = EndDatum.Year : EndMonatJahr(1) = EndDatum.Month - 1
+                                            EndMonatJahr(1) = EndMonatJahr(1) - 1
                                         End If
                                         'Monat von Anzeige abziehen, da er leider nicht als vollmonat erwähnt werden konnte
                                         AnzahlMonate -= 1

@@ -674,6 +674,13 @@ Module mdlDateiInOut
                         If TempZeile = "" Then Exit Do
                         ArrayZeile = Nothing
                         ArrayZeile = Split(TempZeile, ";")
+                        'Mehr Felder als Spalten: ein Feld mit ";" steht in Anführungszeichen (Write_CSV)
+                        If UBound(ArrayZeile) > ImportTable.Columns.Count - 1 Then
+                            Dim Zerleger As New FileIO.TextFieldParser(New StringReader(TempZeile))
+                            Zerleger.SetDelimiters(";")
+                            Zerleger.TrimWhiteSpace = False
+                            ArrayZeile = Zerleger.ReadFields
+                        End If
                         If UBound(ArrayZeile) >= 0 Then
                             DatenZeile = ImportTable.NewRow
                             For i = 0 To UBound(ArrayZeile)
@@ -691,10 +698,12 @@ Module mdlDateiInOut
                         Case Else
                             MsgBox("Datei enstpricht nicht dem definiertem Tabellenformat! Einlesen nicht möglich.", MsgBoxStyle.OkOnly, MsgTitle)
                     End Select
+                    Reader.Close()
                     Exit Sub
                 End If
                 Reader.Close()
             Catch e As Exception
+                Reader.Close()
                 MsgBox(e.Message)
             End Try
         Catch ex As Exception
@@ -723,10 +732,10 @@ Module mdlDateiInOut
                         TempZeile = ""
                         If ExportTable.Columns.Count > 1 Then
                             For k = 0 To ExportTable.Columns.Count - 2
-                                TempZeile = CStr(TempZeile & ExportTable.Rows.Item(j).Item(k) & ";")
+                                TempZeile = CStr(TempZeile & CSV_Feld(ExportTable.Rows.Item(j).Item(k)) & ";")
                             Next
                         End If
-                        TempZeile = CStr(TempZeile & ExportTable.Rows.Item(j).Item(ExportTable.Columns.Count - 1))
+                        TempZeile = CStr(TempZeile & CSV_Feld(ExportTable.Rows.Item(j).Item(ExportTable.Columns.Count - 1)))
                         Writer.WriteLine(TempZeile)
                     Next
                 End If
@@ -736,6 +745,11 @@ Module mdlDateiInOut
             MessageBox.Show(ex.Message, MsgTitle)
         End Try
     End Sub
+    'Ein Wert mit ";" wird in Anführungszeichen geschrieben (innere verdoppelt), damit seine Zeile ihre Spalten behält
+    Private Function CSV_Feld(ByVal Wert As Object) As String
+        CSV_Feld = "" & Wert
+        If InStr(CSV_Feld, ";") > 0 Then CSV_Feld = """" & Replace(CSV_Feld, """", """""") & """"
+    End Function
 
     Public Sub Read_XML(ByVal ImportTable As DataTable, ByVal Path As String) 'ImportTable wird mit Daten aus einer XMl-Datei gefüllt. 
         Try
@@ -900,6 +914,9 @@ Module mdlDateiInOut
                 End While
                 Reader1.Close()
             Catch
+                'Wie bei den weiteren Dateien: die alten Dateien bleiben und werden beim nächsten Mal erneut umgewandelt
+                If Not Reader1 Is Nothing Then Reader1.Close()
+                Exit Sub
             End Try
             'Einlesen der restlichen alten Dateien, sortieren und einreihen in Gesamttabelle
             While True
@@ -947,7 +964,7 @@ Module mdlDateiInOut
                     End While
                     Reader1.Close()
                     'Prüfen ob zu Beginn oder ans Ende der GesamtTabelle eingereiht werden muss
-                    If TempTable.Rows.Count > 0 And TabelleFahrtenbuchGesamt.Rows.Count > 0 Then
+                    If TempTable.Rows.Count > 0 Then
                         Zielindex = -1
                         For Iterator2 = 0 To TabelleFahrtenbuchGesamt.Rows.Count - 1
                             If Jahr < CDate(TabelleFahrtenbuchGesamt.Rows.Item(Iterator2).Item(0)).Year Or Jahr = CDate(TabelleFahrtenbuchGesamt.Rows.Item(Iterator2).Item(0)).Year And CDate(TempTable.Rows.Item(0).Item(0)).Month < CDate(TabelleFahrtenbuchGesamt.Rows.Item(Iterator2).Item(0)).Month Then
@@ -987,6 +1004,7 @@ Module mdlDateiInOut
                         End If
                     End If
                 Catch
+                    If Not Reader1 Is Nothing Then Reader1.Close()
                     Exit Sub
                 End Try
             End While
@@ -1032,7 +1050,7 @@ Module mdlDateiInOut
                     Reader = New StreamReader(InFile)
                     While True
                         TempZeile = Reader.ReadLine
-                        If TempZeile = "#" Then Exit While
+                        If TempZeile = "#" Or IsNothing(TempZeile) Then Exit While 'auch am Dateiende: 2.0 legt ein leeres Fahrtenbuch an
                         DatenZeile = TabelleFahrtenbuchGesamt.NewRow
                         DatenZeile.Item(0) = TempZeile
                         DatenZeile.Item(1) = Reader.ReadLine
@@ -1055,6 +1073,7 @@ Module mdlDateiInOut
                     Reader.Close()
                     File.Delete(DateiName)
                 Catch Ex As Exception
+                    If Not Reader Is Nothing Then Reader.Close()
                     Exit Sub
                 End Try
             End If
@@ -1155,7 +1174,7 @@ Module mdlDateiInOut
                     Reader2.Close()
                     File.Delete(HomePfad & "Costs\" & FileName)
                     'Prüfen ob zu Beginn oder ans Ende der GesamtTabelle eingereiht werden muss
-                    If TempTable.Rows.Count > 0 And Tabelle.Rows.Count > 0 Then
+                    If TempTable.Rows.Count > 0 Then
                         Zielindex = -1
                         For Iterator = 0 To Tabelle.Rows.Count - 1
                             If CDate(TempTable.Rows(0).Item(1)).Year < CDate(Tabelle.Rows(Iterator).Item(1)).Year Or CDate(TempTable.Rows(0).Item(1)).Year = CDate(Tabelle.Rows(Iterator).Item(1)).Year And CDate(TempTable.Rows(0).Item(1)).Month < CDate(Tabelle.Rows(Iterator).Item(1)).Month Then

@@ -220,6 +220,7 @@ Module mdlMisc
         For SpaltenNr = 0 To UBound(Daten)
             PosLeerZeichen = 1
             ZeilenAnzahl = 0
+            LeerZeichenPos = 0
             SpaltenBez = ""
             Do
                 If PosLeerZeichen = Len(Daten(SpaltenNr)) + 1 Then
@@ -227,7 +228,8 @@ Module mdlMisc
                 End If
 
                 If Mid(Daten(SpaltenNr), PosLeerZeichen, 1) = " " Or Mid(Daten(SpaltenNr), PosLeerZeichen, 1) = "-" Then
-                    LeerZeichenPos = PosLeerZeichen
+                    'Position in der angefangenen Zeile, nicht im ganzen Text
+                    LeerZeichenPos = Len(SpaltenBez) + 1
                 End If
 
                 If SpaltenBez = "" Then
@@ -357,7 +359,8 @@ Module mdlMisc
                     End If
 
                     If Mid(Daten(SpaltenNr), PosLeerZeichen, 1) = " " Or Mid(Daten(SpaltenNr), PosLeerZeichen, 1) = "-" Then
-                        LeerZeichenPos = PosLeerZeichen
+                        'Position in der angefangenen Zeile, nicht im ganzen Text
+                        LeerZeichenPos = Len(SpaltenBez) + 1
                     End If
 
                     If SpaltenBez = "" Then
@@ -392,6 +395,7 @@ Module mdlMisc
         ' the next row.
         Y_Start = Y_Start + ZeilenHoehe
 
+        HintergrundBrush.Dispose() : VorderGrundBrush.Dispose() : RahmenPen.Dispose()
     End Sub
 
     ''' <summary>
