@@ -39,9 +39,9 @@ Public Class FahrtenbuchTests
 
     ''' <summary>
     ''' Bedient frmFahrtenbuchImport samt Dateiauswahl (Monos Dialog: Dateiname ins Eingabefeld,
-    ''' dann Öffnen) und beantwortet eine folgende Meldung mit Antwort.
+    ''' dann Öffnen) und beantwortet die folgenden Meldungen der Reihe nach mit Antworten.
     ''' </summary>
-    Private Shared Function Importieren(ByVal Fb As frmFahrtenbuch, ByVal Inhalt As String, ByVal Ersetzen As Boolean, ByVal Antwort As DialogResult) As Func(Of String)
+    Private Shared Function Importieren(ByVal Fb As frmFahrtenbuch, ByVal Inhalt As String, ByVal Ersetzen As Boolean, ByVal ParamArray Antworten() As DialogResult) As Func(Of String)
         Dim Datei As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".csv")
         Dim Meldung As String = Nothing
         IO.File.WriteAllText(Datei, Inhalt)
@@ -52,10 +52,15 @@ Public Class FahrtenbuchTests
                                         For Each Feld As Control In Dialog.Controls
                                             If TypeOf Feld Is ComboBox AndAlso CType(Feld, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then Feld.Text = Datei
                                         Next
-                                        Modal_Bearbeiten(Sub(Box)
-                                                        Meldung = Box.Text
-                                                        Box.DialogResult = Antwort
-                                                    End Sub)
+                                        Dim Beantworten As Action(Of Integer) = Nothing
+                                        Beantworten = Sub(k)
+                                                          Modal_Bearbeiten(Sub(Box)
+                                                                               Meldung = Box.Text
+                                                                               If k < UBound(Antworten) Then Beantworten(k + 1)
+                                                                               Box.DialogResult = Antworten(k)
+                                                                           End Sub)
+                                                      End Sub
+                                        Beantworten(0)
                                         CType(Dialog.AcceptButton, Button).PerformClick()
                                     End Sub)
                         Import.cmdOK.PerformClick()
@@ -185,6 +190,22 @@ Public Class FahrtenbuchTests
         Assert.Equal(New Date(2026, 6, 4, 18, 30, 0), Zeile(1))
         Assert.Equal("260", TabelleFahrtenbuchAnzeige.Rows(1).Item(3))
         Assert.Equal("150", TabelleFahrtenbuchGesamt.Rows(0).Item(3))
+
+        ' Ohne km-Ende tut OK nichts: der Dialog bleibt offen, die Fahrt wie sie war.
+        Dim Offen As Boolean
+        Fb.grdFahrtenbuch.CurrentCell = Fb.grdFahrtenbuch.Rows(1).Cells(0)
+        Modal_Bearbeiten(Sub(Fenster)
+                             Dim Aendern As frmFahrtenbuchAendern = Fenster
+                             Aendern.txtKmEnde.Text = ""
+                             Aendern.txtEndeZeit.Text = "20:00"
+                             Aendern.cmdOK.PerformClick()
+                             Offen = Aendern.Visible
+                             Aendern.cmdAbbrechen.PerformClick()
+                         End Sub)
+        Fb.cmdAendern.PerformClick()
+        Assert.True(Offen)
+        Assert.Equal("150|260|110|Köln|Kunde|", Felder(TabelleFahrtenbuchGesamt.Rows(1)))
+        Assert.Equal(New Date(2026, 6, 4, 18, 30, 0), TabelleFahrtenbuchGesamt.Rows(1).Item(1))
         Fb.Close()
         Assert.Contains("260", IO.File.ReadAllText(CoDatei))
     End Sub
@@ -224,6 +245,16 @@ Public Class FahrtenbuchTests
         Assert.Equal(MsgTitle, Meldung())
         Assert.Equal(0, TabelleFahrtenbuchGesamt.Rows.Count)
         Assert.False(AenderungFahrtenbuch)
+
+        ' Auch beim Ersetzen (nach der Rückfrage) bleibt das Fahrtenbuch, wenn die Datei nicht lesbar ist.
+        TabelleFahrtenbuchGesamt.Rows.Add(New Date(2026, 6, 3, 8, 0, 0), New Date(2026, 6, 3, 9, 0, 0), "100", "150", "50", "Bonn", "", "")
+        Meldung = Importieren(Fb, "Start;Reiseziel" & vbCrLf & "20.06.2026 07:00;Ersatz" & vbCrLf & "gestern;Bonn" & vbCrLf, True, DialogResult.Yes, DialogResult.OK)
+        Assert.Equal(MsgTitle, Meldung())
+        Assert.Equal(1, TabelleFahrtenbuchGesamt.Rows.Count)
+        Assert.Equal("Bonn", TabelleFahrtenbuchGesamt.Rows(0).Item(5))
+        Meldung = Importieren(Fb, "", True, DialogResult.Yes, DialogResult.OK)
+        Assert.Equal(MsgTitle, Meldung())
+        Assert.Equal(1, TabelleFahrtenbuchGesamt.Rows.Count)
         Fb.Close()
     End Sub
 
@@ -249,6 +280,19 @@ Public Class FahrtenbuchTests
         Assert.Equal(17, Zeilen.Length)
         Assert.Equal("Messe", Zeilen(14))
         Fb.Close()
+
+        ' Ohne das Löschen leerer Dateien vorher: eine leere erste Jahresdatei verliert die Fahrten
+        ' der nächsten nicht, und eine unlesbare spätere lässt alle alten Dateien stehen.
+        Dim Ordner As String = HomePfad & "DriverLog\"
+        Dim Folge = Dateien_in_Dir_Folge(Ordner, "1_Fahrtenbuch*.km", "#", "1_Fahrtenbuch_2001.km", "1_Fahrtenbuch_2002.km")
+        IO.File.WriteAllLines(Ordner & Folge(1), {"07.03. 08:15", "07.03. 09:45", "10000", "10080", "80", "Köln", "Kunde", "", "#"})
+        Read_Fahrtenbuch()
+        Assert.Equal(1, TabelleFahrtenbuchGesamt.Rows.Count)
+        Assert.Empty(IO.Directory.GetFiles(Ordner, "*.km"))
+        Folge = Dateien_in_Dir_Folge(Ordner, "1_Fahrtenbuch*.km", "31.02. 08:00", "1_Fahrtenbuch_2001.km", "1_Fahrtenbuch_2002.km")
+        IO.File.WriteAllLines(Ordner & Folge(0), {"07.03. 08:15", "07.03. 09:45", "10000", "10080", "80", "Köln", "Kunde", "", "#"})
+        Read_Fahrtenbuch()
+        Assert.Equal(2, IO.Directory.GetFiles(Ordner, "*.km").Length)
     End Sub
 
     <Fact>

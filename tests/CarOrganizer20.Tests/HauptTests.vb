@@ -143,6 +143,13 @@ Public Class HauptTests
         Haupt = Haupt_Oeffnen(#3/1/2024#)
         Assert.Equal({"Wäsche", "Inspektion"}, Texte(2))
         Haupt.Close()
+
+        ' Eine leere Monatsdatei, die Dir vor den anderen liefert, verdeckt deren Kosten nicht.
+        Dim Maerz As String = IO.File.ReadAllText(HomePfad & "Costs\0_Kosten_2024_3.km")
+        Dim Folge = Dateien_in_Dir_Folge(HomePfad & "Costs\", "0_Kosten*.km", "", "0_Kosten_2024_1.km", "0_Kosten_2024_3.km")
+        IO.File.WriteAllText(HomePfad & "Costs\" & Folge(1), Maerz)
+        Read_KostenGesamt(TabelleKostenGesamt, 0)
+        Assert.Equal(2, TabelleKostenGesamt.Rows.Count)
     End Sub
 
     <Fact>

@@ -206,6 +206,30 @@ Public Class AuswertungTests
         Assert.Equal(-1.0!, KostenUebersicht.SummeSonstiges)               'XYZ vor 20,00 EUR
         Assert.Equal("Fehler", Ausw.lblGesamtKostWert.Text)
         Ausw.Close()
+        Dim Monatsmittel As Single
+        DurchschnittsWerte_Gesamt(Monatsmittel, #1/1/2024#, #4/30/2024#)  'vier volle Monate
+        Assert.Equal(-1.0!, Monatsmittel)
+    End Sub
+
+    <Fact>
+    Public Sub Fahrstrecke_pro_Monat_ohne_km_Stand_am_Rand_des_Zeitraums()
+        Neuer_HomePfad()
+        Dim Streckenmittel As Single
+        ' Zwei Tankungen ohne km-Stand im ersten vollen Monat (Januar): er fällt weg, es zählen
+        ' Februar bis April mit 3000 km.
+        Dim Daten() As Verbrauch = {New Verbrauch With {.Datum = #12/20/2023#}, New Verbrauch With {.Datum = #1/5/2024#},
+                                    New Verbrauch With {.Datum = #1/20/2024#}, New Verbrauch With {.Datum = #2/5/2024#, .KmStand = 10000},
+                                    New Verbrauch With {.Datum = #4/10/2024#, .KmStand = 13000}}
+        GlobalKraftstVerbrauch = Daten
+        DurchschnittsWerte_Fahrstrecke(Daten, 0, Streckenmittel, #12/15/2023#, #4/30/2024#)
+        Assert.Equal(1000.0!, Streckenmittel)
+        ' Zwei ohne km-Stand im letzten vollen Monat (April): es zählen Januar bis März.
+        Daten = {New Verbrauch With {.Datum = #12/25/2023#, .KmStand = 9000}, New Verbrauch With {.Datum = #1/10/2024#, .KmStand = 10000},
+                 New Verbrauch With {.Datum = #3/5/2024#, .KmStand = 12000}, New Verbrauch With {.Datum = #4/10/2024#},
+                 New Verbrauch With {.Datum = #4/20/2024#}}
+        GlobalKraftstVerbrauch = Daten
+        DurchschnittsWerte_Fahrstrecke(Daten, 0, Streckenmittel, #1/1/2024#, #5/15/2024#)
+        Assert.Equal(1000.0!, Streckenmittel)
     End Sub
 
     <Fact>

@@ -72,6 +72,16 @@ Public Class FahrtenbuchTests
         F.mnuBenutzerdef.PerformClick()
         Assert.True(ZeigeAlleDaten)
         Assert.Equal(3, TabelleFahrtenbuchAnzeige.Rows.Count)
+
+        ' Alle Daten reichen bis zum Ende der letzten Fahrt, auch wenn sie Tage nach ihrem Start endet.
+        TabelleFahrtenbuchGesamt.Rows.Add(#12/20/2026 8:00:00 AM#, #12/23/2026 6:00:00 PM#, "150", "900", "750", "Privat", "Rom", "", "")
+        Modal_Bearbeiten(Sub(Fenster)
+                             Dim Zeitraum As frmMiscZeitrBenDef = Fenster
+                             Zeitraum.chkAlleDaten.Checked = True
+                             Zeitraum.cmdOK.PerformClick()
+                         End Sub)
+        F.mnuBenutzerdef.PerformClick()
+        Assert.Equal(#12/23/2026#, AnzeigeEndDatum.Date)
         F.Close()
     End Sub
 
@@ -166,6 +176,36 @@ Public Class FahrtenbuchTests
         F.cmdAendern.PerformClick()
         Assert.Equal("04.12.2026 08:00:00;04.12.2026 09:00:00;150;200;50;Privat;D;E;", Csv_Zeilen(2))
         Assert.Equal("50", TabelleFahrtenbuchAnzeige.Rows(1).Item(4))
+
+        ' Ein leeres km-Feld: OK tut nichts, der Dialog bleibt mit der Änderung offen.
+        Dim Offen As Boolean
+        F.grdFahrtenbuch.ClearSelection()
+        F.grdFahrtenbuch.Rows(1).Selected = True
+        Modal_Bearbeiten(Sub(Fenster)
+                             Dim Aendern As frmFahrtenbuchAendern = Fenster
+                             Aendern.txtKmEnde.Text = ""
+                             Aendern.cmdOK.PerformClick()
+                             Offen = Aendern.Visible
+                             Aendern.cmdAbbrechen.PerformClick()
+                         End Sub)
+        F.cmdAendern.PerformClick()
+        Assert.True(Offen)
+        Assert.Equal("200", TabelleFahrtenbuchGesamt.Rows(1).Item(3))
+        F.Close()
+
+        ' Zwei Fahrten, die sich nur in den besuchten Personen unterscheiden: geändert wird die gewählte.
+        Fahrzeug_Anlegen("05.12.2026 08:00:00;05.12.2026 09:00:00;100;150;50;Privat;D;E;Frau A",
+                         "05.12.2026 08:00:00;05.12.2026 09:00:00;100;150;50;Privat;D;E;Herr B")
+        F = Fahrtenbuch_Oeffnen()
+        F.grdFahrtenbuch.ClearSelection()
+        F.grdFahrtenbuch.Rows(1).Selected = True
+        Modal_Bearbeiten(Sub(Fenster)
+                             Dim Aendern As frmFahrtenbuchAendern = Fenster
+                             Aendern.txtReiseZweck.Text = "Besuch"
+                             Aendern.cmdOK.PerformClick()
+                         End Sub)
+        F.cmdAendern.PerformClick()
+        Assert.Equal({"E", "Besuch"}, {TabelleFahrtenbuchGesamt.Rows(0).Item(7), TabelleFahrtenbuchGesamt.Rows(1).Item(7)})
         F.Close()
     End Sub
 
@@ -267,6 +307,12 @@ Public Class FahrtenbuchTests
             Assert.IsNotType(Of PBar)(Fenster)
         Next
         F.Close()
+
+        ' 2.0 legt für ein Fahrzeug ohne Fahrten ein leeres Fahrtenbuch an: es wird umgewandelt und
+        ' gelöscht, sonst ersetzte es bei jedem Start die Fahrten der CSV-Datei.
+        IO.File.WriteAllText(Ordner & "0_Fahrtenbuch.co", "")
+        Read_Fahrtenbuch()
+        Assert.False(IO.File.Exists(Ordner & "0_Fahrtenbuch.co"))
     End Sub
 
     <Fact>
@@ -352,6 +398,21 @@ Public Class FahrtenbuchTests
         Assert.Equal(2, TabelleFahrtenbuchGesamt.Rows.Count)
         Assert.Equal(#3/7/2004 8:15:00 AM#, TabelleFahrtenbuchGesamt.Rows(0).Item(0))
         Assert.Equal({"Geschäftlich", "Bonn", "Termin", "Vogt"}, {TabelleFahrtenbuchGesamt.Rows(1).Item(5), TabelleFahrtenbuchGesamt.Rows(1).Item(6), TabelleFahrtenbuchGesamt.Rows(1).Item(7), TabelleFahrtenbuchGesamt.Rows(1).Item(8)})
+
+        ' Eine leere erste Jahresdatei verliert die Fahrten der nächsten nicht; eine unlesbare erste
+        ' lässt alle alten Dateien stehen.
+        Dim Fahrt As String() = {"2.5. 07:05", "2.5. 09:40", "61000", "61150", "150", "Bonn", "Termin", "Vogt", "#"}
+        Dim Folge = Dateien_in_Dir_Folge(Ordner, "0_Fahrtenbuch*.km", "#", "0_Fahrtenbuch_2001.km", "0_Fahrtenbuch_2002.km")
+        IO.File.WriteAllLines(Ordner & Folge(1), Fahrt)
+        Read_Fahrtenbuch()
+        Assert.Equal(1, TabelleFahrtenbuchGesamt.Rows.Count)
+        Folge = Dateien_in_Dir_Folge(Ordner, "0_Fahrtenbuch*.km", "31.02. 08:00", "0_Fahrtenbuch_2001.km", "0_Fahrtenbuch_2002.km")
+        IO.File.WriteAllLines(Ordner & Folge(1), Fahrt)
+        Read_Fahrtenbuch()
+        Assert.Equal(2, IO.Directory.GetFiles(Ordner, "*.km").Length)
+        For Each Fenster As Form In New ArrayList(Application.OpenForms)
+            If TypeOf Fenster Is PBar Then Fenster.Close()
+        Next
     End Sub
 
 End Class

@@ -106,6 +106,16 @@ Public Class HauptTests
         Assert.True(ZeigeAlleDaten)
         Assert.Equal(3, Haupt.grdKosten.Rows.Count)
         Haupt.Close()
+
+        ' Ohne geladene Kostentabelle (Load prüft das auch) gilt bei "Alle Daten" das eingefügte Datum.
+        TabelleKostenGesamt = Nothing
+        Dim Dialog As New frmMiscZeitrBenDef With {.StartDatum = Today.AddDays(-3), .EndDatum = Today.AddDays(-3), .AufrufForm = "Kosten"}
+        Modal_Bearbeiten(Sub(f)
+                             Dialog.chkAlleDaten.Checked = True
+                             Dialog.cmdOK.PerformClick()
+                         End Sub)
+        Dialog.ShowDialog()
+        Assert.Equal(Datum, Dialog.EndDatum)
     End Sub
 
     <Fact>
@@ -224,6 +234,14 @@ Public Class HauptTests
         Haupt.cmdAendern.PerformClick()
         Assert.Equal(1, TabelleKostenGesamt.Select("Bemerkungen_1 = 'Versicherung'").Length)
         Haupt.Close()
+
+        ' Ohne das Löschen vorher: eine leere erste Monatsdatei verliert die Kosten der nächsten nicht.
+        Dim Folge = Dateien_in_Dir_Folge(HomePfad & "Costs\", "1_Kosten*.km", "", "1_Kosten_2001_1.km", "1_Kosten_2001_2.km")
+        IO.File.WriteAllText(HomePfad & "Costs\" & Folge(1), "$" & vbCrLf & "Service" & vbCrLf & "10.02.2001" & vbCrLf & "Öl" & vbCrLf & "#" & vbCrLf & "#" & vbCrLf & "50,00" & vbCrLf & "EUR" & vbCrLf)
+        Dim Tabelle As DataTable = Nothing
+        Read_Kosten(Tabelle, 1)
+        Assert.Equal(1, Tabelle.Rows.Count)
+        Assert.Equal("Öl", Tabelle.Rows(0).Item(2))
     End Sub
 
     <Fact>
@@ -291,12 +309,27 @@ Public Class HauptTests
         Read_Kosten(Tabelle, 1)
         Tabelle.Rows.Add("Tanken", New Date(2026, 3, 1), "12000", "40,5", True, 60.5F, "EUR")
         Tabelle.Rows.Add("Service", New Date(2026, 3, 2), "Inspektion", "", False, 120.0F, "USD")
+        ' Eine Bemerkung mit ";" (so fügt auch die Umwandlung von 2.0 Zeilen zusammen) bleibt in ihrer Spalte.
+        Tabelle.Rows.Add("Service", New Date(2026, 3, 3), "Öl; ""Filter""", "", False, 80.0F, "EUR")
+        Tabelle.Rows.Add("Sonstiges", New Date(2026, 3, 4), "Parken", "", False, 3.0F, "EUR")
         Write_Kosten(Tabelle, 1)
         Dim Gelesen As DataTable = Nothing
+        Dim Meldung As Func(Of String) = Modal_Beantworten(DialogResult.OK)
         Read_Kosten(Gelesen, 1)
-        Assert.Equal(2, Gelesen.Rows.Count)
-        Assert.Equal(Tabelle.Rows(0).ItemArray, Gelesen.Rows(0).ItemArray)
-        Assert.Equal(Tabelle.Rows(1).ItemArray, Gelesen.Rows(1).ItemArray)
+        Assert.True(Kein_Modal_Erschienen(Meldung))
+        Assert.Equal(4, Gelesen.Rows.Count)
+        For i As Integer = 0 To 3
+            Assert.Equal(Tabelle.Rows(i).ItemArray, Gelesen.Rows(i).ItemArray)
+        Next
+
+        ' Eine Datei mit fremdem Kopf wird gemeldet und nicht gelesen; sie bleibt danach beschreibbar.
+        IO.File.WriteAllText(HomePfad & "Costs\1_Kosten.csv", "Datum;Betrag" & vbCrLf & "03.03.2026;80" & vbCrLf)
+        Modal_Beantworten(DialogResult.OK)
+        Read_Kosten(Gelesen, 1)
+        Assert.Equal(0, Gelesen.Rows.Count)
+        Meldung = Modal_Beantworten(DialogResult.OK)
+        Write_Kosten(Tabelle, 1)
+        Assert.True(Kein_Modal_Erschienen(Meldung))
     End Sub
 
     <Fact>

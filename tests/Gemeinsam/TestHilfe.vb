@@ -22,6 +22,23 @@ Partial Module TestHilfe
     Partial Private Sub Zustand_Zuruecksetzen()
     End Sub
 
+    ''' <summary>
+    ''' Legt die Dateien Namen mit Inhalt in Ordner an und gibt sie in der Reihenfolge zurück, in der
+    ''' Dir(Ordner &amp; Muster) sie liefert; sie hängt vom Dateisystem ab.
+    ''' </summary>
+    Public Function Dateien_in_Dir_Folge(ByVal Ordner As String, ByVal Muster As String, ByVal Inhalt As String, ByVal ParamArray Namen() As String) As List(Of String)
+        Dim Folge As New List(Of String)
+        For Each Name As String In Namen
+            IO.File.WriteAllText(Ordner & Name, Inhalt)
+        Next
+        Dim Datei As String = Dir(Ordner & Muster, FileAttribute.Normal)
+        While Datei <> ""
+            Folge.Add(Datei)
+            Datei = Dir()
+        End While
+        Return Folge
+    End Function
+
     'Ruft einen Handler hinter der Vollversions-Sperre direkt auf
     Public Sub Handler(ByVal Form As Form, ByVal Name As String)
         Form.GetType().GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form, {Form, EventArgs.Empty})
