@@ -171,20 +171,24 @@ Public Class FahrtenbuchTests
         Fb.Close()
     End Sub
 
+    ''' <summary>Wählt die Gitterzeile und bedient den Dialog "Ändern" mit Aktion.</summary>
+    Private Shared Sub Zeile_Aendern(ByVal Fb As frmFahrtenbuch, ByVal Zeile As Integer, ByVal Aktion As Action(Of frmFahrtenbuchAendern))
+        Fb.grdFahrtenbuch.CurrentCell = Fb.grdFahrtenbuch.Rows(Zeile).Cells(0)
+        Modal_Bearbeiten(Sub(Fenster) Aktion(CType(Fenster, frmFahrtenbuchAendern)))
+        Fb.cmdAendern.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub Fahrt_aendern()
         Fahrzeug_Anlegen()
         Fahrten_Schreiben({New Date(2026, 6, 3, 8, 0, 0), "100", "150", "Bonn"},
                           {New Date(2026, 6, 4, 8, 0, 0), "150", "200", "Köln"})
         Dim Fb = Oeffnen()
-        Fb.grdFahrtenbuch.CurrentCell = Fb.grdFahrtenbuch.Rows(1).Cells(0)
-        Modal_Bearbeiten(Sub(Fenster)
-                             Dim Aendern As frmFahrtenbuchAendern = Fenster
-                             Aendern.txtKmEnde.Text = "260"
-                             Aendern.txtEndeZeit.Text = "18:30"
-                             Aendern.cmdOK.PerformClick()
-                         End Sub)
-        Fb.cmdAendern.PerformClick()
+        Zeile_Aendern(Fb, 1, Sub(Aendern)
+                                 Aendern.txtKmEnde.Text = "260"
+                                 Aendern.txtEndeZeit.Text = "18:30"
+                                 Aendern.cmdOK.PerformClick()
+                             End Sub)
         Dim Zeile = TabelleFahrtenbuchGesamt.Rows(1)
         Assert.Equal("150|260|110|Köln|Kunde|", Felder(Zeile))
         Assert.Equal(New Date(2026, 6, 4, 18, 30, 0), Zeile(1))
@@ -193,16 +197,13 @@ Public Class FahrtenbuchTests
 
         ' Ohne km-Ende tut OK nichts: der Dialog bleibt offen, die Fahrt wie sie war.
         Dim Offen As Boolean
-        Fb.grdFahrtenbuch.CurrentCell = Fb.grdFahrtenbuch.Rows(1).Cells(0)
-        Modal_Bearbeiten(Sub(Fenster)
-                             Dim Aendern As frmFahrtenbuchAendern = Fenster
-                             Aendern.txtKmEnde.Text = ""
-                             Aendern.txtEndeZeit.Text = "20:00"
-                             Aendern.cmdOK.PerformClick()
-                             Offen = Aendern.Visible
-                             Aendern.cmdAbbrechen.PerformClick()
-                         End Sub)
-        Fb.cmdAendern.PerformClick()
+        Zeile_Aendern(Fb, 1, Sub(Aendern)
+                                 Aendern.txtKmEnde.Text = ""
+                                 Aendern.txtEndeZeit.Text = "20:00"
+                                 Aendern.cmdOK.PerformClick()
+                                 Offen = Aendern.Visible
+                                 Aendern.cmdAbbrechen.PerformClick()
+                             End Sub)
         Assert.True(Offen)
         Assert.Equal("150|260|110|Köln|Kunde|", Felder(TabelleFahrtenbuchGesamt.Rows(1)))
         Assert.Equal(New Date(2026, 6, 4, 18, 30, 0), TabelleFahrtenbuchGesamt.Rows(1).Item(1))

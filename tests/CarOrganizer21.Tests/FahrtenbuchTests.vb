@@ -64,15 +64,6 @@ Public Class FahrtenbuchTests
         Assert.False(F.mnuMonat.Checked Or F.mnuJahr.Checked)
         Assert.Equal(2, TabelleFahrtenbuchAnzeige.Rows.Count)
 
-        Modal_Bearbeiten(Sub(Fenster)
-                             Dim Zeitraum As frmMiscZeitrBenDef = Fenster
-                             Zeitraum.chkAlleDaten.Checked = True
-                             Zeitraum.cmdOK.PerformClick()
-                         End Sub)
-        F.mnuBenutzerdef.PerformClick()
-        Assert.True(ZeigeAlleDaten)
-        Assert.Equal(3, TabelleFahrtenbuchAnzeige.Rows.Count)
-
         ' Alle Daten reichen bis zum Ende der letzten Fahrt, auch wenn sie Tage nach ihrem Start endet.
         TabelleFahrtenbuchGesamt.Rows.Add(#12/20/2026 8:00:00 AM#, #12/23/2026 6:00:00 PM#, "150", "900", "750", "Privat", "Rom", "", "")
         Modal_Bearbeiten(Sub(Fenster)
@@ -81,6 +72,8 @@ Public Class FahrtenbuchTests
                              Zeitraum.cmdOK.PerformClick()
                          End Sub)
         F.mnuBenutzerdef.PerformClick()
+        Assert.True(ZeigeAlleDaten)
+        Assert.Equal(4, TabelleFahrtenbuchAnzeige.Rows.Count)
         Assert.Equal(#12/23/2026#, AnzeigeEndDatum.Date)
         F.Close()
     End Sub
@@ -160,35 +153,35 @@ Public Class FahrtenbuchTests
         F.Close()
     End Sub
 
+    ''' <summary>Markiert die Gitterzeile und bedient den Dialog "Ändern" mit Aktion.</summary>
+    Private Sub Zeile_Aendern(ByVal F As frmFahrtenbuch, ByVal Zeile As Integer, ByVal Aktion As Action(Of frmFahrtenbuchAendern))
+        F.grdFahrtenbuch.ClearSelection()
+        F.grdFahrtenbuch.Rows(Zeile).Selected = True
+        Modal_Bearbeiten(Sub(Fenster) Aktion(CType(Fenster, frmFahrtenbuchAendern)))
+        F.cmdAendern.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub Aendern_schreibt_und_zeigt_neu()
         Neuer_HomePfad()
         Fahrzeug_Anlegen("03.12.2026 08:00:00;03.12.2026 09:00:00;100;150;50;Geschäftlich;A;B;C",
                          "04.12.2026 08:00:00;04.12.2026 09:00:00;150;180;30;Privat;D;E;")
         Dim F As frmFahrtenbuch = Fahrtenbuch_Oeffnen()
-        F.grdFahrtenbuch.ClearSelection()
-        F.grdFahrtenbuch.Rows(1).Selected = True
-        Modal_Bearbeiten(Sub(Fenster)
-                             Dim Aendern As frmFahrtenbuchAendern = Fenster
-                             Aendern.txtKmEnde.Text = "200"
-                             Aendern.cmdOK.PerformClick()
-                         End Sub)
-        F.cmdAendern.PerformClick()
+        Zeile_Aendern(F, 1, Sub(Aendern)
+                                Aendern.txtKmEnde.Text = "200"
+                                Aendern.cmdOK.PerformClick()
+                            End Sub)
         Assert.Equal("04.12.2026 08:00:00;04.12.2026 09:00:00;150;200;50;Privat;D;E;", Csv_Zeilen(2))
         Assert.Equal("50", TabelleFahrtenbuchAnzeige.Rows(1).Item(4))
 
         ' Ein leeres km-Feld: OK tut nichts, der Dialog bleibt mit der Änderung offen.
         Dim Offen As Boolean
-        F.grdFahrtenbuch.ClearSelection()
-        F.grdFahrtenbuch.Rows(1).Selected = True
-        Modal_Bearbeiten(Sub(Fenster)
-                             Dim Aendern As frmFahrtenbuchAendern = Fenster
-                             Aendern.txtKmEnde.Text = ""
-                             Aendern.cmdOK.PerformClick()
-                             Offen = Aendern.Visible
-                             Aendern.cmdAbbrechen.PerformClick()
-                         End Sub)
-        F.cmdAendern.PerformClick()
+        Zeile_Aendern(F, 1, Sub(Aendern)
+                                Aendern.txtKmEnde.Text = ""
+                                Aendern.cmdOK.PerformClick()
+                                Offen = Aendern.Visible
+                                Aendern.cmdAbbrechen.PerformClick()
+                            End Sub)
         Assert.True(Offen)
         Assert.Equal("200", TabelleFahrtenbuchGesamt.Rows(1).Item(3))
         F.Close()
@@ -197,14 +190,10 @@ Public Class FahrtenbuchTests
         Fahrzeug_Anlegen("05.12.2026 08:00:00;05.12.2026 09:00:00;100;150;50;Privat;D;E;Frau A",
                          "05.12.2026 08:00:00;05.12.2026 09:00:00;100;150;50;Privat;D;E;Herr B")
         F = Fahrtenbuch_Oeffnen()
-        F.grdFahrtenbuch.ClearSelection()
-        F.grdFahrtenbuch.Rows(1).Selected = True
-        Modal_Bearbeiten(Sub(Fenster)
-                             Dim Aendern As frmFahrtenbuchAendern = Fenster
-                             Aendern.txtReiseZweck.Text = "Besuch"
-                             Aendern.cmdOK.PerformClick()
-                         End Sub)
-        F.cmdAendern.PerformClick()
+        Zeile_Aendern(F, 1, Sub(Aendern)
+                                Aendern.txtReiseZweck.Text = "Besuch"
+                                Aendern.cmdOK.PerformClick()
+                            End Sub)
         Assert.Equal({"E", "Besuch"}, {TabelleFahrtenbuchGesamt.Rows(0).Item(7), TabelleFahrtenbuchGesamt.Rows(1).Item(7)})
         F.Close()
     End Sub
