@@ -101,7 +101,7 @@ Module mdlBerechnungen
     Public Sub DurchschnittsWerte_Gesamt(ByRef Ergebnis As Single, ByVal StartDatum() As Integer, ByVal EndDatum() As Integer)
         Dim i, AnzahlMonate, AnzahlTage As Integer
         Dim Betrag As Single = 0
-        Dim Von, Bis, Zeile As Date
+        Dim Von, Bis, ZeilenDatum As Date
         Dim o_Kalender As New System.Globalization.GregorianCalendar()
 
         Ergebnis = 0
@@ -116,8 +116,8 @@ Module mdlBerechnungen
             Bis = Bis.AddMonths(1).AddDays(-1)
 
             For i = 0 To TabelleKostenGesamt.Rows.Count - 1
-                Zeile = CDate(TabelleKostenGesamt.Rows(i).Item(1)).Date
-                If Zeile >= Von And Zeile <= Bis Then
+                ZeilenDatum = CDate(TabelleKostenGesamt.Rows(i).Item(1)).Date
+                If ZeilenDatum >= Von And ZeilenDatum <= Bis Then
                     Call Berechne_Summe(Betrag, TabelleKostenGesamt.Rows(i).Item(4), TabelleKostenGesamt.Rows(i).Item(5))
                     If Betrag = -1 Then
                         Ergebnis = -1

@@ -459,7 +459,7 @@ Skip:
             Try
                 Dim Stream As New IO.FileStream(Pfad, IO.FileMode.Open, IO.FileAccess.Read)
                 Dim Reader As New IO.StreamReader(Stream)
-                Dim BemAktuell As DataRow
+                Dim KostAktuell As DataRow
                 Dim Eingabe As String
                 DateiVorhanden = True
                 ' A record is "$", cost type, date, one or more remark lines closed by "#", a
@@ -467,21 +467,21 @@ Skip:
                 ' e.g. "Oil" and "Filter" become "Oil; Filter".
                 Do
                     If Reader.ReadLine = "$" Then
-                        BemAktuell = TempTabelle.NewRow
-                        BemAktuell(0) = Reader.ReadLine
-                        BemAktuell(1) = CDate(Reader.ReadLine)
-                        BemAktuell(2) = Reader.ReadLine
+                        KostAktuell = TempTabelle.NewRow
+                        KostAktuell(0) = Reader.ReadLine
+                        KostAktuell(1) = CDate(Reader.ReadLine)
+                        KostAktuell(2) = Reader.ReadLine
                         Eingabe = Reader.ReadLine
                         Do While Not (Eingabe = "#")
-                            BemAktuell(2) = BemAktuell(2) & "; " & Eingabe
+                            KostAktuell(2) = KostAktuell(2) & "; " & Eingabe
                             Eingabe = Reader.ReadLine
                         Loop
-                        BemAktuell(3) = Reader.ReadLine
+                        KostAktuell(3) = Reader.ReadLine
                         ' The amount is kept as text with two decimals in the current culture,
                         ' e.g. 12.5 becomes "12.50" or "12,50".
-                        BemAktuell(4) = Format(CSng(Reader.ReadLine), "0.00")
-                        BemAktuell(5) = Reader.ReadLine
-                        TempTabelle.Rows.Add(BemAktuell)
+                        KostAktuell(4) = Format(CSng(Reader.ReadLine), "0.00")
+                        KostAktuell(5) = Reader.ReadLine
+                        TempTabelle.Rows.Add(KostAktuell)
                     ElseIf Reader.ReadLine = "" Then
                         If TempTabelle.Rows.Count = 0 Then DateiVorhanden = False
                         Exit Do
@@ -947,37 +947,37 @@ Skip:
     Public Sub Del_AlteDaten(ByVal OrdnerName As String, ByVal Endung As String)
         Dim Datei As String
         Dim i, ii As Integer
-        Dim Amateur As String
+        Dim DFzgID As String
 
         If Not (IsNothing(LoeschenFzgID)) Then
             Datei = Dir(HomePfad & OrdnerName & "\*" & Endung, FileAttribute.Normal)    'DriverLog: Endung = "_Fahrtenbuch.co"
             If Datei = "" Then Exit Sub
-            Amateur = ""
+            DFzgID = ""
             ii = 1
             Do
                 ' Collects the characters before the first "_", e.g. "12" from
                 ' "12_Kosten_2020_3.km". File names must contain "_" and start with a number for
                 ' CDbl.
                 If Mid(Datei, ii, 1) = "_" Then Exit Do
-                Amateur = Amateur & Mid(Datei, ii, 1)
+                DFzgID = DFzgID & Mid(Datei, ii, 1)
                 ii = ii + 1
             Loop
             For i = 0 To UBound(LoeschenFzgID)
-                If CDbl(Amateur) = LoeschenFzgID(i) Then IO.File.Delete(HomePfad & OrdnerName & "\" & Datei)
+                If CDbl(DFzgID) = LoeschenFzgID(i) Then IO.File.Delete(HomePfad & OrdnerName & "\" & Datei)
             Next
 
             Do                                                                          'Dir-Durchlauf-Endlosschleife
                 Datei = Dir()                                                           'alle weiteren Dateien
                 If Datei = "" Then Exit Do
                 ii = 1
-                Amateur = ""
+                DFzgID = ""
                 Do
                     If Mid(Datei, ii, 1) = "_" Then Exit Do
-                    Amateur = Amateur & Mid(Datei, ii, 1)
+                    DFzgID = DFzgID & Mid(Datei, ii, 1)
                     ii = ii + 1
                 Loop
                 For i = 0 To UBound(LoeschenFzgID)
-                    If CDbl(Amateur) = LoeschenFzgID(i) Then IO.File.Delete(HomePfad & OrdnerName & "\" & Datei)
+                    If CDbl(DFzgID) = LoeschenFzgID(i) Then IO.File.Delete(HomePfad & OrdnerName & "\" & Datei)
                 Next
             Loop
         End If
@@ -1043,7 +1043,6 @@ Skip:
         Dim Datei As String
         Dim i, ii As Integer
         Dim Eingabe As String
-        Dim Temp As Date
         Dim Hour, Min, Jahr, Monat, Tag As Integer
         Dim Konvertierung As DataTable
         Dim FbAktuell As DataRow
@@ -1081,12 +1080,10 @@ Skip:
                         ' The old lines carry no year; the Date uses Jahr from the file name with
                         ' Monat, Tag, Hour and Min as left by Erm_DatumZeit_Fahrtenbuch_Alt.
                         Erm_DatumZeit_Fahrtenbuch_Alt(Eingabe, Monat, Tag, Hour, Min)
-                        Temp = New Date(Jahr, Monat, Tag, Hour, Min, 0)
-                        FbAktuell.Item(0) = Temp
+                        FbAktuell.Item(0) = New Date(Jahr, Monat, Tag, Hour, Min, 0)
                         Eingabe = Reader.ReadLine
                         Erm_DatumZeit_Fahrtenbuch_Alt(Eingabe, Monat, Tag, Hour, Min)
-                        Temp = New Date(Jahr, Monat, Tag, Hour, Min, 0)
-                        FbAktuell.Item(1) = Temp
+                        FbAktuell.Item(1) = New Date(Jahr, Monat, Tag, Hour, Min, 0)
                         FbAktuell.Item(2) = Reader.ReadLine
                         FbAktuell.Item(3) = Reader.ReadLine
                         FbAktuell.Item(4) = Reader.ReadLine
@@ -1126,12 +1123,10 @@ Skip:
                             If Eingabe = "#" Then Exit Do
                             FbAktuell = Konvertierung.NewRow
                             Erm_DatumZeit_Fahrtenbuch_Alt(Eingabe, Monat, Tag, Hour, Min)
-                            Temp = New Date(Jahr, Monat, Tag, Hour, Min, 0)
-                            FbAktuell.Item(0) = Temp
+                            FbAktuell.Item(0) = New Date(Jahr, Monat, Tag, Hour, Min, 0)
                             Eingabe = Reader.ReadLine
                             Erm_DatumZeit_Fahrtenbuch_Alt(Eingabe, Monat, Tag, Hour, Min)
-                            Temp = New Date(Jahr, Monat, Tag, Hour, Min, 0)
-                            FbAktuell.Item(1) = Temp
+                            FbAktuell.Item(1) = New Date(Jahr, Monat, Tag, Hour, Min, 0)
                             FbAktuell.Item(2) = Reader.ReadLine
                             FbAktuell.Item(3) = Reader.ReadLine
                             FbAktuell.Item(4) = Reader.ReadLine

@@ -100,13 +100,13 @@ Module mdlMisc
     ''' each partial end month = 1.
     ''' </summary>
     Public Function Erm_Anzahl_Abgeschl_Monate(ByVal StartDatum() As Integer, ByVal EndDatum() As Integer) As Integer
-        Dim DeltaMonat, TempMonat As Integer
-        DeltaMonat = 0
+        Dim DeltaJahr, TempMonat As Integer
+        DeltaJahr = 0
         Dim o_Kalender As New System.Globalization.GregorianCalendar()
 
         If EndDatum(0) > StartDatum(0) Then
-            DeltaMonat = EndDatum(0) - StartDatum(0)
-            TempMonat = 13 - StartDatum(1) + EndDatum(1) + ((DeltaMonat - 1) * 12)
+            DeltaJahr = EndDatum(0) - StartDatum(0)
+            TempMonat = 13 - StartDatum(1) + EndDatum(1) + ((DeltaJahr - 1) * 12)
 
         Else : TempMonat = EndDatum(1) + 1 - StartDatum(1)
         End If
