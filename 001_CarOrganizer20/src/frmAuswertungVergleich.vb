@@ -12,7 +12,7 @@ Public Class frmAuswertungVergleich
     'Private Variablen
     Private GesamtKostenFahrzeuge() As Uebers
     ''' <summary>
-    ''' Holds one average consumption per vehicle, taken from AnzBenKum of Kraftstoffverbrauch. A
+    ''' Holds one average consumption per vehicle, taken from DurchSchnVerbr of Kraftstoffverbrauch. A
     ''' value of 0 means no bar is drawn for that vehicle, but its name is still written.
     ''' </summary>
     Private DurchschnVebrFahrzeuge() As Single
@@ -301,7 +301,7 @@ Public Class frmAuswertungVergleich
         Dim Text As SolidBrush, BalkenText As Font, Beschriftung As Font, g As Graphics
         Dim x As Integer, y As Integer
         Dim HintergrundDurchschVebr As Single
-        Dim AchsenAbstand As Single, AchseY As Single, AchseX As Single
+        Dim AchsenAbstand As Single, BalkenPosX As Single, AchseX As Single
         Dim AbstandBalken As Single, Balken As SolidBrush, BalkenStartX As Single
         Dim BalkenRand As Pen, StartWert As Pen
         Dim Faktor As Single
@@ -399,7 +399,7 @@ Public Class frmAuswertungVergleich
             Faktor = 65 / HintergrundDurchschVebr
 
             'Setzt die Startposition des ersten Balkens
-            AchseY = AchseX + AbstandBalken / 2
+            BalkenPosX = AchseX + AbstandBalken / 2
 
             'Setzt den Wert der Fahrzeugzahl auf 0
             n = 0
@@ -429,13 +429,13 @@ Public Class frmAuswertungVergleich
                         ' background strip 100 units wide is filled from the bar's x before the
                         ' name is written. A long name is therefore covered where the next
                         ' vehicle's strip begins.
-                        g.FillRectangle(Balken, AchseY, 85 - Faktor * DurchschnVebrFahrzeuge(i), AbstandBalken, Faktor * DurchschnVebrFahrzeuge(i))
-                        g.DrawRectangle(BalkenRand, AchseY, 85 - Faktor * DurchschnVebrFahrzeuge(i), AbstandBalken, Faktor * DurchschnVebrFahrzeuge(i))
+                        g.FillRectangle(Balken, BalkenPosX, 85 - Faktor * DurchschnVebrFahrzeuge(i), AbstandBalken, Faktor * DurchschnVebrFahrzeuge(i))
+                        g.DrawRectangle(BalkenRand, BalkenPosX, 85 - Faktor * DurchschnVebrFahrzeuge(i), AbstandBalken, Faktor * DurchschnVebrFahrzeuge(i))
 
                         If GrafikOptionen.Check_Vergl_WerteAnz Then
                             ' The value is written 8 units above the top of the bar, because 77 =
                             ' 85 − 8.
-                            g.DrawString(Format(DurchschnVebrFahrzeuge(i), "0.00"), Beschriftung, Text, AchseY, 77 - Faktor * DurchschnVebrFahrzeuge(i))
+                            g.DrawString(Format(DurchschnVebrFahrzeuge(i), "0.00"), Beschriftung, Text, BalkenPosX, 77 - Faktor * DurchschnVebrFahrzeuge(i))
                         End If
 
                     End If
@@ -444,13 +444,13 @@ Public Class frmAuswertungVergleich
                     Balken.Color = GrafikOptionen.Farbe_Hintergrund_Vergleich
 
                     'Zeichnet den Name des Fahrzeugs an der unteren X-Achse mit dem Hintergund des Balkens
-                    g.FillRectangle(Balken, AchseY, 86, 100, 12)
+                    g.FillRectangle(Balken, BalkenPosX, 86, 100, 12)
 
                     'Zeichnet den Name des Fahrzeugs an der unteren X-Achse
-                    g.DrawString(Fahrzeuge(i).Name, Beschriftung, Text, AchseY, 86)
+                    g.DrawString(Fahrzeuge(i).Name, Beschriftung, Text, BalkenPosX, 86)
 
                     'Verschiebt die Position für den nächsten Balken
-                    AchseY = AchseY + 2 * AbstandBalken
+                    BalkenPosX = BalkenPosX + 2 * AbstandBalken
 
                 End If
 
@@ -479,11 +479,11 @@ Public Class frmAuswertungVergleich
         Dim n As Integer
         ' BeschArt holds the legend texts in the order fuel, service, fixed, other. This is the
         ' same order as the legend boxes and the stacked segments.
-        Dim BeschArt(3) As String, Balken As SolidBrush, Automatischtext As SolidBrush, Text As SolidBrush
+        Dim BeschArt(3) As String, Balken As SolidBrush, BalkenKostenart As SolidBrush, Text As SolidBrush
         Dim BalkenText As Font, Beschriftung As Font, g As Graphics, x As Integer, y As Integer
         Dim HintergrundGesamtkost As Single
-        Dim AchsenAbstand As Single, AchseY As Single, AchseX As Single
-        Dim AbstandBalken As Single, BalkenStartX As Single
+        Dim AchsenAbstand As Single, BalkenPosX As Single, AchseX As Single
+        Dim AbstandBalken As Single, KostenSumme As Single
         Dim BalkenRand As Pen, StartWert As Pen
         Dim Faktor As Single, HintergrundKosten As Single
         Dim Farben(3) As System.Drawing.Color
@@ -507,7 +507,7 @@ Public Class frmAuswertungVergleich
         'Erstellt ein SolidBrush Objekt das für die Balken benötigt wird
         Balken = New SolidBrush(Color.Gray)
         'Erstellt ein SolidBrush Objekt das für die aufgesplitteten Balken benötigt wird
-        Automatischtext = New SolidBrush(Color.Gray)
+        BalkenKostenart = New SolidBrush(Color.Gray)
 
         'Schaut, welche Sprache eingestellt wurde
         Select Case Optionen.Sprache
@@ -566,42 +566,42 @@ Public Class frmAuswertungVergleich
             g.RotateTransform(-270)
 
             'Setzt die Startposition der Beschriftung der Kostenarten
-            AchseY = AchseX
+            BalkenPosX = AchseX
 
             'Zeichnet die Beschriftung der Kostenart
             Balken.Color = GrafikOptionen.Farbe_Saeule_Tanken
             ' Legend boxes sit at y = 3 to 11, each 20 units wide. Each label is centred
             ' vertically on y = 7, the middle of its box.
-            g.FillRectangle(Balken, AchseY, 3, 20, 8)
-            g.DrawRectangle(BalkenRand, AchseY, 3, 20, 8)
-            g.DrawString(BeschArt(0), Beschriftung, Text, AchseY, 7 - g.MeasureString("X", Beschriftung).Height / 2)
+            g.FillRectangle(Balken, BalkenPosX, 3, 20, 8)
+            g.DrawRectangle(BalkenRand, BalkenPosX, 3, 20, 8)
+            g.DrawString(BeschArt(0), Beschriftung, Text, BalkenPosX, 7 - g.MeasureString("X", Beschriftung).Height / 2)
 
 
             ' The step is 20 + 3.63333 units. The boxes start at 10, 33.63, 57.27 and 80.9, so the
             ' last one ends at about 100.9, next to the end of the x axis.
-            AchseY = AchseY + 20 + 3.63333
+            BalkenPosX = BalkenPosX + 20 + 3.63333
 
             'Zeichnet die Beschriftung der Kostenart
             Balken.Color = GrafikOptionen.Farbe_Saeule_Service
-            g.FillRectangle(Balken, AchseY, 3, 20, 8)
-            g.DrawRectangle(BalkenRand, AchseY, 3, 20, 8)
-            g.DrawString(BeschArt(1), Beschriftung, Text, AchseY, 7 - g.MeasureString("X", Beschriftung).Height / 2)
+            g.FillRectangle(Balken, BalkenPosX, 3, 20, 8)
+            g.DrawRectangle(BalkenRand, BalkenPosX, 3, 20, 8)
+            g.DrawString(BeschArt(1), Beschriftung, Text, BalkenPosX, 7 - g.MeasureString("X", Beschriftung).Height / 2)
 
-            AchseY = AchseY + 20 + 3.63333
+            BalkenPosX = BalkenPosX + 20 + 3.63333
 
             'Zeichnet die Beschriftung der Kostenart
             Balken.Color = GrafikOptionen.Farbe_Saeule_FixeKosten
-            g.FillRectangle(Balken, AchseY, 3, 20, 8)
-            g.DrawRectangle(BalkenRand, AchseY, 3, 20, 8)
-            g.DrawString(BeschArt(2), Beschriftung, Text, AchseY, 7 - g.MeasureString("X", Beschriftung).Height / 2)
+            g.FillRectangle(Balken, BalkenPosX, 3, 20, 8)
+            g.DrawRectangle(BalkenRand, BalkenPosX, 3, 20, 8)
+            g.DrawString(BeschArt(2), Beschriftung, Text, BalkenPosX, 7 - g.MeasureString("X", Beschriftung).Height / 2)
 
-            AchseY = AchseY + 20 + 3.63333
+            BalkenPosX = BalkenPosX + 20 + 3.63333
 
             'Zeichnet die Beschriftung der Kostenart
             Balken.Color = GrafikOptionen.Farbe_Saeule_Sonstiges
-            g.FillRectangle(Balken, AchseY, 3, 20, 8)
-            g.DrawRectangle(BalkenRand, AchseY, 3, 20, 8)
-            g.DrawString(BeschArt(3), Beschriftung, Text, AchseY, 7 - g.MeasureString("X", Beschriftung).Height / 2)
+            g.FillRectangle(Balken, BalkenPosX, 3, 20, 8)
+            g.DrawRectangle(BalkenRand, BalkenPosX, 3, 20, 8)
+            g.DrawString(BeschArt(3), Beschriftung, Text, BalkenPosX, 7 - g.MeasureString("X", Beschriftung).Height / 2)
 
             'Wenn die Gesamtkosten nicht aufgesplittet angezeigt wird
         Else
@@ -669,7 +669,7 @@ Public Class frmAuswertungVergleich
                 Farben(3) = GrafikOptionen.Farbe_VerglFzg_4
 
                 'Setzt die Startposition des ersten Balkens
-                AchseY = AchseX + AbstandBalken / 2
+                BalkenPosX = AchseX + AbstandBalken / 2
 
                 y = 0
 
@@ -699,12 +699,12 @@ Public Class frmAuswertungVergleich
                             ' The total is scaled as in the consumption chart. With a maximum
                             ' total of 600, Faktor is about 0.108, and a total of 300 gives a bar
                             ' 32.5 units high.
-                            g.FillRectangle(Balken, AchseY, 85 - Faktor * HintergrundKosten, AbstandBalken, Faktor * HintergrundKosten)
-                            g.DrawRectangle(BalkenRand, AchseY, 85 - Faktor * HintergrundKosten, AbstandBalken, Faktor * HintergrundKosten)
+                            g.FillRectangle(Balken, BalkenPosX, 85 - Faktor * HintergrundKosten, AbstandBalken, Faktor * HintergrundKosten)
+                            g.DrawRectangle(BalkenRand, BalkenPosX, 85 - Faktor * HintergrundKosten, AbstandBalken, Faktor * HintergrundKosten)
 
                             'Schaut, ob die Wertanzeige eingeschaltet ist
                             If GrafikOptionen.Check_Vergl_WerteAnz = True Then
-                                g.DrawString(Format(HintergrundKosten, "0.00"), Beschriftung, Text, AchseY, 77 - Faktor * HintergrundKosten)
+                                g.DrawString(Format(HintergrundKosten, "0.00"), Beschriftung, Text, BalkenPosX, 77 - Faktor * HintergrundKosten)
                             End If
 
                         End If
@@ -713,13 +713,13 @@ Public Class frmAuswertungVergleich
                         Balken.Color = GrafikOptionen.Farbe_Hintergrund_Vergleich
 
                         'Zeichnet den Name des Fahrzeugs an der unteren X-Achse mit dem Hintergund des Balkens
-                        g.FillRectangle(Balken, AchseY, 86, 100, 12)
+                        g.FillRectangle(Balken, BalkenPosX, 86, 100, 12)
 
                         'Zeichnet den Name des Fahrzeugs an der unteren X-Achse
-                        g.DrawString(Fahrzeuge(i).Name, Beschriftung, Text, AchseY, 86)
+                        g.DrawString(Fahrzeuge(i).Name, Beschriftung, Text, BalkenPosX, 86)
 
                         'Verschiebt die Position für den nächsten Balken
-                        AchseY = AchseY + 2 * AbstandBalken
+                        BalkenPosX = BalkenPosX + 2 * AbstandBalken
 
                     End If
 
@@ -732,7 +732,7 @@ Public Class frmAuswertungVergleich
             Else
 
                 'Setzt die Startposition des ersten Balkens
-                AchseY = AchseX + AbstandBalken / 2
+                BalkenPosX = AchseX + AbstandBalken / 2
 
                 'Zeichnet alle Ausgewählten Fahrzeuge
                 For i = 0 To UBound(Fahrzeuge, 1)
@@ -740,43 +740,41 @@ Public Class frmAuswertungVergleich
                     'Überprüft, ob das Fahrzeug selektiert ist
                     If lstFahrzeuge.CheckedItems.Contains(Fahrzeuge(i).Name) Then
 
-                        ' BalkenStartX is reused here to hold the vehicle's total cost, not an x
-                        ' position.
-                        BalkenStartX = GesamtKostenFahrzeuge(i).SummeTanken + GesamtKostenFahrzeuge(i).SummeService + GesamtKostenFahrzeuge(i).SummeFixKosten + _
+                        KostenSumme = GesamtKostenFahrzeuge(i).SummeTanken + GesamtKostenFahrzeuge(i).SummeService + GesamtKostenFahrzeuge(i).SummeFixKosten + _
                              GesamtKostenFahrzeuge(i).SummeSonstiges
 
                         'Schaut, ob die Höhe des Balkens größer 0 ist
-                        If BalkenStartX > 0 Then
+                        If KostenSumme > 0 Then
 
                             ' Segments are stacked from the top of the whole bar downward: fuel,
                             ' service, fixed, other. The last segment therefore ends on the axis
                             ' at 85. Take fuel 300, service 100, fixed 200, other 0, with a
                             ' maximum of 600. The top is at 20, fuel covers 20 to 52.5, service
                             ' 52.5 to 63.33, and fixed 63.33 to 85.
-                            AchseY2 = 85 - Faktor * BalkenStartX
-                            Automatischtext.Color = GrafikOptionen.Farbe_Saeule_Tanken
-                            g.FillRectangle(Automatischtext, AchseY, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeTanken)
-                            g.DrawRectangle(BalkenRand, AchseY, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeTanken)
+                            AchseY2 = 85 - Faktor * KostenSumme
+                            BalkenKostenart.Color = GrafikOptionen.Farbe_Saeule_Tanken
+                            g.FillRectangle(BalkenKostenart, BalkenPosX, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeTanken)
+                            g.DrawRectangle(BalkenRand, BalkenPosX, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeTanken)
 
                             AchseY2 = AchseY2 + Faktor * GesamtKostenFahrzeuge(i).SummeTanken
-                            Automatischtext.Color = GrafikOptionen.Farbe_Saeule_Service
-                            g.FillRectangle(Automatischtext, AchseY, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeService)
-                            g.DrawRectangle(BalkenRand, AchseY, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeService)
+                            BalkenKostenart.Color = GrafikOptionen.Farbe_Saeule_Service
+                            g.FillRectangle(BalkenKostenart, BalkenPosX, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeService)
+                            g.DrawRectangle(BalkenRand, BalkenPosX, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeService)
 
                             AchseY2 = AchseY2 + Faktor * GesamtKostenFahrzeuge(i).SummeService
-                            Automatischtext.Color = GrafikOptionen.Farbe_Saeule_FixeKosten
-                            g.FillRectangle(Automatischtext, AchseY, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeFixKosten)
-                            g.DrawRectangle(BalkenRand, AchseY, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeFixKosten)
+                            BalkenKostenart.Color = GrafikOptionen.Farbe_Saeule_FixeKosten
+                            g.FillRectangle(BalkenKostenart, BalkenPosX, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeFixKosten)
+                            g.DrawRectangle(BalkenRand, BalkenPosX, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeFixKosten)
 
                             AchseY2 = AchseY2 + Faktor * GesamtKostenFahrzeuge(i).SummeFixKosten
-                            Automatischtext.Color = GrafikOptionen.Farbe_Saeule_Sonstiges
-                            g.FillRectangle(Automatischtext, AchseY, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeSonstiges)
-                            g.DrawRectangle(BalkenRand, AchseY, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeSonstiges)
+                            BalkenKostenart.Color = GrafikOptionen.Farbe_Saeule_Sonstiges
+                            g.FillRectangle(BalkenKostenart, BalkenPosX, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeSonstiges)
+                            g.DrawRectangle(BalkenRand, BalkenPosX, AchseY2, AbstandBalken, Faktor * GesamtKostenFahrzeuge(i).SummeSonstiges)
 
                             'Schaut, ob die Wertanzeige eingeschaltet ist
                             If GrafikOptionen.Check_Vergl_WerteAnz = True Then
                                 ' The total is written 8 units above the top of the full stack.
-                                g.DrawString(Format(BalkenStartX, "0.00"), Beschriftung, Text, AchseY, 77 - Faktor * BalkenStartX)
+                                g.DrawString(Format(KostenSumme, "0.00"), Beschriftung, Text, BalkenPosX, 77 - Faktor * KostenSumme)
                             End If
 
                         End If
@@ -785,13 +783,13 @@ Public Class frmAuswertungVergleich
                         Balken.Color = GrafikOptionen.Farbe_Hintergrund_Vergleich
 
                         'Zeichnet den Name des Fahrzeugs an der unteren X-Achse mit dem Hintergund des Balkens
-                        g.FillRectangle(Balken, AchseY, 86, 100, 12)
+                        g.FillRectangle(Balken, BalkenPosX, 86, 100, 12)
 
                         'Zeichnet den Name des Fahrzeugs an der unteren X-Achse
-                        g.DrawString(Fahrzeuge(i).Name, Beschriftung, Text, AchseY, 86)
+                        g.DrawString(Fahrzeuge(i).Name, Beschriftung, Text, BalkenPosX, 86)
 
                         'Verschiebt die Position für den nächsten Balken
-                        AchseY = AchseY + 2 * AbstandBalken
+                        BalkenPosX = BalkenPosX + 2 * AbstandBalken
 
                     End If
 
@@ -802,12 +800,12 @@ Public Class frmAuswertungVergleich
 
         'Zeichenmittel freigeben
         g.Dispose() : BalkenRand.Dispose() : StartWert.Dispose() : BalkenText.Dispose() : Beschriftung.Dispose()
-        Text.Dispose() : Balken.Dispose() : Automatischtext.Dispose()
+        Text.Dispose() : Balken.Dispose() : BalkenKostenart.Dispose()
     End Sub
     ''' <summary>
     ''' Rebuilds both per-vehicle arrays. For each vehicle in Fahrzeuge it loads the cost entries
     ''' and sets the period. The fuel entries in that period are passed to Kraftstoffverbrauch, and
-    ''' only AnzBenKum is kept, as the average. All entries in the period are then summed per cost
+    ''' only DurchSchnVerbr is kept, as the average. All entries in the period are then summed per cost
     ''' type, converted to the standard currency. The columns of Daten are, by position: 0 cost
     ''' type, 1 date, 2 and 3 remarks, 4 amount, 5 currency name. Fuel entries carry the km reading
     ''' in column 2 and the litres in column 3.
@@ -818,10 +816,10 @@ Public Class frmAuswertungVergleich
         Dim Daten As New DataTable, n As Integer, x As Integer, y As Integer
         ' GregKalend is used only to find the last day of the selected month.
         Dim Dtr As DataRow, GregKalend As New GregorianCalendar
-        Dim Waehrungsvar As Single, Summe As Single, LiterSumme As Single
-        Dim Tankenoption As Vebrauch(), AnzGesVern As Single, AnzBenDef As Single
-        Dim AnzBenKum As Single
-        Dim AnzBenAbJahr As Single
+        Dim WaehrFaktor As Single, Summe As Single, MinVerbr As Single
+        Dim Tankenoption As Vebrauch(), Kosten As Single, KostProLit As Single
+        Dim DurchSchnVerbr As Single
+        Dim MaxVerbr As Single
 
         'Überprüft, ob das Fahrzeug-Array nicht nothing ist
         If Not IsNothing(Fahrzeuge) Then
@@ -998,7 +996,7 @@ Public Class frmAuswertungVergleich
                                     End If
 
                                     'Setzt den Wert auf 0
-                                    Waehrungsvar = 0
+                                    WaehrFaktor = 0
 
                                     'Ermittelt das Waehrungsel und weist den Wert zu
                                     'Durchläuft eine Schleife so oft wie es Waehrungen gibt
@@ -1009,7 +1007,7 @@ Public Class frmAuswertungVergleich
                                         If Waehrung(n).Name = Daten.Rows(x).Item(5) Then
 
                                             'Weist den Stedard Faktor so ein, wie es auch beim Eingeben im Einstellungsfenster berechnet wird
-                                            Waehrungsvar = Waehrung(n).Faktor
+                                            WaehrFaktor = Waehrung(n).Faktor
 
                                             'Springt aus der Schleife
                                             Exit For
@@ -1019,10 +1017,10 @@ Public Class frmAuswertungVergleich
                                     Next
 
                                     'Schaut, ob Wert im Faktor dem Standartfaktor (gleiche Währung) entspricht
-                                    If Waehrungsvar > 0 Then
+                                    If WaehrFaktor > 0 Then
 
                                         'Rechnet die Werte aus und speichert sie in das Array
-                                        Tankenoption(UBound(Tankenoption, 1)).Kosten = Daten.Rows(x).Item(4) * Waehrungsvar
+                                        Tankenoption(UBound(Tankenoption, 1)).Kosten = Daten.Rows(x).Item(4) * WaehrFaktor
                                     Else
 
                                         'Setzt den Wert auf -1
@@ -1041,13 +1039,13 @@ Public Class frmAuswertungVergleich
                 End If
 
                 'Setzt den durchschn. Verbrauch vor der Berechnung auf 0
-                AnzBenKum = 0
+                DurchSchnVerbr = 0
 
                 'Ruft die Unterprozedur zum Berechnen des Kraftstoffverbrauchs auf
-                Call Kraftstoffverbrauch(Tankenoption, AnzGesVern, AnzBenDef, AnzBenKum, AnzBenAbJahr, LiterSumme, StartDatumGraf, EndDatumGraf)
+                Call Kraftstoffverbrauch(Tankenoption, Kosten, KostProLit, DurchSchnVerbr, MaxVerbr, MinVerbr, StartDatumGraf, EndDatumGraf)
 
                 'Weist den durchschn. Verbrauch dem Array zu
-                DurchschnVebrFahrzeuge(i) = AnzBenKum
+                DurchschnVebrFahrzeuge(i) = DurchSchnVerbr
 
                 'Schaut, ob das Datatable Objekt >= 1 Einträge enthält
                 If Daten.Rows.Count > 0 Then
@@ -1069,7 +1067,7 @@ Public Class frmAuswertungVergleich
                                 CType(Daten.Rows(x).Item(1), Date).Month = EndDatumGraf(1) And CType(Daten.Rows(x).Item(1), Date).Day <= EndDatumGraf(2)) Then
 
                                 'Setzt den Wert auf 0
-                                Waehrungsvar = 0
+                                WaehrFaktor = 0
 
                                 'Ermittelt das Waehrungsel und weist den Wert zu
                                 'Durchläuft eine Schleife so oft wie es Waehrungen gibt
@@ -1080,7 +1078,7 @@ Public Class frmAuswertungVergleich
                                     If Waehrung(y).Name = Daten.Rows(x).Item(5) Then
 
                                         'Weist den Stedard Faktor so ein, wie es auch beim Eingeben im Einstellungsfenster berechnet wird
-                                        Waehrungsvar = Waehrung(y).Faktor
+                                        WaehrFaktor = Waehrung(y).Faktor
 
                                         'Springt aus der Schleife
                                         Exit For
@@ -1090,10 +1088,10 @@ Public Class frmAuswertungVergleich
                                 Next
 
                                 'Schaut, ob Wert im Faktor dem Standartfaktor (gleiche Währung) entspricht
-                                If Waehrungsvar > 0 Then
+                                If WaehrFaktor > 0 Then
 
                                     'Rechnet die Werte aus und speichert sie in das Array
-                                    Summe = Daten.Rows(x).Item(4) * Waehrungsvar / Optionen.StdWaehrung.Faktor
+                                    Summe = Daten.Rows(x).Item(4) * WaehrFaktor / Optionen.StdWaehrung.Faktor
 
                                 Else
 
@@ -1170,7 +1168,7 @@ Public Class frmAuswertungVergleich
     ''' the same colour cycle, the same value labels and the same two cost modes. Only the
     ''' proportions differ.
     ''' </summary>
-    Private Sub docDrucken_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles prtDocVergl.PrintPage
+    Private Sub prtDocVergl_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles prtDocVergl.PrintPage
 
         'Deklaration der Variablen
         Dim n As Integer, BeschArt(6) As String
@@ -1209,7 +1207,7 @@ Public Class frmAuswertungVergleich
         Dim StiftRahmen As New Pen(Color.Black)
         Dim Farben(3) As Color
         'Erstellt ein SolidBrush Objekt für die aufgesplitteten Balken
-        Dim SolidAutomatic As New SolidBrush(Color.Gray)
+        Dim SolidKostenart As New SolidBrush(Color.Gray)
         Dim Faktor As Single, HintergrundDurchschVebr As Single, HintergrundGesamtkost As Single
         Dim AchsenAbstand As Single, AchseY As Single, AchseX As Single
         Dim AbstandBalken As Single, Balken As SolidBrush, BalkenStartX As Single
@@ -1608,25 +1606,25 @@ Public Class frmAuswertungVergleich
                             AchseY = CSng(FrameGesamtKosten.Bottom - FrameGesamtKosten.Height * 0.1 - _
                             FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * HintergrundKosten)
 
-                            SolidAutomatic.Color = GrafikOptionen.Farbe_Saeule_Tanken
-                            e.Graphics.FillRectangle(SolidAutomatic, AchseX, AchseY, AbstandBalken, CSng(FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeTanken))
+                            SolidKostenart.Color = GrafikOptionen.Farbe_Saeule_Tanken
+                            e.Graphics.FillRectangle(SolidKostenart, AchseX, AchseY, AbstandBalken, CSng(FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeTanken))
                             e.Graphics.DrawRectangle(StiftRahmen, AchseX, AchseY, AbstandBalken, CSng(FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeTanken))
 
                             ' Segments follow downward in the order fuel, service, fixed, other,
                             ' as on screen. The last one ends on the x axis.
                             AchseY = CSng(AchseY + FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeTanken)
-                            SolidAutomatic.Color = GrafikOptionen.Farbe_Saeule_Service
-                            e.Graphics.FillRectangle(SolidAutomatic, AchseX, AchseY, AbstandBalken, CSng(FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeService))
+                            SolidKostenart.Color = GrafikOptionen.Farbe_Saeule_Service
+                            e.Graphics.FillRectangle(SolidKostenart, AchseX, AchseY, AbstandBalken, CSng(FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeService))
                             e.Graphics.DrawRectangle(StiftRahmen, AchseX, AchseY, AbstandBalken, CSng(FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeService))
 
                             AchseY = CSng(AchseY + FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeService)
-                            SolidAutomatic.Color = GrafikOptionen.Farbe_Saeule_FixeKosten
-                            e.Graphics.FillRectangle(SolidAutomatic, AchseX, AchseY, AbstandBalken, CSng(FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeFixKosten))
+                            SolidKostenart.Color = GrafikOptionen.Farbe_Saeule_FixeKosten
+                            e.Graphics.FillRectangle(SolidKostenart, AchseX, AchseY, AbstandBalken, CSng(FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeFixKosten))
                             e.Graphics.DrawRectangle(StiftRahmen, AchseX, AchseY, AbstandBalken, CSng(FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeFixKosten))
 
                             AchseY = CSng(AchseY + FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeFixKosten)
-                            SolidAutomatic.Color = GrafikOptionen.Farbe_Saeule_Sonstiges
-                            e.Graphics.FillRectangle(SolidAutomatic, AchseX, AchseY, AbstandBalken, CSng(FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeSonstiges))
+                            SolidKostenart.Color = GrafikOptionen.Farbe_Saeule_Sonstiges
+                            e.Graphics.FillRectangle(SolidKostenart, AchseX, AchseY, AbstandBalken, CSng(FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeSonstiges))
                             e.Graphics.DrawRectangle(StiftRahmen, AchseX, AchseY, AbstandBalken, CSng(FrameGesamtKosten.Height * 0.64 / HintergrundGesamtkost * GesamtKostenFahrzeuge(i).SummeSonstiges))
 
                             'Ueberprueft, ob die Funktion der Wertausgabe aktiviert ist
@@ -1663,7 +1661,7 @@ Public Class frmAuswertungVergleich
 
         'Zeichenmittel freigeben
         FontLabel.Dispose() : FontText.Dispose() : FontUeberschr.Dispose() : StiftRahmen.Dispose()
-        SolidText.Dispose() : SolidBalken.Dispose() : SolidHintergrund.Dispose() : SolidAutomatic.Dispose()
+        SolidText.Dispose() : SolidBalken.Dispose() : SolidHintergrund.Dispose() : SolidKostenart.Dispose()
     End Sub
 
     ''' <summary>

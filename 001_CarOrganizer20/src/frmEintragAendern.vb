@@ -125,7 +125,7 @@ Public Class frmEintragAendern
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        Dim datZeile As DataRow, SelGridZeile As Integer, Abbruch As Boolean, AlteWerte As Object()
+        Dim datZeile As DataRow, SelZeile As Integer, Abbruch As Boolean, AlteWerte As Object()
 
         ' With an empty price, OK does nothing and the dialog stays open.
         If txtBetrag.Text <> "" Then
@@ -153,16 +153,16 @@ Public Class frmEintragAendern
                 ' puts it back at its place and leaves the table unchanged.
                 AlteWerte = TabelleKostenGesamt.Rows(SelTabelleZeile).ItemArray
                 TabelleKostenGesamt.Rows.RemoveAt(SelTabelleZeile)
-                Call SelZeile_Einfuegen(SelGridZeile, datZeile, Abbruch)
+                Call SelZeile_Einfuegen(SelZeile, datZeile, Abbruch)
                 If Abbruch Then
                     TabelleKostenGesamt.Rows.InsertAt(TabelleKostenGesamt.NewRow, SelTabelleZeile)
                     TabelleKostenGesamt.Rows(SelTabelleZeile).ItemArray = AlteWerte
                     Exit Sub
                 End If
-                ' SelGridZeile is then used as the insert position, and -1 appends the row at the
+                ' SelZeile is then used as the insert position, and -1 appends the row at the
                 ' end.
-                If SelGridZeile > -1 Then
-                    TabelleKostenGesamt.Rows.InsertAt(datZeile, SelGridZeile)
+                If SelZeile > -1 Then
+                    TabelleKostenGesamt.Rows.InsertAt(datZeile, SelZeile)
                 Else
                     TabelleKostenGesamt.Rows.Add(datZeile)
                 End If

@@ -152,15 +152,15 @@ Public Class frmFahrtenbuchAendern
                     Dim MinutenStart As Integer = CInt(Mid(txtStartZeit.Text, Len(txtStartZeit.Text) - 1, 2))
                     ' The date comes from the picker and the time from the text box. Seconds are
                     ' always 0.
-                    Dim dtpStartDatum As Date = New Date(dtpStart.Value.Year, dtpStart.Value.Month, dtpStart.Value.Day, StundeStart, MinutenStart, 0)
+                    Dim NeuStartDatum As Date = New Date(dtpStart.Value.Year, dtpStart.Value.Month, dtpStart.Value.Day, StundeStart, MinutenStart, 0)
                     ' The start time is stored before the end time is parsed, so the row may
                     ' already hold the new start when the end parse fails.
-                    TabelleFahrtenbuchGesamt.Rows(FahrtGefunden).Item(0) = dtpStartDatum
+                    TabelleFahrtenbuchGesamt.Rows(FahrtGefunden).Item(0) = NeuStartDatum
 
                     Dim StundeEnde As Integer = CInt(Mid(txtEndeZeit.Text, 1, 2))
                     Dim MinutenEnde As Integer = CInt(Mid(txtEndeZeit.Text, Len(txtEndeZeit.Text) - 1, 2))
-                    Dim dtpStromDatum As Date = New Date(dtpEnde.Value.Year, dtpEnde.Value.Month, dtpEnde.Value.Day, StundeEnde, MinutenEnde, 0)
-                    TabelleFahrtenbuchGesamt.Rows(FahrtGefunden).Item(1) = dtpStromDatum
+                    Dim NeuEndeDatum As Date = New Date(dtpEnde.Value.Year, dtpEnde.Value.Month, dtpEnde.Value.Day, StundeEnde, MinutenEnde, 0)
+                    TabelleFahrtenbuchGesamt.Rows(FahrtGefunden).Item(1) = NeuEndeDatum
 
                     TabelleFahrtenbuchGesamt.Rows(FahrtGefunden).Item(2) = txtKmStart.Text
                     TabelleFahrtenbuchGesamt.Rows(FahrtGefunden).Item(3) = txtKmEnde.Text

@@ -29,7 +29,7 @@ Public Class frmFahrtenbuchImport
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        Dim eingabezeile1(), eingabezeile2() As String
+        Dim Kopf(), Inhalt() As String
         Dim Quellpfad As String
         Dim AltesFahrtenbuch As DataTable = TabelleFahrtenbuchGesamt
 
@@ -83,7 +83,7 @@ Public Class frmFahrtenbuchImport
             Dim fs As FileStream
             Dim sr As StreamReader
             Dim Eingabe As String
-            Dim newRowPosition As DataRow
+            Dim FbAktuell As DataRow
             Dim i As Integer
             Try
                 fs = New FileStream(Quellpfad, FileMode.Open, FileAccess.Read)
@@ -93,57 +93,57 @@ Public Class frmFahrtenbuchImport
                     ' The first line must be the header row. Len of Nothing is 0, so an empty file
                     ' also shows this message, and nothing is imported.
                     If Len(Eingabe) > 0 Then
-                        Call Zerlege_CSV_Zeile(eingabezeile1, Eingabe)
+                        Call Zerlege_CSV_Zeile(Kopf, Eingabe)
                         Do
                             Eingabe = sr.ReadLine
                             ' A Nothing line at end of file also equals "" in VB, so reading stops
                             ' at end of file or at the first blank line. Lines after a blank line
                             ' are never imported.
                             If Eingabe = "" Then Exit Do
-                            Call Zerlege_CSV_Zeile(eingabezeile2, Eingabe)
+                            Call Zerlege_CSV_Zeile(Inhalt, Eingabe)
                             ' These defaults fill any column the file lacks. Example: a file with
                             ' only Start and Reiseziel gets Ende = today and 0 for the three km
                             ' fields.
-                            newRowPosition = TabelleFahrtenbuchGesamt.NewRow
-                            newRowPosition(0) = Today()
-                            newRowPosition(1) = Today()
-                            newRowPosition(2) = 0
-                            newRowPosition(3) = 0
-                            newRowPosition(4) = 0
-                            newRowPosition(5) = ""
-                            newRowPosition(6) = ""
-                            newRowPosition(7) = ""
+                            FbAktuell = TabelleFahrtenbuchGesamt.NewRow
+                            FbAktuell(0) = Today()
+                            FbAktuell(1) = Today()
+                            FbAktuell(2) = 0
+                            FbAktuell(3) = 0
+                            FbAktuell(4) = 0
+                            FbAktuell(5) = ""
+                            FbAktuell(6) = ""
+                            FbAktuell(7) = ""
                             ' Headers match case-insensitively but without trimming. Data fields
                             ' beyond the header count are dropped by the Exit For.
-                            For i = 0 To UBound(eingabezeile2)
-                                If UBound(eingabezeile1) >= i Then
-                                    If eingabezeile1(i).ToLower = "start" Then
+                            For i = 0 To UBound(Inhalt)
+                                If UBound(Kopf) >= i Then
+                                    If Kopf(i).ToLower = "start" Then
                                         ' CDate and CSng parse with the current culture. A value
                                         ' that fails throws, the import stops with the read error,
                                         ' and when appending, rows added from earlier lines stay.
-                                        newRowPosition(0) = CDate(eingabezeile2(i))
-                                    ElseIf eingabezeile1(i).ToLower = "ende" Or eingabezeile1(i).ToLower = "end" Then
-                                        newRowPosition(1) = CDate(eingabezeile2(i))
-                                    ElseIf eingabezeile1(i).ToLower = "km-start" Or eingabezeile1(i).ToLower = "km start" Or eingabezeile1(i).ToLower = "mileage-start" Or eingabezeile1(i).ToLower = "mileage start" Then
+                                        FbAktuell(0) = CDate(Inhalt(i))
+                                    ElseIf Kopf(i).ToLower = "ende" Or Kopf(i).ToLower = "end" Then
+                                        FbAktuell(1) = CDate(Inhalt(i))
+                                    ElseIf Kopf(i).ToLower = "km-start" Or Kopf(i).ToLower = "km start" Or Kopf(i).ToLower = "mileage-start" Or Kopf(i).ToLower = "mileage start" Then
                                         ' The odometer fields are stored as text without
                                         ' conversion, unlike the distance field.
-                                        newRowPosition(2) = eingabezeile2(i)
-                                    ElseIf eingabezeile1(i).ToLower = "km-ende" Or eingabezeile1(i).ToLower = "km ende" Or eingabezeile1(i).ToLower = "mileage-end" Or eingabezeile1(i).ToLower = "mileage end" Then
-                                        newRowPosition(3) = eingabezeile2(i)
-                                    ElseIf eingabezeile1(i).ToLower = "km-gefahren" Or eingabezeile1(i).ToLower = "km gefahren" Or eingabezeile1(i).ToLower = "mileagediff." Or eingabezeile1(i).ToLower = "mileagedifference" Or eingabezeile1(i).ToLower = "mileage difference" Then
-                                        newRowPosition(4) = CSng(eingabezeile2(i))
-                                    ElseIf eingabezeile1(i).ToLower = "reiseziel" Or eingabezeile1(i).ToLower = "ziel" Or eingabezeile1(i).ToLower = "destination" Then
-                                        newRowPosition(5) = eingabezeile2(i)
-                                    ElseIf eingabezeile1(i).ToLower = "reisezweck" Or eingabezeile1(i).ToLower = "zweck" Or eingabezeile1(i).ToLower = "purpose" Then
-                                        newRowPosition(6) = eingabezeile2(i)
-                                    ElseIf eingabezeile1(i).ToLower = "besuchte personen" Or eingabezeile1(i).ToLower = "people visited" Then
-                                        newRowPosition(7) = eingabezeile2(i)
+                                        FbAktuell(2) = Inhalt(i)
+                                    ElseIf Kopf(i).ToLower = "km-ende" Or Kopf(i).ToLower = "km ende" Or Kopf(i).ToLower = "mileage-end" Or Kopf(i).ToLower = "mileage end" Then
+                                        FbAktuell(3) = Inhalt(i)
+                                    ElseIf Kopf(i).ToLower = "km-gefahren" Or Kopf(i).ToLower = "km gefahren" Or Kopf(i).ToLower = "mileagediff." Or Kopf(i).ToLower = "mileagedifference" Or Kopf(i).ToLower = "mileage difference" Then
+                                        FbAktuell(4) = CSng(Inhalt(i))
+                                    ElseIf Kopf(i).ToLower = "reiseziel" Or Kopf(i).ToLower = "ziel" Or Kopf(i).ToLower = "destination" Then
+                                        FbAktuell(5) = Inhalt(i)
+                                    ElseIf Kopf(i).ToLower = "reisezweck" Or Kopf(i).ToLower = "zweck" Or Kopf(i).ToLower = "purpose" Then
+                                        FbAktuell(6) = Inhalt(i)
+                                    ElseIf Kopf(i).ToLower = "besuchte personen" Or Kopf(i).ToLower = "people visited" Then
+                                        FbAktuell(7) = Inhalt(i)
                                     End If
                                 Else
                                     Exit For
                                 End If
                             Next
-                            TabelleFahrtenbuchGesamt.Rows.Add(newRowPosition)
+                            TabelleFahrtenbuchGesamt.Rows.Add(FbAktuell)
                         Loop
                     Else
                         Select Case Optionen.Sprache
