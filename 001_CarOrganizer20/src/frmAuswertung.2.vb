@@ -18,7 +18,7 @@ Partial Public Class frmAuswertung
         Dim stdAbstand As Single = 30 'Abstand zwischen den Ticks der Grafik (für 5 u/km)
         Const HintergrundHoehe As Single = 10
         Dim HintergrundLinks As Single = 11
-        Dim o1Koord, y, Diff As Single
+        Dim KostenMittel, y, Diff As Single
         Dim ii As Integer
         Dim r As Single
         Dim p As Pen
@@ -87,7 +87,7 @@ Partial Public Class frmAuswertung
                 Diff = (130 - HintergrundLinks) / (2 * (UBound(KraftstVerbrauch) + 1) + 1) 'Wenn mehr Säulen als Lücken gezeichnet werden müssen, so wird ihre Breite automatisch
             End If
             'die momentanen Kraftstoffwerte ermitteln
-            Kraftstoffverbrauch(KraftstVerbrauch, y, o1Koord, r, ymax, MaxWert, StartDatumGraf, EndDatumGraf)
+            Kraftstoffverbrauch(KraftstVerbrauch, y, KostenMittel, r, ymax, MaxWert, StartDatumGraf, EndDatumGraf)
             'Die Skala reicht bis zum größeren der beiden Werte (in km/l liefert 2.1 den größten als Minimum)
             If MaxWert > ymax Then ymax = MaxWert
             'Die Achsenbeschriftung unter Berücksichtigung des maximalen Wertes durchführen
@@ -231,30 +231,30 @@ Partial Public Class frmAuswertung
                         If KraftstVerbrauch(ii).Liter > 0 And KraftstVerbrauch(ii - 1).Liter > 0 And KraftstVerbrauch(ii).Kosten > -1 And KraftstVerbrauch(ii - 1).Kosten > -1 Then
                             ' Kosten / (Liter × Faktor) equals the YKoord of the points, so the
                             ' segments meet the point centres.
-                            taf.DrawLine(p2, XPos, CSng(90 - ((KraftstVerbrauch(ii - 1).Kosten / (KraftstVerbrauch(ii - 1).Liter * Optionen.StdWaehrung.Faktor)) / Faktor_Abstand) * stdAbstand), XPos + 2 * Diff, CSng(90 - ((KraftstVerbrauch(ii).Kosten / (KraftstVerbrauch(ii).Liter * Optionen.StdWaehrung.Faktor)) / Faktor_Abstand) * stdAbstand))
+                            taf.DrawLine(p2, XPos, 90 - ((KraftstVerbrauch(ii - 1).Kosten / (KraftstVerbrauch(ii - 1).Liter * Optionen.StdWaehrung.Faktor)) / Faktor_Abstand) * stdAbstand, XPos + 2 * Diff, 90 - ((KraftstVerbrauch(ii).Kosten / (KraftstVerbrauch(ii).Liter * Optionen.StdWaehrung.Faktor)) / Faktor_Abstand) * stdAbstand)
                         End If
                         XPos = XPos + 2 * Diff
                     Next
                 End If
                 'Die durchschnittlichen Kosten einzeichnen
-                If o1Koord > -1 Then
+                If KostenMittel > -1 Then
                     ' The pen is changed only after the cost line is drawn; changing it earlier
                     ' would turn that line into dashes.
                     p2.Width = 0.1
                     p2.Color = GrafikOptionen.Farbe_Linie_Mittelwert
                     p2.DashStyle = DashStyle.Dash
-                    taf.DrawLine(p2, HintergrundLinks + 1, 90 - ((o1Koord / Faktor_Abstand) * stdAbstand), 129, 90 - ((o1Koord / Faktor_Abstand) * stdAbstand))
+                    taf.DrawLine(p2, HintergrundLinks + 1, 90 - ((KostenMittel / Faktor_Abstand) * stdAbstand), 129, 90 - ((KostenMittel / Faktor_Abstand) * stdAbstand))
                     ' A box in the background colour is painted under the label so the dashed line
                     ' does not run through the text; its width is measured from a sample string.
                     Saeulb.Color = GrafikOptionen.Farbe_Hintergrund_Kraftst
-                    taf.FillRectangle(Saeulb, 90, CSng((90 - ((o1Koord / Faktor_Abstand) * stdAbstand)) + taf.MeasureString("X", Schrf2).Height * 0.3), taf.MeasureString("Mittelwert: X.XX XXX/l", Schrf2).Width, taf.MeasureString("X", Schrf2).Height)
+                    taf.FillRectangle(Saeulb, 90, CSng((90 - ((KostenMittel / Faktor_Abstand) * stdAbstand)) + taf.MeasureString("X", Schrf2).Height * 0.3), taf.MeasureString("Mittelwert: X.XX XXX/l", Schrf2).Width, taf.MeasureString("X", Schrf2).Height)
                     Select Case Optionen.Sprache
                         Case "Deutsch"
-                            taf.DrawString("Mittelwert: " & Format(o1Koord, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", Schrf2, Schrb, 90, (90 - ((o1Koord / Faktor_Abstand) * stdAbstand)) + taf.MeasureString("X", Schrf2).Height * 0.3)
+                            taf.DrawString("Mittelwert: " & Format(KostenMittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", Schrf2, Schrb, 90, (90 - ((KostenMittel / Faktor_Abstand) * stdAbstand)) + taf.MeasureString("X", Schrf2).Height * 0.3)
                         Case "English"
-                            taf.DrawString("Average: " & Format(o1Koord, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", Schrf2, Schrb, 90, (90 - ((o1Koord / Faktor_Abstand) * stdAbstand)) + taf.MeasureString("X", Schrf2).Height * 0.3)
+                            taf.DrawString("Average: " & Format(KostenMittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", Schrf2, Schrb, 90, (90 - ((KostenMittel / Faktor_Abstand) * stdAbstand)) + taf.MeasureString("X", Schrf2).Height * 0.3)
                         Case Else
-                            taf.DrawString("Mittelwert: " & Format(o1Koord, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", Schrf2, Schrb, 90, (90 - ((o1Koord / Faktor_Abstand) * stdAbstand)) + taf.MeasureString("X", Schrf2).Height * 0.3)
+                            taf.DrawString("Mittelwert: " & Format(KostenMittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", Schrf2, Schrb, 90, (90 - ((KostenMittel / Faktor_Abstand) * stdAbstand)) + taf.MeasureString("X", Schrf2).Height * 0.3)
                     End Select
                 End If
             End If

@@ -10,7 +10,7 @@ Partial Public Class frmAuswertung
         'Diagramm für die Gesamtübersicht
         ' Konstanten die zur Berechnung der Grafik gebraucht werden
         Dim Farben(3) As Color
-        Dim SummeFar As Single = 0
+        Dim Summe As Single = 0
         Dim SummeGes() As Single = New Single(3) {}
 
         Dim maxSumme As Single = 0
@@ -58,7 +58,7 @@ Partial Public Class frmAuswertung
             Farben(3) = GrafikOptionen.Farbe_Saeule_Sonstiges
 
             'Gesamte Summe
-            SummeFar = (KostenUebersicht.SummeTanken + KostenUebersicht.SummeService + KostenUebersicht.SummeFixKosten + KostenUebersicht.SummeSonstiges) / Optionen.StdWaehrung.Faktor
+            Summe = (KostenUebersicht.SummeTanken + KostenUebersicht.SummeService + KostenUebersicht.SummeFixKosten + KostenUebersicht.SummeSonstiges) / Optionen.StdWaehrung.Faktor
             SummeGes(0) = KostenUebersicht.SummeTanken / Optionen.StdWaehrung.Faktor
             SummeGes(1) = KostenUebersicht.SummeService / Optionen.StdWaehrung.Faktor
             SummeGes(2) = KostenUebersicht.SummeFixKosten / Optionen.StdWaehrung.Faktor
@@ -85,7 +85,7 @@ Partial Public Class frmAuswertung
                         SaeulenFarbeB.Color = Farben(i)
                         ' Each segment starts where the previous one ended; sums of 50, 30, 20 and
                         ' 0 out of 100 give sweeps of 180, 108, 72 and 0 degrees.
-                        Winkel2 = Winkel + (SummeGes(i) / SummeFar * 360)
+                        Winkel2 = Winkel + (SummeGes(i) / Summe * 360)
                         g.FillPie(SaeulenFarbeB, 10, 20, 60, 60, Winkel, Winkel2 - Winkel)
                         g.DrawPie(Stiftfarbe, 10, 20, 60, 60, Winkel, Winkel2 - Winkel)
                         Winkel = Winkel2
@@ -121,10 +121,10 @@ Partial Public Class frmAuswertung
                             ' The amount is right-aligned at x = 123 (75 + 48), and the percentage
                             ' is right-aligned at 133, just inside the 135-unit width.
                             g.DrawString(Textstring, Schriftart2, SchriftFarbeB, MyPointPosX + 48 - g.MeasureString(Textstring, Schriftart2).Width, MyPointPosY)
-                            Textstring = " (" + Format(SummeGes(i) / SummeFar * 100, "0") + " %)"
+                            Textstring = " (" + Format(SummeGes(i) / Summe * 100, "0") + " %)"
                             g.DrawString(Textstring, Schriftart2, SchriftFarbeB, 133 - g.MeasureString(Textstring, Schriftart2).Width, MyPointPosY)
                         Else
-                            Textstring = Format(SummeGes(i) / SummeFar * 100, "0") + " %"
+                            Textstring = Format(SummeGes(i) / Summe * 100, "0") + " %"
                             g.DrawString(Textstring, Schriftart2, SchriftFarbeB, MyPointPosX + 48 - g.MeasureString(Textstring, Schriftart2).Width, MyPointPosY)
                         End If
 
@@ -164,9 +164,9 @@ Partial Public Class frmAuswertung
 
                         'Beschriftung hinzufügen 
                         If GrafikOptionen.Check_WerteAnzeigen_Gesamt Then
-                            Textstring = Format((SummeGes(i)), "0.00") + " (" + Format(SummeGes(i) / SummeFar * 100, "0") + " %)"
+                            Textstring = Format((SummeGes(i)), "0.00") + " (" + Format(SummeGes(i) / Summe * 100, "0") + " %)"
                         Else
-                            Textstring = Format(SummeGes(i) / SummeFar * 100, "0") + " %"
+                            Textstring = Format(SummeGes(i) / Summe * 100, "0") + " %"
                         End If
 
                         g.DrawString(Textstring, Schriftart2, SchriftFarbeB, MyPointPosX, MyPointPosY - g.MeasureString("X", Schriftart2).Height - 1)

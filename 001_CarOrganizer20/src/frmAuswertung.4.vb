@@ -20,8 +20,8 @@ Partial Public Class frmAuswertung
         Dim HoeheFlag, Fertig, ColumnFertig As Boolean 'Flags für Abbruchbedingungen
         Dim ProzReiheBreiten(3) As Single 'Array für Spaltenbreiten für Kosten_Printing
         Dim ColumnPos, ZeilenHoehePos As Single 'Position des Spaltenbeginns/der Zeilenoberkante
-        Dim Sortierung As Boolean
-        Dim CounterFaktor As Single
+        Dim Eintragen As Boolean
+        Dim WaehrFaktor As Single
         Dim Summe As Single
         Dim Ueberschrift As String
         ' The table starts empty so the month loop treats an empty TabelleKostenGesamt as a month
@@ -196,7 +196,7 @@ Partial Public Class frmAuswertung
                     Summe = 0
                     If TabelleKostenTemp.Rows.Count > 0 Then
                         For i As Integer = 0 To (TabelleKostenTemp.Rows.Count - 1)
-                            Sortierung = False
+                            Eintragen = False
                             ' Only the first and last month of the range are filtered by day;
                             ' months in between count every entry. For a range from 15.3. to
                             ' 10.5., March counts from day 15, all of April, and May up to day 10.
@@ -205,27 +205,27 @@ Partial Public Class frmAuswertung
                             If (Jahr = StartDatumGraf(0) And Monat = StartDatumGraf(1)) And (Jahr = EndDatumGraf(0) And Monat = EndDatumGraf(1)) Then
                                 If CType(TabelleKostenTemp.Rows(i).Item(1), Date).Day >= StartDatumGraf(2) And _
                                    CType(TabelleKostenTemp.Rows(i).Item(1), Date).Day <= EndDatumGraf(2) Then _
-                                    Sortierung = True
+                                    Eintragen = True
                             ElseIf (Jahr = StartDatumGraf(0) And Monat = StartDatumGraf(1)) And _
                                    (Jahr <> EndDatumGraf(0) Or Monat <> EndDatumGraf(1)) Then
                                 If CType(TabelleKostenTemp.Rows(i).Item(1), Date).Day >= StartDatumGraf(2) Then _
-                                    Sortierung = True
+                                    Eintragen = True
                             ElseIf (Jahr = EndDatumGraf(0) And Monat = EndDatumGraf(1)) And _
                                    (Jahr <> StartDatumGraf(0) Or Monat <> StartDatumGraf(1)) Then
                                 If CType(TabelleKostenTemp.Rows(i).Item(1), Date).Day <= EndDatumGraf(2) Then _
-                                    Sortierung = True
+                                    Eintragen = True
                             Else
-                                Sortierung = True
+                                Eintragen = True
                             End If
 
-                            If Sortierung Then
-                                CounterFaktor = 0
+                            If Eintragen Then
+                                WaehrFaktor = 0
                                 ' The factor converts an amount to the default currency. A Faktor
                                 ' of 2 against a default Faktor of 1 gives 2, so an amount of 100
                                 ' adds 200 to the sum.
                                 For k As Integer = 0 To UBound(Waehrung)
                                     If Waehrung(k).Name = TabelleKostenTemp.Rows(i).Item(5) Then
-                                        CounterFaktor = Waehrung(k).Faktor / Optionen.StdWaehrung.Faktor
+                                        WaehrFaktor = Waehrung(k).Faktor / Optionen.StdWaehrung.Faktor
                                         Exit For
                                     End If
                                 Next
@@ -233,8 +233,8 @@ Partial Public Class frmAuswertung
                                 ' A currency name not found in Waehrung leaves the factor at 0.
                                 ' The month's total then becomes -1 and summing stops, which later
                                 ' prints "Fehler" or "Error" instead of an amount.
-                                If CounterFaktor > 0 Then
-                                    Summe += TabelleKostenTemp.Rows(i).Item(4) * CounterFaktor
+                                If WaehrFaktor > 0 Then
+                                    Summe += TabelleKostenTemp.Rows(i).Item(4) * WaehrFaktor
                                 Else
                                     Summe = -1
                                     Exit For
@@ -286,26 +286,26 @@ Partial Public Class frmAuswertung
                             Exit Do
                         End If
 
-                        Sortierung = False
+                        Eintragen = False
                         If ((Jahr = StartDatumGraf(0) And Monat = StartDatumGraf(1)) And (Jahr = EndDatumGraf(0) And Monat = EndDatumGraf(1))) Then
                             If CType(ColumnTemp.Item(Counter)(1), Date).Day >= StartDatumGraf(2) And _
                                CType(ColumnTemp.Item(Counter)(1), Date).Day <= EndDatumGraf(2) Then _
-                                Sortierung = True
+                                Eintragen = True
 
                         ElseIf (Jahr = StartDatumGraf(0) And Monat = StartDatumGraf(1)) And _
                                (Jahr <> EndDatumGraf(0) Or Monat <> EndDatumGraf(1)) Then
                             If CType(ColumnTemp.Item(Counter)(1), Date).Day >= StartDatumGraf(2) Then _
-                                Sortierung = True
+                                Eintragen = True
 
                         ElseIf (Jahr = EndDatumGraf(0) And Monat = EndDatumGraf(1)) And _
                                (Jahr <> StartDatumGraf(0) Or Monat <> StartDatumGraf(1)) Then
                             If CType(ColumnTemp.Item(Counter)(1), Date).Day <= EndDatumGraf(2) Then _
-                                Sortierung = True
+                                Eintragen = True
 
-                        Else : Sortierung = True
+                        Else : Eintragen = True
                         End If
 
-                        If Sortierung Then
+                        If Eintragen Then
 
                             Texte(0) = ColumnTemp.Item(Counter)(0)
 

@@ -5,7 +5,7 @@ Partial Public Class frmAuswertung
 
     Private Sub Drucken_Gesamt(ByVal sender As Object, ByVal e As PrintPageEventArgs, ByVal Rahmen As Rectangle)
 
-        Dim Delta_X As Single
+        Dim EndWinkel As Single
         Dim i As Integer
         Dim Farben() As Color
         Dim MaxSaeulenhoehe As Single = 0
@@ -14,16 +14,16 @@ Partial Public Class frmAuswertung
         Dim Saeulenhoehe() As Single = New [Single](3) {}
         Dim Summe As Single = 0
         Dim Text As String
-        Dim W_Y As Single
-        Dim W_SaeulenEckeLi As Single = 0
+        Dim SaeulenBreite As Single
+        Dim StartWinkel As Single = 0
         Dim X_Pos As Single
         Dim Y_Pos As Single
-        Dim X_Rand As Single
-        Dim Y_Rand As Single
+        Dim AbstandLinks As Single
+        Dim AbstandRechts As Single
 
         ' Both margins are 5% of the page width.
-        X_Rand = Rahmen.Width * 0.05
-        Y_Rand = Rahmen.Width * 0.05
+        AbstandLinks = Rahmen.Width * 0.05
+        AbstandRechts = Rahmen.Width * 0.05
 
         Farben = New Color(3) {}
 
@@ -78,15 +78,15 @@ Partial Public Class frmAuswertung
 
                     For i = 0 To 3
                         R_Fuellung.Color = Farben(i)
-                        Delta_X = W_SaeulenEckeLi + Saeulenhoehe(i) / Summe * 360
-                        ' Each slice starts where the previous one ended (W_SaeulenEckeLi, in
+                        EndWinkel = StartWinkel + Saeulenhoehe(i) / Summe * 360
+                        ' Each slice starts where the previous one ended (StartWinkel, in
                         ' degrees) and sweeps the difference. Width and height are both taken from
                         ' Rahmen.Height, so the pie stays round. Example with Faktor 1 and values
                         ' 50, 25, 25, 0: sweeps of 180, 90, 90 and 0 degrees.
-                        g.FillPie(R_Fuellung, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.2), CSng(Rahmen.Height * 0.7), CSng(Rahmen.Height * 0.7), W_SaeulenEckeLi, Delta_X - W_SaeulenEckeLi)
+                        g.FillPie(R_Fuellung, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.2), CSng(Rahmen.Height * 0.7), CSng(Rahmen.Height * 0.7), StartWinkel, EndWinkel - StartWinkel)
                         ' The outline is drawn after the fill so it is not painted over.
-                        g.DrawPie(R_Stift, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.2), CSng(Rahmen.Height * 0.7), CSng(Rahmen.Height * 0.7), W_SaeulenEckeLi, Delta_X - W_SaeulenEckeLi)
-                        W_SaeulenEckeLi = Delta_X
+                        g.DrawPie(R_Stift, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.2), CSng(Rahmen.Height * 0.7), CSng(Rahmen.Height * 0.7), StartWinkel, EndWinkel - StartWinkel)
+                        StartWinkel = EndWinkel
                     Next
 
                     'LEGENDAninzeigen
@@ -145,10 +145,10 @@ Partial Public Class frmAuswertung
                     ' Each bar is 15% of the inner width. Bars are centred on the 1/5 to 4/5 marks
                     ' of that width. Example: width 800 gives margins of 40, inner width 720, bar
                     ' width 108 and slot step 144.
-                    W_Y = (Rahmen.Width - X_Rand - Y_Rand) * 0.15
-                    g.DrawLine(R_Stift, Rahmen.Left + X_Rand, CSng(Rahmen.Top + Rahmen.Height * 0.9), Rahmen.Right - Y_Rand, CSng(Rahmen.Top + Rahmen.Height * 0.9))
+                    SaeulenBreite = (Rahmen.Width - AbstandLinks - AbstandRechts) * 0.15
+                    g.DrawLine(R_Stift, Rahmen.Left + AbstandLinks, CSng(Rahmen.Top + Rahmen.Height * 0.9), Rahmen.Right - AbstandRechts, CSng(Rahmen.Top + Rahmen.Height * 0.9))
                     ' Moves left by half a bar width so the bar is centred on the first slot mark.
-                    X_Pos = Rahmen.Left + X_Rand + (Rahmen.Width - X_Rand - Y_Rand) / 5 - W_Y / 2
+                    X_Pos = Rahmen.Left + AbstandLinks + (Rahmen.Width - AbstandLinks - AbstandRechts) / 5 - SaeulenBreite / 2
 
                     For i = 0 To 3
                         Select Case Optionen.Sprache
@@ -167,8 +167,8 @@ Partial Public Class frmAuswertung
                         ' The space left above it holds the headline and the value label. The
                         ' MaxSaeulenhoehe > 0 check keeps this division from being by zero.
                         Y_Pos = Rahmen.Top + Rahmen.Height * 0.9 - (Saeulenhoehe(i) / MaxSaeulenhoehe * (Rahmen.Height * 0.85 - g.MeasureString("X", Font_Headline).Height - Rahmen.Height * 0.1))
-                        g.FillRectangle(R_Fuellung, X_Pos, Y_Pos, W_Y, CSng(Rahmen.Top + Rahmen.Height * 0.9 - Y_Pos))
-                        g.DrawRectangle(R_Stift, X_Pos, Y_Pos, W_Y, CSng(Rahmen.Top + Rahmen.Height * 0.9 - Y_Pos))
+                        g.FillRectangle(R_Fuellung, X_Pos, Y_Pos, SaeulenBreite, CSng(Rahmen.Top + Rahmen.Height * 0.9 - Y_Pos))
+                        g.DrawRectangle(R_Stift, X_Pos, Y_Pos, SaeulenBreite, CSng(Rahmen.Top + Rahmen.Height * 0.9 - Y_Pos))
 
                         If GrafikOptionen.Check_WerteAnzeigen_Gesamt = True Then
                             Text = Format(Saeulenhoehe(i), "0.00") + " (" + Format(Saeulenhoehe(i) / Summe * 100, "0") + " %)"
@@ -179,7 +179,7 @@ Partial Public Class frmAuswertung
                         ' The label sits one text line plus 1% of the height above the top of the
                         ' bar.
                         g.DrawString(Text, Font_Kleiner, TextBrush_Schwarz, X_Pos, Y_Pos - g.MeasureString("X", Font_Kleiner).Height - Rahmen.Height * 0.01)
-                        X_Pos += (Rahmen.Width - X_Rand - Y_Rand) / 5
+                        X_Pos += (Rahmen.Width - AbstandLinks - AbstandRechts) / 5
                     Next
 
                 End If

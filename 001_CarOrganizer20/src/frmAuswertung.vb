@@ -54,7 +54,6 @@ Partial Public Class frmAuswertung
         Dim dblVerbrauchMIN As Single = 0
         Dim dblKostenMittel As Single = 0
         Dim dblKostenDurchschnitt As Single = 0
-        Dim strSprache As String
 
         'Läd die Elemente der Form
         If mnuKraftstVerbr.Checked = True Then
@@ -93,9 +92,7 @@ Partial Public Class frmAuswertung
                 Me.lblKostDurchSchnWert.Text = Format(dblKostenMittel, "0.00")
             Else
                 ' Any language value other than "English" falls back to the German text.
-                strSprache = Optionen.Sprache
-
-                Select Case strSprache
+                Select Case Optionen.Sprache
                     Case "Deutsch"
                         Me.lblGesamtKostWert.Text = "Fehler"
                         Me.lblKostDurchSchnWert.Text = "Fehler"
@@ -155,11 +152,10 @@ Partial Public Class frmAuswertung
             Me.lblKostDurchSchnWert.Text = Format(dblKostenDurchschnitt, "0.00")
         Else
             'Wenn noch keine Summenwerte vorliegen
-            strSprache = Optionen.Sprache
 
             ' Only the total label is changed here. The average label keeps whatever text an
             ' earlier call gave it.
-            Select Case strSprache
+            Select Case Optionen.Sprache
                 Case "Deutsch"
                     Me.lblGesamtKostWert.Text = "Fehler"
                 Case "English"
@@ -197,13 +193,11 @@ Partial Public Class frmAuswertung
     'Lade die vorgegebene Sprache in das Formular             *
     '**********************************************************
     Private Sub Sprache_Einstellen_Auswertung()
-        Dim strSprache As String
         ' The Case Else block repeats the German texts, so any unknown language shows German. A
         ' text changed in one block has to be changed in the matching block too.
-        strSprache = Optionen.Sprache
         'Elemente an die Sprache anpassen!
 
-        Select Case strSprache
+        Select Case Optionen.Sprache
             'Deutsche Texte auf dem Schirm
             Case "Deutsch"
                 ' The month check comes first, so if both the month and year items are checked,
