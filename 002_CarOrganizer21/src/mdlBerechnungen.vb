@@ -13,7 +13,7 @@ Module mdlBerechnungen
         ' Sums column 3 of every row, converted by the row's currency factor (currency name in
         ' column 4) divided by the default currency's factor. Example: factor 2 with default
         ' factor 0.5 turns 10 into 40. An empty table gives 0.
-        Dim RowsCount, RowsVisibleCount As Integer
+        Dim RowsCount, WaehrungsCount As Integer
         Dim WaehrungsFaktor As Single
 
         'Summe auf Null
@@ -29,11 +29,11 @@ Module mdlBerechnungen
                 WaehrungsFaktor = 0
 
                 'Währungsfaktor ermitteln
-                For RowsVisibleCount = 0 To UBound(Waehrung)
+                For WaehrungsCount = 0 To UBound(Waehrung)
                     'Währung gefunden?
-                    If Waehrung(RowsVisibleCount).Name = Tabelle.Rows.Item(RowsCount).Item(4) Then
+                    If Waehrung(WaehrungsCount).Name = Tabelle.Rows.Item(RowsCount).Item(4) Then
                         'Ja
-                        WaehrungsFaktor = (Waehrung(RowsVisibleCount).Faktor / Optionen.StdWaehrung.Faktor)
+                        WaehrungsFaktor = (Waehrung(WaehrungsCount).Faktor / Optionen.StdWaehrung.Faktor)
                         ' The first currency with a matching name wins, so a duplicate name later
                         ' in Waehrung is never used.
                         Exit For
@@ -67,7 +67,7 @@ Module mdlBerechnungen
 
         ' Same conversion as GesamtSumme, but only for selected grid rows, reading cells 3 and 4.
         ' No selected rows gives 0.
-        Dim RowsCount, RowsVisibleCount As Integer
+        Dim RowsCount, WaehrungsCount As Integer
         Dim WaehrungsFaktor As Single
 
         'Zwischensumme auf Null
@@ -86,12 +86,12 @@ Module mdlBerechnungen
                     WaehrungsFaktor = 0
 
                     'Währungsfaktor ermitteln
-                    For RowsVisibleCount = 0 To UBound(Waehrung)
+                    For WaehrungsCount = 0 To UBound(Waehrung)
 
                         'Währung gefunden?
-                        If Waehrung(RowsVisibleCount).Name = Grid.Item(4, RowsCount).Value Then
+                        If Waehrung(WaehrungsCount).Name = Grid.Item(4, RowsCount).Value Then
                             'Ja
-                            WaehrungsFaktor = (Waehrung(RowsVisibleCount).Faktor / Optionen.StdWaehrung.Faktor)
+                            WaehrungsFaktor = (Waehrung(WaehrungsCount).Faktor / Optionen.StdWaehrung.Faktor)
                             Exit For
                         End If
 
@@ -127,7 +127,7 @@ Module mdlBerechnungen
         ' between successive readings, so the table order must follow the odometer.
         Dim RowsCount As Integer
         Dim x As Integer = 0
-        Dim CurrencyUmrechnF As Integer
+        Dim WaehrungsCount As Integer
         ' Litres filled since the last full fill. -1 means a fill without a litre value broke the
         ' chain.
         Dim Liter As Single = 0
@@ -178,11 +178,11 @@ Module mdlBerechnungen
                         'Kosten in Standartwährung (Schaun ma mal)
                         'Währungsfaktor ermitteln
                         WaehrungsFaktor = 0
-                        For CurrencyUmrechnF = 0 To UBound(Waehrung)
+                        For WaehrungsCount = 0 To UBound(Waehrung)
                             'Währung gefunden?
-                            If Waehrung(CurrencyUmrechnF).Name = TabelleKosten.Rows.Item(RowsCount).Item("Waehrung") Then
+                            If Waehrung(WaehrungsCount).Name = TabelleKosten.Rows.Item(RowsCount).Item("Waehrung") Then
                                 'Ja
-                                WaehrungsFaktor = Waehrung(CurrencyUmrechnF).Faktor
+                                WaehrungsFaktor = Waehrung(WaehrungsCount).Faktor
                                 Exit For
                             End If
                         Next
@@ -563,8 +563,8 @@ Module mdlBerechnungen
         Dim Jahr As Integer
         Dim Monat As Integer
         Dim MonatJahr(1) As Integer
-        Dim VorherigergGero As Single
-        Dim Gero As Single = 0
+        Dim VorherigerKm As Single
+        Dim LetzterKm As Single = 0
         Dim GregCalC As New Globalization.GregorianCalendar
         Dim EndMonatJahr(1) As Integer
         Dim AnzahlTage As Integer = 0
@@ -575,7 +575,7 @@ Module mdlBerechnungen
             If UBound(GlobalKraftstVerbrauch) > 0 Then
 
                 'Alle Fahrstrecken: Ermitteln des letzten KM-stands vor Anzeige
-                VorherigergGero = -1
+                VorherigerKm = -1
                 ' The window here is AnzeigeStartDatum to AnzeigeEndDatum, not the parameters. The
                 ' baseline is the reading just before the first entry in that window. If that
                 ' first entry is index 0, the next entry in the window takes index 0's reading as
@@ -584,7 +584,7 @@ Module mdlBerechnungen
                     'Vorheriger km stand
                     If GlobalKraftstVerbrauch(x).Datum >= AnzeigeStartDatum And GlobalKraftstVerbrauch(x).Datum <= AnzeigeEndDatum Then
                         If x > 0 Then
-                            VorherigergGero = GlobalKraftstVerbrauch(x - 1).KmStand
+                            VorherigerKm = GlobalKraftstVerbrauch(x - 1).KmStand
                             Exit For
                         End If
                     End If
@@ -592,9 +592,9 @@ Module mdlBerechnungen
 
                 ' Example: a baseline of 12000 and a last reading of 12800 give 800 km. A missing
                 ' or lower last reading gives -1.
-                If VorherigergGero > -1 And Daten(UBound(Daten)).KmStand >= VorherigergGero Then
+                If VorherigerKm > -1 And Daten(UBound(Daten)).KmStand >= VorherigerKm Then
                     'Gesamtt km der Periode
-                    Gesamtsumme = Daten(UBound(Daten)).KmStand - VorherigergGero
+                    Gesamtsumme = Daten(UBound(Daten)).KmStand - VorherigerKm
                 Else
                     Gesamtsumme = -1
                 End If
@@ -634,7 +634,7 @@ Module mdlBerechnungen
                     End If
 
                     'Vorherigen meazugleichenden Vollmonat ermitteln und von da an mit km zählen schema sprung mitzählen
-                    VorherigergGero = 0
+                    VorherigerKm = 0
                     ' The start reading is the entry just before the first entry in the window, if
                     ' that reading is above 0. Otherwise it is that entry's own reading.
                     For CountA = 0 To UBound(Daten)
@@ -645,7 +645,7 @@ Module mdlBerechnungen
                                 'Vorheriger Vorheriger KM-Stand vorhanden, für start beim Start des Vollmonats?
                                 If CountA > 0 Then
                                     If Daten(CountA - 1).KmStand > 0 Then
-                                        VorherigergGero = Daten(CountA - 1).KmStand
+                                        VorherigerKm = Daten(CountA - 1).KmStand
                                         Exit For
                                     End If
                                 End If
@@ -653,7 +653,7 @@ Module mdlBerechnungen
                                 'Ansonsten vorherigen Eintrag (km_Nächsten Vollmonat) als Start definieren
                                 If Daten(CountA).KmStand > 0 Then
                                     'KM Stand enthalten
-                                    VorherigergGero = Daten(CountA).KmStand
+                                    VorherigerKm = Daten(CountA).KmStand
                                     ' An entry without a reading moves the window start one month
                                     ' on and counts one month fewer, so further entries of the
                                     ' month it left no longer count.
@@ -674,12 +674,12 @@ Module mdlBerechnungen
                     Next 'CountA Schlaufe Ebene
 
                     'Ermitteln des Letzten vorherigen KM-Stands bzw. anfangskm - Idiotensicherung (Dies: Ich)
-                    Gero = 0
+                    LetzterKm = 0
                     ' Searches backwards for the last entry in the window with a reading. Index 0
                     ' is not checked. An entry without a reading pulls the window end back one
                     ' month and counts one month fewer, so further entries of the month it left no
                     ' longer count.
-                    If VorherigergGero > 0 Then
+                    If VorherigerKm > 0 Then
                         'Beginenden Km-stand enthalten
                         For CountA = UBound(Daten) To 1 Step -1
                             'Monate kleiner der max jahre und gleich startjahr aber max Monat
@@ -688,7 +688,7 @@ Module mdlBerechnungen
                                 If Daten(CountA).Datum.Year < EndMonatJahr(0) Or (Daten(CountA).Datum.Year = EndMonatJahr(0) And Daten(CountA).Datum.Month <= EndMonatJahr(1)) Then
                                     If Daten(CountA).KmStand > 0 Then
                                         'KM Stand enthalten
-                                        Gero = Daten(CountA).KmStand
+                                        LetzterKm = Daten(CountA).KmStand
                                         Exit For
                                     Else
                                         'KM-Stand vorheriger Monat
@@ -707,9 +707,9 @@ Module mdlBerechnungen
 
                     ' Example: 12000 to 15000 km over 3 months gives 1000 km per month. Zero
                     ' months, or no increase, gives -1.
-                    If AnzahlMonate > 0 And Gero - VorherigergGero > 0 Then
+                    If AnzahlMonate > 0 And LetzterKm - VorherigerKm > 0 Then
                         'Durchschnitts km
-                        Durchschnitt = (Gero - VorherigergGero) / AnzahlMonate
+                        Durchschnitt = (LetzterKm - VorherigerKm) / AnzahlMonate
                     Else
                         Durchschnitt = -1
                     End If

@@ -497,7 +497,7 @@ Module mdlDateiInOut
         TempTabelle.Columns.Add("Waehrung")
         If Optionen.DefFzgID > -1 Then
             Dim DatenZeile As DataRow
-            Dim TempZeile2 As String
+            Dim TempZeile As String
             Dim InFile As FileStream
             Dim Reader As StreamReader
             Try
@@ -510,10 +510,10 @@ Module mdlDateiInOut
                         DatenZeile(0) = Reader.ReadLine
                         DatenZeile(1) = CDate(Reader.ReadLine)
                         DatenZeile(2) = Reader.ReadLine
-                        TempZeile2 = Reader.ReadLine
-                        Do While TempZeile2 <> "#"
-                            DatenZeile(2) = DatenZeile(2) & "; " & TempZeile2
-                            TempZeile2 = Reader.ReadLine
+                        TempZeile = Reader.ReadLine
+                        Do While TempZeile <> "#"
+                            DatenZeile(2) = DatenZeile(2) & "; " & TempZeile
+                            TempZeile = Reader.ReadLine
                         Loop
                         DatenZeile(3) = Reader.ReadLine
                         DatenZeile(4) = Format(CSng(Reader.ReadLine), "0.00")
@@ -732,10 +732,10 @@ Module mdlDateiInOut
                         TempZeile = ""
                         If ExportTable.Columns.Count > 1 Then
                             For k = 0 To ExportTable.Columns.Count - 2
-                                TempZeile = CStr(TempZeile & CSV_Feld(ExportTable.Rows.Item(j).Item(k)) & ";")
+                                TempZeile = TempZeile & CSV_Feld(ExportTable.Rows.Item(j).Item(k)) & ";"
                             Next
                         End If
-                        TempZeile = CStr(TempZeile & CSV_Feld(ExportTable.Rows.Item(j).Item(ExportTable.Columns.Count - 1)))
+                        TempZeile = TempZeile & CSV_Feld(ExportTable.Rows.Item(j).Item(ExportTable.Columns.Count - 1))
                         Writer.WriteLine(TempZeile)
                     Next
                 End If
@@ -778,7 +778,7 @@ Module mdlDateiInOut
                 DFzgID = ""
                 Pos = 1
                 Do Until Mid(FileName, Pos, 1) = "_"
-                    DFzgID = CStr(DFzgID & Mid(FileName, Pos, 1))
+                    DFzgID = DFzgID & Mid(FileName, Pos, 1)
                     Pos = Pos + 1
                 Loop
                 For Iterator = 0 To UBound(LoeschenFzgID)
@@ -793,7 +793,7 @@ Module mdlDateiInOut
                     Pos = 1
                     DFzgID = ""
                     Do Until Mid(FileName, Pos, 1) = "_"
-                        DFzgID = CStr(DFzgID & Mid(FileName, Pos, 1))
+                        DFzgID = DFzgID & Mid(FileName, Pos, 1)
                         Pos = Pos + 1
                     Loop
                     For Iterator = 0 To UBound(LoeschenFzgID)
@@ -851,13 +851,12 @@ Module mdlDateiInOut
         Dim Datei1 As FileStream
         Dim Reader1 As StreamReader
         Dim TempZeile As String
-        Dim Iterator2 As Integer
+        Dim Iterator As Integer
         Dim Jahr As Integer
         Dim Monat As Integer
         Dim Tag As Integer
         Dim Std As Integer
         Dim Minute As Integer
-        Dim TempDatum As DateTime
         Dim DatenZeile As DataRow
         Dim TempTable As DataTable = Nothing
         Dim Zielindex As Integer
@@ -897,12 +896,10 @@ Module mdlDateiInOut
                     If TempZeile = "#" Then Exit While
                     DatenZeile = TabelleFahrtenbuchGesamt.NewRow
                     Erm_DatumZeit_Fahrtenbuch_Alt(TempZeile, Monat, Tag, Std, Minute)
-                    TempDatum = New DateTime(Jahr, Monat, Tag, Std, Minute, 0)
-                    DatenZeile.Item(0) = TempDatum
+                    DatenZeile.Item(0) = New DateTime(Jahr, Monat, Tag, Std, Minute, 0)
                     TempZeile = Reader1.ReadLine
                     Erm_DatumZeit_Fahrtenbuch_Alt(TempZeile, Monat, Tag, Std, Minute)
-                    TempDatum = New DateTime(Jahr, Monat, Tag, Std, Minute, 0)
-                    DatenZeile.Item(1) = TempDatum
+                    DatenZeile.Item(1) = New DateTime(Jahr, Monat, Tag, Std, Minute, 0)
                     DatenZeile.Item(2) = Reader1.ReadLine
                     DatenZeile.Item(3) = Reader1.ReadLine
                     DatenZeile.Item(4) = Reader1.ReadLine
@@ -947,12 +944,10 @@ Module mdlDateiInOut
                         If TempZeile = "#" Then Exit While
                         DatenZeile = TempTable.NewRow
                         Erm_DatumZeit_Fahrtenbuch_Alt(TempZeile, Monat, Tag, Std, Minute)
-                        TempDatum = New DateTime(Jahr, Monat, Tag, Std, Minute, 0)
-                        DatenZeile.Item(0) = TempDatum
+                        DatenZeile.Item(0) = New DateTime(Jahr, Monat, Tag, Std, Minute, 0)
                         TempZeile = Reader1.ReadLine
                         Erm_DatumZeit_Fahrtenbuch_Alt(TempZeile, Monat, Tag, Std, Minute)
-                        TempDatum = New DateTime(Jahr, Monat, Tag, Std, Minute, 0)
-                        DatenZeile.Item(1) = TempDatum
+                        DatenZeile.Item(1) = New DateTime(Jahr, Monat, Tag, Std, Minute, 0)
                         DatenZeile.Item(2) = Reader1.ReadLine
                         DatenZeile.Item(3) = Reader1.ReadLine
                         DatenZeile.Item(4) = Reader1.ReadLine
@@ -966,39 +961,39 @@ Module mdlDateiInOut
                     'Prüfen ob zu Beginn oder ans Ende der GesamtTabelle eingereiht werden muss
                     If TempTable.Rows.Count > 0 Then
                         Zielindex = -1
-                        For Iterator2 = 0 To TabelleFahrtenbuchGesamt.Rows.Count - 1
-                            If Jahr < CDate(TabelleFahrtenbuchGesamt.Rows.Item(Iterator2).Item(0)).Year Or Jahr = CDate(TabelleFahrtenbuchGesamt.Rows.Item(Iterator2).Item(0)).Year And CDate(TempTable.Rows.Item(0).Item(0)).Month < CDate(TabelleFahrtenbuchGesamt.Rows.Item(Iterator2).Item(0)).Month Then
-                                Zielindex = Iterator2
+                        For Iterator = 0 To TabelleFahrtenbuchGesamt.Rows.Count - 1
+                            If Jahr < CDate(TabelleFahrtenbuchGesamt.Rows.Item(Iterator).Item(0)).Year Or Jahr = CDate(TabelleFahrtenbuchGesamt.Rows.Item(Iterator).Item(0)).Year And CDate(TempTable.Rows.Item(0).Item(0)).Month < CDate(TabelleFahrtenbuchGesamt.Rows.Item(Iterator).Item(0)).Month Then
+                                Zielindex = Iterator
                                 Exit For
                             End If
                         Next
                         If Zielindex > -1 Then
-                            For Iterator2 = 0 To TempTable.Rows.Count - 1
+                            For Iterator = 0 To TempTable.Rows.Count - 1
                                 DatenZeile = TabelleFahrtenbuchGesamt.NewRow
-                                DatenZeile.Item(0) = TempTable.Rows(Iterator2).Item(0)
-                                DatenZeile.Item(1) = TempTable.Rows(Iterator2).Item(1)
-                                DatenZeile.Item(2) = TempTable.Rows(Iterator2).Item(2)
-                                DatenZeile.Item(3) = TempTable.Rows(Iterator2).Item(3)
-                                DatenZeile.Item(4) = TempTable.Rows(Iterator2).Item(4)
-                                DatenZeile.Item(5) = TempTable.Rows(Iterator2).Item(5)
-                                DatenZeile.Item(6) = TempTable.Rows(Iterator2).Item(6)
-                                DatenZeile.Item(7) = TempTable.Rows(Iterator2).Item(7)
-                                DatenZeile.Item(8) = TempTable.Rows(Iterator2).Item(8)
+                                DatenZeile.Item(0) = TempTable.Rows(Iterator).Item(0)
+                                DatenZeile.Item(1) = TempTable.Rows(Iterator).Item(1)
+                                DatenZeile.Item(2) = TempTable.Rows(Iterator).Item(2)
+                                DatenZeile.Item(3) = TempTable.Rows(Iterator).Item(3)
+                                DatenZeile.Item(4) = TempTable.Rows(Iterator).Item(4)
+                                DatenZeile.Item(5) = TempTable.Rows(Iterator).Item(5)
+                                DatenZeile.Item(6) = TempTable.Rows(Iterator).Item(6)
+                                DatenZeile.Item(7) = TempTable.Rows(Iterator).Item(7)
+                                DatenZeile.Item(8) = TempTable.Rows(Iterator).Item(8)
                                 TabelleFahrtenbuchGesamt.Rows.InsertAt(DatenZeile, Zielindex)
                                 Zielindex = Zielindex + 1
                             Next
                         Else
-                            For Iterator2 = 0 To TempTable.Rows.Count - 1
+                            For Iterator = 0 To TempTable.Rows.Count - 1
                                 DatenZeile = TabelleFahrtenbuchGesamt.NewRow
-                                DatenZeile.Item(0) = TempTable.Rows(Iterator2).Item(0)
-                                DatenZeile.Item(1) = TempTable.Rows(Iterator2).Item(1)
-                                DatenZeile.Item(2) = TempTable.Rows(Iterator2).Item(2)
-                                DatenZeile.Item(3) = TempTable.Rows(Iterator2).Item(3)
-                                DatenZeile.Item(4) = TempTable.Rows(Iterator2).Item(4)
-                                DatenZeile.Item(5) = TempTable.Rows(Iterator2).Item(5)
-                                DatenZeile.Item(6) = TempTable.Rows(Iterator2).Item(6)
-                                DatenZeile.Item(7) = TempTable.Rows(Iterator2).Item(7)
-                                DatenZeile.Item(8) = TempTable.Rows(Iterator2).Item(8)
+                                DatenZeile.Item(0) = TempTable.Rows(Iterator).Item(0)
+                                DatenZeile.Item(1) = TempTable.Rows(Iterator).Item(1)
+                                DatenZeile.Item(2) = TempTable.Rows(Iterator).Item(2)
+                                DatenZeile.Item(3) = TempTable.Rows(Iterator).Item(3)
+                                DatenZeile.Item(4) = TempTable.Rows(Iterator).Item(4)
+                                DatenZeile.Item(5) = TempTable.Rows(Iterator).Item(5)
+                                DatenZeile.Item(6) = TempTable.Rows(Iterator).Item(6)
+                                DatenZeile.Item(7) = TempTable.Rows(Iterator).Item(7)
+                                DatenZeile.Item(8) = TempTable.Rows(Iterator).Item(8)
                                 TabelleFahrtenbuchGesamt.Rows.Add(DatenZeile)
                             Next
                         End If

@@ -212,30 +212,30 @@ Module mdlMisc
         Dim ZeilenAnzahl As Integer
         Dim SpaltenNr As Integer
         Dim SpaltenBez As String
-        Dim PosLeerZeichen As Integer
+        Dim ZeichenPos As Integer
         Dim LeerZeichenPos As Integer
 
         ZeilenHoehe = e.Graphics.MeasureString("XX", Font).Height * 1.2
 
         For SpaltenNr = 0 To UBound(Daten)
-            PosLeerZeichen = 1
+            ZeichenPos = 1
             ZeilenAnzahl = 0
             LeerZeichenPos = 0
             SpaltenBez = ""
             Do
-                If PosLeerZeichen = Len(Daten(SpaltenNr)) + 1 Then
+                If ZeichenPos = Len(Daten(SpaltenNr)) + 1 Then
                     Exit Do
                 End If
 
-                If Mid(Daten(SpaltenNr), PosLeerZeichen, 1) = " " Or Mid(Daten(SpaltenNr), PosLeerZeichen, 1) = "-" Then
+                If Mid(Daten(SpaltenNr), ZeichenPos, 1) = " " Or Mid(Daten(SpaltenNr), ZeichenPos, 1) = "-" Then
                     'Position in der angefangenen Zeile, nicht im ganzen Text
                     LeerZeichenPos = Len(SpaltenBez) + 1
                 End If
 
                 If SpaltenBez = "" Then
-                    SpaltenBez = Mid(Daten(SpaltenNr), PosLeerZeichen, 1)
+                    SpaltenBez = Mid(Daten(SpaltenNr), ZeichenPos, 1)
                 Else
-                    SpaltenBez = SpaltenBez & Mid(Daten(SpaltenNr), PosLeerZeichen, 1)
+                    SpaltenBez = SpaltenBez & Mid(Daten(SpaltenNr), ZeichenPos, 1)
                 End If
 
                 ' This wrap logic mirrors Drucken_Zeile. If either one changes alone, the printed
@@ -253,7 +253,7 @@ Module mdlMisc
                     ZeilenAnzahl = ZeilenAnzahl + 1
                 End If
 
-                PosLeerZeichen = PosLeerZeichen + 1
+                ZeichenPos = ZeichenPos + 1
             Loop
 
             If e.Graphics.MeasureString("XX", Font).Height * (1 + ZeilenAnzahl) * 1.2 > ZeilenHoehe Then
@@ -316,13 +316,13 @@ Module mdlMisc
         Dim ZeilenAnzahl As Integer
         Dim ZusatzText As String
         Dim LeerZeichenPos As Integer
-        Dim PosLeerZeichen As Integer
+        Dim ZeichenPos As Integer
         Dim X_Zusatz As Single
         Dim ZeilenHoehe As Single
         Dim HintergrundBrush As System.Drawing.SolidBrush
         Dim VorderGrundBrush As System.Drawing.SolidBrush
         Dim RahmenPen As System.Drawing.Pen
-        Dim ZeilenEinzug As Single
+        Dim ZeilenFaktor As Single
 
         X_Zusatz = 0
         HintergrundBrush = New System.Drawing.SolidBrush(Color.Gray)
@@ -331,7 +331,7 @@ Module mdlMisc
 
         ZeilenHoehe = Drucken_ZeilenHoehe_Ermitteln(SpaltenBreite, Daten, Font, sender, e)
 
-        ZeilenEinzug = 1.2
+        ZeilenFaktor = 1.2
 
         For SpaltenNr = 0 To UBound(Daten)
 
@@ -347,26 +347,26 @@ Module mdlMisc
                 SpaltenBez = Daten(SpaltenNr)
                 e.Graphics.DrawString(SpaltenBez, Font, VorderGrundBrush, X_Start + X_Zusatz + SpaltenBreite(SpaltenNr) - e.Graphics.MeasureString(Daten(SpaltenNr), Font).Width, Y_Start)
             Else
-                PosLeerZeichen = 1
+                ZeichenPos = 1
                 SpaltenBez = ""
                 ZusatzText = ""
                 LeerZeichenPos = 0
                 ZeilenAnzahl = 0
                 Do
-                    If PosLeerZeichen = Len(Daten(SpaltenNr)) + 1 Then
-                        e.Graphics.DrawString(SpaltenBez, Font, VorderGrundBrush, X_Start + X_Zusatz, Y_Start + ZeilenAnzahl * ZeilenEinzug * e.Graphics.MeasureString("XX", Font).Height)
+                    If ZeichenPos = Len(Daten(SpaltenNr)) + 1 Then
+                        e.Graphics.DrawString(SpaltenBez, Font, VorderGrundBrush, X_Start + X_Zusatz, Y_Start + ZeilenAnzahl * ZeilenFaktor * e.Graphics.MeasureString("XX", Font).Height)
                         Exit Do
                     End If
 
-                    If Mid(Daten(SpaltenNr), PosLeerZeichen, 1) = " " Or Mid(Daten(SpaltenNr), PosLeerZeichen, 1) = "-" Then
+                    If Mid(Daten(SpaltenNr), ZeichenPos, 1) = " " Or Mid(Daten(SpaltenNr), ZeichenPos, 1) = "-" Then
                         'Position in der angefangenen Zeile, nicht im ganzen Text
                         LeerZeichenPos = Len(SpaltenBez) + 1
                     End If
 
                     If SpaltenBez = "" Then
-                        SpaltenBez = Mid(Daten(SpaltenNr), PosLeerZeichen, 1)
+                        SpaltenBez = Mid(Daten(SpaltenNr), ZeichenPos, 1)
                     Else
-                        SpaltenBez = SpaltenBez & Mid(Daten(SpaltenNr), PosLeerZeichen, 1)
+                        SpaltenBez = SpaltenBez & Mid(Daten(SpaltenNr), ZeichenPos, 1)
                     End If
 
                     If e.Graphics.MeasureString(SpaltenBez, Font).Width >= SpaltenBreite(SpaltenNr) Then
@@ -378,11 +378,11 @@ Module mdlMisc
                             ZusatzText = SpaltenBez
                             SpaltenBez = ""
                         End If
-                        e.Graphics.DrawString(ZusatzText, Font, VorderGrundBrush, X_Start + X_Zusatz, Y_Start + ZeilenAnzahl * ZeilenEinzug * e.Graphics.MeasureString("XX", Font).Height)
+                        e.Graphics.DrawString(ZusatzText, Font, VorderGrundBrush, X_Start + X_Zusatz, Y_Start + ZeilenAnzahl * ZeilenFaktor * e.Graphics.MeasureString("XX", Font).Height)
                         ZeilenAnzahl = ZeilenAnzahl + 1
                     End If
 
-                    PosLeerZeichen = PosLeerZeichen + 1
+                    ZeichenPos = ZeichenPos + 1
                 Loop
 
             End If
