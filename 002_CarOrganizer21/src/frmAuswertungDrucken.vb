@@ -88,7 +88,7 @@ Public Class frmAuswertungDrucken
         Dim Breite, Hoehe As Integer
         Dim LinkerRand, RechterRand, ObererRand, UntererRand As Integer
         Dim KopfZeile, RahmenGesamt, RahmenKraftst, RahmenFahrtst, RahmenTabelle As Rectangle
-        Dim FonteinstellungenTabelle(3) As String
+        Dim Texte(3) As String
         Dim SpaltenBreite_Zelle(3) As Single
         Dim ZeilenHoehe, ZeilenHoehe_Inhalt As Single
         Dim SummeMonat As Single
@@ -116,12 +116,12 @@ Public Class frmAuswertungDrucken
         UntererRand = Me.pdcAuswDrucken.DefaultPageSettings.Margins.Bottom
 
         'Papierausrichtung?
-        Dim ArbeitsKasten As Integer
+        Dim PaperTausch As Integer
         ' PaperSize reports the portrait size, so width and height are swapped for landscape.
         If Me.pdcAuswDrucken.DefaultPageSettings.Landscape = True Then
-            ArbeitsKasten = Breite
+            PaperTausch = Breite
             Breite = Hoehe
-            Hoehe = ArbeitsKasten
+            Hoehe = PaperTausch
         End If
 
         'Größe und Position der Rahmen festlegen:
@@ -161,14 +161,12 @@ Public Class frmAuswertungDrucken
 
 
         'Nach dem Normalbetrieb
-        Dim SizeF As SizeF
 
         'Kopfzeile
-        SizeF = e.Graphics.MeasureString("X", SchriftArielN12)
         ' The base line height is 1.2 times the height of "X" in Arial 12. The month heading,
         ' column heads and sum line use it. Content rows use the measured height from
         ' Drucken_ZeilenHoehe_Ermitteln instead.
-        ZeilenHoehe = CSng(SizeF.Height * 1.2)
+        ZeilenHoehe = CSng(e.Graphics.MeasureString("X", SchriftArielN12).Height * 1.2)
         Dim AngezeigterZeitraum As String
 
         ' Any language other than "English" falls back to German. The dates are built from the
@@ -415,7 +413,7 @@ Public Class frmAuswertungDrucken
                                     DiaY += ZeilenHoehe
 
                                     'Tabellenkopf ausgeben
-                                    e.Graphics.FillRectangle(PinselGrau, CInt(RahmenTabelle.Left), DiaY, CInt(RahmenTabelle.Width), ZeilenHoehe)
+                                    e.Graphics.FillRectangle(PinselGrau, RahmenTabelle.Left, DiaY, RahmenTabelle.Width, ZeilenHoehe)
                                     ' The caption index skips column 1 of TabelleKostenAnzeige, so
                                     ' the four printed columns take captions 0, 2, 3 and 4.
                                     For i = 0 To 3
@@ -469,35 +467,35 @@ Public Class frmAuswertungDrucken
                                 'Eintragen
                                 If Eintragen = True Then
                                     'Inhalt der Zelle constructen:
-                                    FonteinstellungenTabelle(0) = CStr(TabelleKostenFilterViewTemp(AktZeile).Item(0))
+                                    Texte(0) = CStr(TabelleKostenFilterViewTemp(AktZeile).Item(0))
                                     ' Fuel rows ("Tanken" or "Fuel") join column 2 as km and
                                     ' column 3 as litres, leaving out whichever is empty. All
                                     ' other cost types show column 2 alone.
                                     If TabelleKostenFilterViewTemp(AktZeile).Item(0) = "Tanken" Or TabelleKostenFilterViewTemp(AktZeile).Item(0) = "Fuel" Then
                                         If TabelleKostenFilterViewTemp(AktZeile).Item(2) <> "" And TabelleKostenFilterViewTemp(AktZeile).Item(3) <> "" Then
-                                            FonteinstellungenTabelle(1) = TabelleKostenFilterViewTemp(AktZeile).Item(2) & " km (" & TabelleKostenFilterViewTemp(AktZeile).Item(3) & " l)"
+                                            Texte(1) = TabelleKostenFilterViewTemp(AktZeile).Item(2) & " km (" & TabelleKostenFilterViewTemp(AktZeile).Item(3) & " l)"
                                         ElseIf TabelleKostenFilterViewTemp(AktZeile).Item(2) <> "" And TabelleKostenFilterViewTemp(AktZeile).Item(3) = "" Then
-                                            FonteinstellungenTabelle(1) = TabelleKostenFilterViewTemp(AktZeile).Item(2) & " km"
+                                            Texte(1) = TabelleKostenFilterViewTemp(AktZeile).Item(2) & " km"
                                         ElseIf TabelleKostenFilterViewTemp(AktZeile).Item(2) = "" And TabelleKostenFilterViewTemp(AktZeile).Item(3) <> "" Then
-                                            FonteinstellungenTabelle(1) = TabelleKostenFilterViewTemp(AktZeile).Item(3) & " l"
+                                            Texte(1) = TabelleKostenFilterViewTemp(AktZeile).Item(3) & " l"
                                         Else
-                                            FonteinstellungenTabelle(1) = ""
+                                            Texte(1) = ""
                                         End If
                                     Else
                                         If TabelleKostenFilterViewTemp(AktZeile).Item(2) <> "" Then
-                                            FonteinstellungenTabelle(1) = CStr(TabelleKostenFilterViewTemp(AktZeile).Item(2))
+                                            Texte(1) = CStr(TabelleKostenFilterViewTemp(AktZeile).Item(2))
                                         Else
-                                            FonteinstellungenTabelle(1) = ""
+                                            Texte(1) = ""
                                         End If
                                     End If
                                     ' The amount is shown with two decimals in the row's own
                                     ' currency. Only the month sum is converted to the standard
                                     ' currency.
-                                    FonteinstellungenTabelle(2) = Format(CSng(TabelleKostenFilterViewTemp(AktZeile).Item(5)), "0.00")
-                                    FonteinstellungenTabelle(3) = CStr(TabelleKostenFilterViewTemp(AktZeile).Item(6))
+                                    Texte(2) = Format(CSng(TabelleKostenFilterViewTemp(AktZeile).Item(5)), "0.00")
+                                    Texte(3) = CStr(TabelleKostenFilterViewTemp(AktZeile).Item(6))
 
                                     'Passt die Zeile überhaupt noch auf die Seite?
-                                    ZeilenHoehe_Inhalt = Drucken_ZeilenHoehe_Ermitteln(SpaltenBreite_Zelle, FonteinstellungenTabelle, SchriftArielN12, sender, e)
+                                    ZeilenHoehe_Inhalt = Drucken_ZeilenHoehe_Ermitteln(SpaltenBreite_Zelle, Texte, SchriftArielN12, sender, e)
                                     ' If the row does not fit, the page ends with AktZeile still
                                     ' on this row, so the next page starts with it.
                                     RestPlatz = DiaY + ZeilenHoehe_Inhalt
@@ -507,7 +505,7 @@ Public Class frmAuswertungDrucken
                                         ZuschneideFlag = True
                                         Exit While
                                     End If
-                                    Drucken_Zeile(DiaX, DiaY, SchriftArielN12, FonteinstellungenTabelle, SpaltenBreite_Zelle, False, sender, e)
+                                    Drucken_Zeile(DiaX, DiaY, SchriftArielN12, Texte, SpaltenBreite_Zelle, False, sender, e)
                                 End If
                                 AktZeile += 1
                             End While
@@ -669,19 +667,19 @@ Public Class frmAuswertungDrucken
     ''' <remarks>Erwartet das Graphics-Objekt am Ende und das Objekt, welches sie aufgerufen hat. Es werden alle benötigten Daten aus den globalen Variablen genommen.</remarks>
     Private Sub Drucken_Gesamt(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs, ByVal Rahmen As Rectangle)
         'Festlegen der Optionen
-        Dim DatenBreite As Single = 0
+        Dim Summe As Single = 0
         ' Draws the total-cost chart into Rahmen. It is a pie chart with a legend, or a bar chart
         ' if GrafikOptionen.Saeulendiagramm is set.
         Dim BetragKostenart(3) As Single
         Dim gesamtstr As String
-        Dim BalkenAnzeigeWinkel As Single
+        Dim EndWinkel As Single
         Dim StartWinkel As Single = 0
         Dim Skala As Single = 0
         Dim AbstandLinks As Single = CSng(Rahmen.Width * 0.05)
         Dim AbstandRechts As Single = CSng(Rahmen.Width * 0.05)
-        Dim ZwischenSpalte As Single
+        Dim BreiteSaeule As Single
         Dim w As Integer
-        Dim WertLinks, WertRechts As Single
+        Dim X_Pos, Y_Pos As Single
 
         'Festlegen der Farben und Größen
         Dim FarbeKostenart(3) As Color
@@ -692,16 +690,16 @@ Public Class frmAuswertungDrucken
         Dim PinselSchwarz As New SolidBrush(Color.Black)
         Dim PinselAusfuellen As New SolidBrush(Color.Gray)
 
-        'Galileo wählen
-        Dim xGf As Graphics = e.Graphics
+        'Zeichenfläche wählen
+        Dim g As Graphics = e.Graphics
 
         'Überschrift
         If Optionen.Sprache = "Deutsch" Then
-            xGf.DrawString("Übersicht aller Ausgaben", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
+            g.DrawString("Übersicht aller Ausgaben", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
         ElseIf Optionen.Sprache = "English" Then
-            xGf.DrawString("Overview of all costs", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
+            g.DrawString("Overview of all costs", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
         Else
-            xGf.DrawString("Übersicht aller Ausgaben", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
+            g.DrawString("Übersicht aller Ausgaben", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
         End If
 
         ' A value of -1 in any of the four sums means there is no valid sum, and then only the
@@ -712,7 +710,7 @@ Public Class frmAuswertungDrucken
             FarbeKostenart(1) = GrafikOptionen.Farbe_Saeule_Service
             FarbeKostenart(2) = GrafikOptionen.Farbe_Saeule_FixeKosten
             FarbeKostenart(3) = GrafikOptionen.Farbe_Saeule_Sonstiges
-            DatenBreite = (KostenUebersicht.SummeTanken + KostenUebersicht.SummeService + KostenUebersicht.SummeFixKosten + KostenUebersicht.SummeSonstiges) / Optionen.StdWaehrung.Faktor
+            Summe = (KostenUebersicht.SummeTanken + KostenUebersicht.SummeService + KostenUebersicht.SummeFixKosten + KostenUebersicht.SummeSonstiges) / Optionen.StdWaehrung.Faktor
             BetragKostenart(0) = KostenUebersicht.SummeTanken / Optionen.StdWaehrung.Faktor
             BetragKostenart(1) = KostenUebersicht.SummeService / Optionen.StdWaehrung.Faktor
             BetragKostenart(2) = KostenUebersicht.SummeFixKosten / Optionen.StdWaehrung.Faktor
@@ -734,54 +732,54 @@ Public Class frmAuswertungDrucken
                         ' Pinsel wechseln
                         PinselAusfuellen.Color = FarbeKostenart(w)
                         'Stück positionieren:
-                        BalkenAnzeigeWinkel = StartWinkel + BetragKostenart(w) / DatenBreite * 360
+                        EndWinkel = StartWinkel + BetragKostenart(w) / Summe * 360
                         ' Each slice starts where the previous one ended, with StartWinkel
                         ' carrying the end angle forward. The pie is a square 70% of the frame
                         ' height on a side, placed 5% in from the left and 20% down.
-                        xGf.FillPie(PinselAusfuellen, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.2), CSng(Rahmen.Height * 0.7), CSng(Rahmen.Height * 0.7), StartWinkel, BalkenAnzeigeWinkel - StartWinkel)
-                        xGf.DrawPie(StiftSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.2), CSng(Rahmen.Height * 0.7), CSng(Rahmen.Height * 0.7), StartWinkel, BalkenAnzeigeWinkel - StartWinkel)
-                        StartWinkel = BalkenAnzeigeWinkel 'Setzen des "alten" Wertes
+                        g.FillPie(PinselAusfuellen, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.2), CSng(Rahmen.Height * 0.7), CSng(Rahmen.Height * 0.7), StartWinkel, EndWinkel - StartWinkel)
+                        g.DrawPie(StiftSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.2), CSng(Rahmen.Height * 0.7), CSng(Rahmen.Height * 0.7), StartWinkel, EndWinkel - StartWinkel)
+                        StartWinkel = EndWinkel 'Setzen des "alten" Wertes
                     Next
                     'Legende zeichnen
-                    WertLinks = CSng(Rahmen.Left + Rahmen.Width * 0.46)
+                    X_Pos = CSng(Rahmen.Left + Rahmen.Width * 0.46)
                     ' The legend starts at 46% of the frame width and 30% of its height. Entries
                     ' are two text heights apart and are followed by a rule and the total.
-                    WertRechts = CSng(Rahmen.Top + Rahmen.Height * 0.3)
+                    Y_Pos = CSng(Rahmen.Top + Rahmen.Height * 0.3)
                     For w = 0 To 3
                         PinselAusfuellen.Color = FarbeKostenart(w)
-                        xGf.FillRectangle(PinselAusfuellen, WertLinks, WertRechts, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
-                        xGf.DrawRectangle(StiftSchwarz, WertLinks, WertRechts, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
+                        g.FillRectangle(PinselAusfuellen, X_Pos, Y_Pos, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
+                        g.DrawRectangle(StiftSchwarz, X_Pos, Y_Pos, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
 
                         If Optionen.Sprache = "Deutsch" Then
-                            xGf.DrawString(Kostenarten_De(w), SchriftArielN12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.07), WertRechts)
+                            g.DrawString(Kostenarten_De(w), SchriftArielN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
                         ElseIf Optionen.Sprache = "English" Then
-                            xGf.DrawString(Kostenarten_Eng(w), SchriftArielN12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.07), WertRechts)
+                            g.DrawString(Kostenarten_Eng(w), SchriftArielN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
                         Else
-                            xGf.DrawString(Kostenarten_De(w), SchriftArielN12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.07), WertRechts)
+                            g.DrawString(Kostenarten_De(w), SchriftArielN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
                         End If
 
                         If GrafikOptionen.Check_WerteAnzeigen_Gesamt = True Then
                             'Betrag:
-                            xGf.DrawString(Format(BetragKostenart(w), "0.00"), SchriftArielN12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.33 - xGf.MeasureString(Format(BetragKostenart(w), "0.00"), SchriftArielN12).Width), WertRechts)
+                            g.DrawString(Format(BetragKostenart(w), "0.00"), SchriftArielN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.33 - g.MeasureString(Format(BetragKostenart(w), "0.00"), SchriftArielN12).Width), Y_Pos)
                             'Währung:
-                            xGf.DrawString(Optionen.StdWaehrung.Name & " (" & Format(BetragKostenart(w) / DatenBreite * 100, "0") & " %)", SchriftArielN12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.34), WertRechts)
+                            g.DrawString(Optionen.StdWaehrung.Name & " (" & Format(BetragKostenart(w) / Summe * 100, "0") & " %)", SchriftArielN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.34), Y_Pos)
                         Else
-                            xGf.DrawString(Format(BetragKostenart(w) / DatenBreite * 100, "0") & " %", SchriftArielN12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.34), WertRechts)
+                            g.DrawString(Format(BetragKostenart(w) / Summe * 100, "0") & " %", SchriftArielN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.34), Y_Pos)
                         End If
-                        WertRechts += xGf.MeasureString("X", SchriftArielN12).Height * 2
+                        Y_Pos += g.MeasureString("X", SchriftArielN12).Height * 2
                     Next w
-                    xGf.DrawLine(StiftSchwarz, WertLinks, WertRechts, CSng(WertLinks + Rahmen.Width * 0.5), WertRechts)
-                    WertRechts += xGf.MeasureString("X", SchriftArielN12).Height
+                    g.DrawLine(StiftSchwarz, X_Pos, Y_Pos, CSng(X_Pos + Rahmen.Width * 0.5), Y_Pos)
+                    Y_Pos += g.MeasureString("X", SchriftArielN12).Height
 
                     If Optionen.Sprache = "Deutsch" Then
-                        xGf.DrawString("Summe:", SchriftArielF12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.07), WertRechts)
+                        g.DrawString("Summe:", SchriftArielF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
                     ElseIf Optionen.Sprache = "English" Then
-                        xGf.DrawString("Sum:", SchriftArielF12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.07), WertRechts)
+                        g.DrawString("Sum:", SchriftArielF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
                     Else
-                        xGf.DrawString("Summe:", SchriftArielF12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.07), WertRechts)
+                        g.DrawString("Summe:", SchriftArielF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
                     End If
-                    xGf.DrawString(Format(DatenBreite, "0.00"), SchriftArielF12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.33 - xGf.MeasureString(Format(DatenBreite, "0.00"), SchriftArielF12).Width), WertRechts)
-                    xGf.DrawString(Optionen.StdWaehrung.Name, SchriftArielF12, PinselSchwarz, CSng(WertLinks + Rahmen.Width * 0.34), WertRechts)
+                    g.DrawString(Format(Summe, "0.00"), SchriftArielF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.33 - g.MeasureString(Format(Summe, "0.00"), SchriftArielF12).Width), Y_Pos)
+                    g.DrawString(Optionen.StdWaehrung.Name, SchriftArielF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.34), Y_Pos)
                 End If
             Else
                 ' Säulendiagramm drucken:
@@ -790,35 +788,35 @@ Public Class frmAuswertungDrucken
                     ' its left edge starts half a bar before the next fifth, so the four bars
                     ' centre on the first four fifths. Example: a plot width of 564.3 gives a step
                     ' of 112.86 and bars 84.65 wide, the first starting 70.54 in.
-                    ZwischenSpalte = CSng((Rahmen.Width - AbstandLinks - AbstandRechts) * 0.15)
-                    xGf.DrawLine(StiftSchwarz, Rahmen.Left + AbstandLinks, CSng(Rahmen.Top + Rahmen.Height * 0.9), Rahmen.Right - AbstandRechts, CSng(Rahmen.Top + Rahmen.Height * 0.9))
-                    WertLinks = Rahmen.Left + AbstandLinks + (Rahmen.Width - AbstandLinks - AbstandRechts) / 5 - ZwischenSpalte / 2
+                    BreiteSaeule = CSng((Rahmen.Width - AbstandLinks - AbstandRechts) * 0.15)
+                    g.DrawLine(StiftSchwarz, Rahmen.Left + AbstandLinks, CSng(Rahmen.Top + Rahmen.Height * 0.9), Rahmen.Right - AbstandRechts, CSng(Rahmen.Top + Rahmen.Height * 0.9))
+                    X_Pos = Rahmen.Left + AbstandLinks + (Rahmen.Width - AbstandLinks - AbstandRechts) / 5 - BreiteSaeule / 2
 
                     For w = 0 To 3
                         'Beschriftung
                         If Optionen.Sprache = "Deutsch" Then
-                            xGf.DrawString(Kostenarten_De(w), SchriftArielN12, PinselSchwarz, WertLinks, CSng(Rahmen.Top + Rahmen.Height * 0.92))
+                            g.DrawString(Kostenarten_De(w), SchriftArielN12, PinselSchwarz, X_Pos, CSng(Rahmen.Top + Rahmen.Height * 0.92))
                         ElseIf Optionen.Sprache = "English" Then
-                            xGf.DrawString(Kostenarten_Eng(w), SchriftArielN12, PinselSchwarz, WertLinks, CSng(Rahmen.Top + Rahmen.Height * 0.92))
+                            g.DrawString(Kostenarten_Eng(w), SchriftArielN12, PinselSchwarz, X_Pos, CSng(Rahmen.Top + Rahmen.Height * 0.92))
                         Else
-                            xGf.DrawString(Kostenarten_De(w), SchriftArielN12, PinselSchwarz, WertLinks, CSng(Rahmen.Top + Rahmen.Height * 0.92))
+                            g.DrawString(Kostenarten_De(w), SchriftArielN12, PinselSchwarz, X_Pos, CSng(Rahmen.Top + Rahmen.Height * 0.92))
                         End If
                         'Säule
                         PinselAusfuellen.Color = FarbeKostenart(w)
                         ' Bars stand on a baseline at 90% of the frame height. Their full height
                         ' is 85% of the frame, minus the title height, minus 10%. Example: a frame
                         ' 351 high with a title 22 high gives 298.35 - 22 - 35.1 = 241.25.
-                        WertRechts = CSng(Rahmen.Top + Rahmen.Height * 0.9 - BetragKostenart(w) / Skala * (Rahmen.Height * 0.85 - xGf.MeasureString("X", SchriftArielF14).Height - Rahmen.Height * 0.1))
-                        xGf.FillRectangle(PinselAusfuellen, WertLinks, WertRechts, ZwischenSpalte, CSng(Rahmen.Top + Rahmen.Height * 0.9 - WertRechts))
-                        xGf.DrawRectangle(StiftSchwarz, WertLinks, WertRechts, ZwischenSpalte, CSng(Rahmen.Top + Rahmen.Height * 0.9 - WertRechts))
+                        Y_Pos = CSng(Rahmen.Top + Rahmen.Height * 0.9 - BetragKostenart(w) / Skala * (Rahmen.Height * 0.85 - g.MeasureString("X", SchriftArielF14).Height - Rahmen.Height * 0.1))
+                        g.FillRectangle(PinselAusfuellen, X_Pos, Y_Pos, BreiteSaeule, CSng(Rahmen.Top + Rahmen.Height * 0.9 - Y_Pos))
+                        g.DrawRectangle(StiftSchwarz, X_Pos, Y_Pos, BreiteSaeule, CSng(Rahmen.Top + Rahmen.Height * 0.9 - Y_Pos))
 
                         If GrafikOptionen.Check_WerteAnzeigen_Gesamt = True Then
-                            gesamtstr = Format(BetragKostenart(w), "0.00") & " (" & Format(BetragKostenart(w) / DatenBreite * 100, "0") & " %)"
+                            gesamtstr = Format(BetragKostenart(w), "0.00") & " (" & Format(BetragKostenart(w) / Summe * 100, "0") & " %)"
                         Else
-                            gesamtstr = Format(BetragKostenart(w) / DatenBreite * 100, "0") & " %"
+                            gesamtstr = Format(BetragKostenart(w) / Summe * 100, "0") & " %"
                         End If
-                        xGf.DrawString(gesamtstr, SchriftArielN12, PinselSchwarz, WertLinks, CSng(WertRechts - xGf.MeasureString("X", SchriftArielN12).Height - Rahmen.Height * 0.01))
-                        WertLinks += (Rahmen.Width - AbstandLinks - AbstandRechts) / 5
+                        g.DrawString(gesamtstr, SchriftArielN12, PinselSchwarz, X_Pos, CSng(Y_Pos - g.MeasureString("X", SchriftArielN12).Height - Rahmen.Height * 0.01))
+                        X_Pos += (Rahmen.Width - AbstandLinks - AbstandRechts) / 5
                     Next w
                 End If
             End If
@@ -843,14 +841,14 @@ Public Class frmAuswertungDrucken
         ' points and lines, with the baseline at 90% and the axis up to 60%. When KraftstVerbrauch
         ' is Nothing, only the titles and axes are drawn.
         Dim i As Integer
-        Dim ZeilenHoehe As Single
+        Dim BreiteSaeule As Single
         Dim MittelwertKraftst As Single
         Dim MittelWertKosten As Single
         Dim SkalaMax As Single
         Dim SkalaAnzeige As Single
-        Dim HilfsWert1, HilfsWert2 As Single
+        Dim KostenGesamt, MinVerbr As Single
         Dim BreiteMaßstab As Single = CSng(Rahmen.Width * 0.05)
-        Dim AbstandOben As Single = CSng(Rahmen.Width * 0.05)
+        Dim AbstandRechts As Single = CSng(Rahmen.Width * 0.05)
         Dim DurchmesserOel As Single = CSng(Rahmen.Height * 0.02)
         Dim x, y As Single
 
@@ -879,25 +877,25 @@ Public Class frmAuswertungDrucken
             g.DrawString("Kosten pro Liter", SchriftArielF14, PinselSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.5))
         End If
 
-        g.DrawLine(StiftSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.45), Rahmen.Left + Rahmen.Width - AbstandOben, CSng(Rahmen.Top + Rahmen.Height * 0.45))
-        g.DrawLine(StiftSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.9), Rahmen.Left + Rahmen.Width - AbstandOben, CSng(Rahmen.Top + Rahmen.Height * 0.9))
+        g.DrawLine(StiftSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.45), Rahmen.Left + Rahmen.Width - AbstandRechts, CSng(Rahmen.Top + Rahmen.Height * 0.45))
+        g.DrawLine(StiftSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.9), Rahmen.Left + Rahmen.Width - AbstandRechts, CSng(Rahmen.Top + Rahmen.Height * 0.9))
         g.DrawLine(StiftSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.45), Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.15))
         g.DrawLine(StiftSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.9), Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.6))
         If Not IsNothing(KraftstVerbrauch) Then
 
-            ' ZeilenHoehe is one slot of the plot width. Each entry takes a bar slot and a gap
+            ' BreiteSaeule is one slot of the plot width. Each entry takes a bar slot and a gap
             ' slot, plus one leading slot, so n entries need 2n + 1 slots. Up to 10 entries always
             ' use 21 slots, which keeps the bar width fixed and leaves the right part empty.
             ' Example: 25 entries give 51 slots.
             If UBound(KraftstVerbrauch) <= 9 Then
-                ZeilenHoehe = (Rahmen.Width - AbstandOben - BreiteMaßstab) / 21
+                BreiteSaeule = (Rahmen.Width - AbstandRechts - BreiteMaßstab) / 21
             Else
-                ZeilenHoehe = (Rahmen.Width - AbstandOben - BreiteMaßstab) / (2 * (UBound(KraftstVerbrauch) + 1) + 1)
+                BreiteSaeule = (Rahmen.Width - AbstandRechts - BreiteMaßstab) / (2 * (UBound(KraftstVerbrauch) + 1) + 1)
             End If
             'Skalieren
-            Kraftstoffverbrauch(KraftstVerbrauch, HilfsWert1, MittelWertKosten, MittelwertKraftst, SkalaMax, HilfsWert2, AnzeigeStartDatum, AnzeigeEndDatum)
+            Kraftstoffverbrauch(KraftstVerbrauch, KostenGesamt, MittelWertKosten, MittelwertKraftst, SkalaMax, MinVerbr, AnzeigeStartDatum, AnzeigeEndDatum)
             'In km/l ist der größte Wert das Minimum des Verbrauchs: die Skala reicht bis zum größeren der beiden
-            If HilfsWert2 > SkalaMax Then SkalaMax = HilfsWert2
+            If MinVerbr > SkalaMax Then SkalaMax = MinVerbr
 
             'Y-Skala zeichnen
             Zeichne_YSkalaDiagramm(g, SkalaAnzeige, SkalaMax, CSng(Rahmen.Top + Rahmen.Height * 0.45), CSng(Rahmen.Top + Rahmen.Height * 0.15), Rahmen.Left + BreiteMaßstab, StiftSchwarz, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Width * 0.01))
@@ -908,23 +906,23 @@ Public Class frmAuswertungDrucken
                 ' Zeichne_YSkalaDiagramm and never assigns itself.
                 PinselGrau.Color = GrafikOptionen.Farbe_Saeule_KraftstVerbr
                 'Säulen zeichnen:
-                x = Rahmen.Left + BreiteMaßstab + ZeilenHoehe
+                x = Rahmen.Left + BreiteMaßstab + BreiteSaeule
                 For i = 0 To UBound(KraftstVerbrauch)
                     ' A value of -1 marks missing consumption. Its slot stays empty, but x still
                     ' moves on, so the bars stay lined up with the dates of the price chart.
                     If KraftstVerbrauch(i).KraftstVerbr > -1 Then
-                        g.FillRectangle(PinselGrau, x, CSng(Rahmen.Top + Rahmen.Height * 0.45 - KraftstVerbrauch(i).KraftstVerbr / SkalaAnzeige * MaxHoeche), ZeilenHoehe, KraftstVerbrauch(i).KraftstVerbr / SkalaAnzeige * MaxHoeche)
-                        g.DrawRectangle(StiftSchwarz, x, CSng(Rahmen.Top + Rahmen.Height * 0.45 - KraftstVerbrauch(i).KraftstVerbr / SkalaAnzeige * MaxHoeche), ZeilenHoehe, KraftstVerbrauch(i).KraftstVerbr / SkalaAnzeige * MaxHoeche)
+                        g.FillRectangle(PinselGrau, x, CSng(Rahmen.Top + Rahmen.Height * 0.45 - KraftstVerbrauch(i).KraftstVerbr / SkalaAnzeige * MaxHoeche), BreiteSaeule, KraftstVerbrauch(i).KraftstVerbr / SkalaAnzeige * MaxHoeche)
+                        g.DrawRectangle(StiftSchwarz, x, CSng(Rahmen.Top + Rahmen.Height * 0.45 - KraftstVerbrauch(i).KraftstVerbr / SkalaAnzeige * MaxHoeche), BreiteSaeule, KraftstVerbrauch(i).KraftstVerbr / SkalaAnzeige * MaxHoeche)
 
                         ' Values are written only when "XX.XX" in Arial 10 fits within two slots.
-                        If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And g.MeasureString("XX.XX", SchriftArielN10).Width <= 2 * ZeilenHoehe Then
+                        If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And g.MeasureString("XX.XX", SchriftArielN10).Width <= 2 * BreiteSaeule Then
                             'Ausgabewerte zeichnen:
                             g.DrawString(Format(KraftstVerbrauch(i).KraftstVerbr, "0.00"), SchriftArielN10, PinselSchwarz, x, CSng(Rahmen.Top + Rahmen.Height * 0.45 - KraftstVerbrauch(i).KraftstVerbr / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN10).Height))
                         End If
                     End If
-                    x += 2 * ZeilenHoehe
+                    x += 2 * BreiteSaeule
                 Next i
-                If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And g.MeasureString("XX.XX", SchriftArielN12).Width > 2 * ZeilenHoehe Then
+                If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And g.MeasureString("XX.XX", SchriftArielN12).Width > 2 * BreiteSaeule Then
                     'Mittelwert, aber nur, wenn schön groß:
                     PinselGrau.Color = Color.White
                     g.FillRectangle(PinselGrau, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelwertKraftst / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN12).Height * 0.75), g.MeasureString("Mittelwert: XX.XX l / 100 km", SchriftArielN12).Width, CSng(g.MeasureString("X", SchriftArielN12).Height * 1.5))
@@ -958,36 +956,36 @@ Public Class frmAuswertungDrucken
                 PinselGrau.Color = GrafikOptionen.Farbe_Linie_KraftstKosten
                 ' Points sit at 1.5 slots, the centre of the matching consumption bar. The date
                 ' label starts half a slot to the left of that point, at the bar's left edge.
-                x = CSng(Rahmen.Left + BreiteMaßstab + ZeilenHoehe * 1.5)
+                x = CSng(Rahmen.Left + BreiteMaßstab + BreiteSaeule * 1.5)
                 For i = 0 To UBound(KraftstVerbrauch)
 
                     ' Entries without litres, or with a cost of -1, get no point, but their date
                     ' label is still drawn if it fits.
                     If KraftstVerbrauch(i).Liter > 0 And KraftstVerbrauch(i).Kosten > -1 Then
-                        y = CSng(KraftstVerbrauch(i).Kosten) / KraftstVerbrauch(i).Liter
+                        y = KraftstVerbrauch(i).Kosten / KraftstVerbrauch(i).Liter
                         y = y / Optionen.StdWaehrung.Faktor
                         g.FillEllipse(PinselGrau, CSng(x - DurchmesserOel / 2), CSng(Rahmen.Top + Rahmen.Height * 0.9 - y / SkalaAnzeige * MaxHoeche - DurchmesserOel / 2), DurchmesserOel, DurchmesserOel)
                         g.DrawEllipse(Stiftrot, CSng(x - DurchmesserOel / 2), CSng(Rahmen.Top + Rahmen.Height * 0.9 - y / SkalaAnzeige * MaxHoeche - DurchmesserOel / 2), DurchmesserOel, DurchmesserOel)
 
-                        If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And g.MeasureString("X.XX", SchriftArielN10).Width <= 2 * ZeilenHoehe Then
+                        If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And g.MeasureString("X.XX", SchriftArielN10).Width <= 2 * BreiteSaeule Then
                             g.DrawString(Format(y, "0.00"), SchriftArielN10, PinselSchwarz, CSng(x - g.MeasureString("X.XX", SchriftArielN10).Width / 2), CSng(Rahmen.Top + Rahmen.Height * 0.9 - y / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN10).Height - 2))
                         End If
                     End If
-                    If g.MeasureString("XX.XX.", SchriftArielN10).Width <= 2 * ZeilenHoehe Then
-                        g.DrawString(Format(KraftstVerbrauch(i).Datum.Day, "00") & "." & Format(KraftstVerbrauch(i).Datum.Month, "00") & ".", SchriftArielN10, PinselSchwarz, x - ZeilenHoehe / 2, CSng(Rahmen.Top + Rahmen.Height * 0.91))
+                    If g.MeasureString("XX.XX.", SchriftArielN10).Width <= 2 * BreiteSaeule Then
+                        g.DrawString(Format(KraftstVerbrauch(i).Datum.Day, "00") & "." & Format(KraftstVerbrauch(i).Datum.Month, "00") & ".", SchriftArielN10, PinselSchwarz, x - BreiteSaeule / 2, CSng(Rahmen.Top + Rahmen.Height * 0.91))
                     End If
-                    x += 2 * ZeilenHoehe
+                    x += 2 * BreiteSaeule
                 Next i
-                x = CSng(Rahmen.Left + BreiteMaßstab + ZeilenHoehe * 1.5)
+                x = CSng(Rahmen.Left + BreiteMaßstab + BreiteSaeule * 1.5)
                 'Linien zwischen den Werten:
                 If UBound(KraftstVerbrauch) > 0 Then
                     ' Each line runs from the centre of entry i - 1 to the centre of entry i, two
                     ' slots to the right. A missing value on either side leaves a gap.
                     For i = 1 To UBound(KraftstVerbrauch)
                         If KraftstVerbrauch(i).Liter > 0 And KraftstVerbrauch(i - 1).Liter > 0 And KraftstVerbrauch(i).Kosten > -1 And KraftstVerbrauch(i - 1).Kosten > -1 Then
-                            g.DrawLine(Stiftrot, x, CSng(Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(i - 1).Kosten / (KraftstVerbrauch(i - 1).Liter * Optionen.StdWaehrung.Faktor) / SkalaAnzeige * MaxHoeche), x + 2 * ZeilenHoehe, CSng(Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(i).Kosten / (KraftstVerbrauch(i).Liter * Optionen.StdWaehrung.Faktor) / SkalaAnzeige * MaxHoeche))
+                            g.DrawLine(Stiftrot, x, CSng(Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(i - 1).Kosten / (KraftstVerbrauch(i - 1).Liter * Optionen.StdWaehrung.Faktor) / SkalaAnzeige * MaxHoeche), x + 2 * BreiteSaeule, CSng(Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(i).Kosten / (KraftstVerbrauch(i).Liter * Optionen.StdWaehrung.Faktor) / SkalaAnzeige * MaxHoeche))
                         End If
-                        x += 2 * ZeilenHoehe
+                        x += 2 * BreiteSaeule
                     Next i
                 End If
 
@@ -997,7 +995,7 @@ Public Class frmAuswertungDrucken
                     ' DashStyle is changed on the same pen used for the points and lines, so the
                     ' average line has to come after them.
                     Stiftrot.DashStyle = System.Drawing.Drawing2D.DashStyle.Dash
-                    g.DrawLine(Stiftrot, CSng(Rahmen.Left + BreiteMaßstab + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.9 - MittelWertKosten / SkalaAnzeige * MaxHoeche), CSng(Rahmen.Left + Rahmen.Width - AbstandOben - Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.9 - MittelWertKosten / SkalaAnzeige * MaxHoeche))
+                    g.DrawLine(Stiftrot, CSng(Rahmen.Left + BreiteMaßstab + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.9 - MittelWertKosten / SkalaAnzeige * MaxHoeche), CSng(Rahmen.Left + Rahmen.Width - AbstandRechts - Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.9 - MittelWertKosten / SkalaAnzeige * MaxHoeche))
 
                     'Mittelwert beschreiben
                     PinselGrau.Color = Color.White
@@ -1026,14 +1024,14 @@ Public Class frmAuswertungDrucken
     ''' <remarks>Es werden alle benötigten Daten aus den globalen Variablen genommen.</remarks>
     Private Sub Drucken_FahrtStr(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs, ByVal Rahmen As Rectangle)
         'Festlegen der Optionen
-        Dim KMGesamt As Single = 0
+        Dim KMMax As Single = 0
         ' Draws the distance chart with one bar per entry of KraftstVerbrauch. Above the plot sits
         ' a bracket for each calendar month, with the month name and the month's total km. When
         ' KraftstVerbrauch is Nothing, only the title and axes are drawn.
         Dim KMAnzeigeSkala As Single = 0
         Dim KMProMonat As Single
         Dim StiftSchwarz As Pen
-        Dim BreiteMaßstab, AbstandOben, ZeilenHoehe As Single
+        Dim BreiteMaßstab, AbstandRechts, BreiteSaeule As Single
         Dim MonatsBalkenPosistionX As Single = 0
         Dim AnzeigeJahr, AnzeigeMonat As Integer
         Dim hstr As String
@@ -1043,9 +1041,9 @@ Public Class frmAuswertungDrucken
 
         'Festlegen der Optionen
         BreiteMaßstab = CSng(Rahmen.Width * 0.09)
-        AbstandOben = CSng(Rahmen.Width * 0.05)
+        AbstandRechts = CSng(Rahmen.Width * 0.05)
 
-        ZeilenHoehe = 0
+        BreiteSaeule = 0
         KMProMonat = 0
         i = 0
         hstr = ""
@@ -1072,38 +1070,37 @@ Public Class frmAuswertungDrucken
             g.DrawString("Fahrtstrecke in km", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
         End If
 
-        g.DrawLine(StiftSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.9), Rahmen.Left + Rahmen.Width - AbstandOben, CSng(Rahmen.Top + Rahmen.Height * 0.9))
+        g.DrawLine(StiftSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.9), Rahmen.Left + Rahmen.Width - AbstandRechts, CSng(Rahmen.Top + Rahmen.Height * 0.9))
         g.DrawLine(StiftSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.9), Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.25))
         If Not IsNothing(KraftstVerbrauch) Then
             ' Same slot layout as the fuel chart: 2n + 1 slots, and at least 21.
             If UBound(KraftstVerbrauch) <= 9 Then
-                ZeilenHoehe = (Rahmen.Width - AbstandOben - BreiteMaßstab) / 21
+                BreiteSaeule = (Rahmen.Width - AbstandRechts - BreiteMaßstab) / 21
             Else
-                ZeilenHoehe = (Rahmen.Width - AbstandOben - BreiteMaßstab) / (2 * (UBound(KraftstVerbrauch) + 1) + 1)
+                BreiteSaeule = (Rahmen.Width - AbstandRechts - BreiteMaßstab) / (2 * (UBound(KraftstVerbrauch) + 1) + 1)
             End If
 
             ' Maximale Kilometer suchen
-            KMGesamt = 0
-            ' KMGesamt ends up as the largest single km value, not a total, and it sets the top of
-            ' the scale.
+            KMMax = 0
+            ' KMMax ends up as the largest single km value, and it sets the top of the scale.
             For i = 0 To UBound(KraftstVerbrauch)
-                If KMGesamt < KraftstVerbrauch(i).KMGefahren Then
-                    KMGesamt = KraftstVerbrauch(i).KMGefahren
+                If KMMax < KraftstVerbrauch(i).KMGefahren Then
+                    KMMax = KraftstVerbrauch(i).KMGefahren
                 End If
             Next i
             ' Skalierung machen:
-            Zeichne_YSkalaDiagramm(g, KMAnzeigeSkala, KMGesamt, CSng(Rahmen.Top + Rahmen.Height * 0.9), CSng(Rahmen.Top + Rahmen.Height * 0.25), Rahmen.Left + BreiteMaßstab, StiftSchwarz, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Width * 0.01))
+            Zeichne_YSkalaDiagramm(g, KMAnzeigeSkala, KMMax, CSng(Rahmen.Top + Rahmen.Height * 0.9), CSng(Rahmen.Top + Rahmen.Height * 0.25), Rahmen.Left + BreiteMaßstab, StiftSchwarz, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Width * 0.01))
 
             ' Säulendiagramm Kilometer:
-            If KMGesamt > 0 Then
+            If KMMax > 0 Then
                 'Positionien berechnen
-                MonatsBalkenPosistionX = Rahmen.Left + BreiteMaßstab + ZeilenHoehe
+                MonatsBalkenPosistionX = Rahmen.Left + BreiteMaßstab + BreiteSaeule
                 PinselGrau.Color = GrafikOptionen.Farbe_Saeule_Fahrstrecke
 
                 ' The month bracket runs from BalkenEndPositionAlt to BalkenEndPositionNeu. It
                 ' starts half a slot before the first bar and grows by two slots per entry, so
                 ' each bracket covers its bars plus half a gap on each side.
-                BalkenEndPositionAlt = CSng(MonatsBalkenPosistionX - 0.5 * ZeilenHoehe)
+                BalkenEndPositionAlt = CSng(MonatsBalkenPosistionX - 0.5 * BreiteSaeule)
                 BalkenEndPositionNeu = BalkenEndPositionAlt
 
                 ' Month grouping needs KraftstVerbrauch in date order. Entries of one month must
@@ -1116,22 +1113,22 @@ Public Class frmAuswertungDrucken
                     If KraftstVerbrauch(i).KMGefahren > -1 Then
                         ' Bars stand on a baseline at 90% of the frame height and reach 65% of it
                         ' at the scale maximum.
-                        g.FillRectangle(PinselGrau, MonatsBalkenPosistionX, CSng(Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(i).KMGefahren / KMAnzeigeSkala * (Rahmen.Height * 0.65)), ZeilenHoehe, CSng(KraftstVerbrauch(i).KMGefahren / KMAnzeigeSkala * (Rahmen.Height * 0.65)))
-                        g.DrawRectangle(StiftSchwarz, MonatsBalkenPosistionX, CSng(Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(i).KMGefahren / KMAnzeigeSkala * (Rahmen.Height * 0.65)), ZeilenHoehe, CSng(KraftstVerbrauch(i).KMGefahren / KMAnzeigeSkala * (Rahmen.Height * 0.65)))
+                        g.FillRectangle(PinselGrau, MonatsBalkenPosistionX, CSng(Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(i).KMGefahren / KMAnzeigeSkala * (Rahmen.Height * 0.65)), BreiteSaeule, CSng(KraftstVerbrauch(i).KMGefahren / KMAnzeigeSkala * (Rahmen.Height * 0.65)))
+                        g.DrawRectangle(StiftSchwarz, MonatsBalkenPosistionX, CSng(Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(i).KMGefahren / KMAnzeigeSkala * (Rahmen.Height * 0.65)), BreiteSaeule, CSng(KraftstVerbrauch(i).KMGefahren / KMAnzeigeSkala * (Rahmen.Height * 0.65)))
 
                         If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True Then
                             hstr = Format(KraftstVerbrauch(i).KMGefahren, "0")
-                            If g.MeasureString(hstr, SchriftArielN10).Width <= 2 * ZeilenHoehe Then
-                                g.DrawString(hstr, SchriftArielN10, PinselSchwarz, CSng(MonatsBalkenPosistionX + ZeilenHoehe * 0.5 - g.MeasureString(hstr, SchriftArielN10).Width / 2), CSng(Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(i).KMGefahren / KMAnzeigeSkala * (Rahmen.Height * 0.65)) - g.MeasureString("X", SchriftArielN10).Height)
+                            If g.MeasureString(hstr, SchriftArielN10).Width <= 2 * BreiteSaeule Then
+                                g.DrawString(hstr, SchriftArielN10, PinselSchwarz, CSng(MonatsBalkenPosistionX + BreiteSaeule * 0.5 - g.MeasureString(hstr, SchriftArielN10).Width / 2), CSng(Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(i).KMGefahren / KMAnzeigeSkala * (Rahmen.Height * 0.65)) - g.MeasureString("X", SchriftArielN10).Height)
                             End If
                         End If
                     End If
-                    hstr = Format(CInt(KraftstVerbrauch(i).Datum.Day), "00") & "." & Format(CInt(KraftstVerbrauch(i).Datum.Month), "00") & "."
-                    If g.MeasureString(hstr, SchriftArielN10).Width <= 2 * ZeilenHoehe Then
-                        g.DrawString(hstr, SchriftArielN10, PinselSchwarz, CSng(MonatsBalkenPosistionX + ZeilenHoehe * 0.5 - g.MeasureString(hstr, SchriftArielN10).Width / 2), CSng(Rahmen.Top + Rahmen.Height * 0.91))
+                    hstr = Format(KraftstVerbrauch(i).Datum.Day, "00") & "." & Format(KraftstVerbrauch(i).Datum.Month, "00") & "."
+                    If g.MeasureString(hstr, SchriftArielN10).Width <= 2 * BreiteSaeule Then
+                        g.DrawString(hstr, SchriftArielN10, PinselSchwarz, CSng(MonatsBalkenPosistionX + BreiteSaeule * 0.5 - g.MeasureString(hstr, SchriftArielN10).Width / 2), CSng(Rahmen.Top + Rahmen.Height * 0.91))
                     End If
 
-                    MonatsBalkenPosistionX = MonatsBalkenPosistionX + 2 * ZeilenHoehe
+                    MonatsBalkenPosistionX = MonatsBalkenPosistionX + 2 * BreiteSaeule
 
                     ' KMProMonat = -1 marks the month total as unknown once any entry has no km
                     ' value, and the bracket then shows "-". On a month change, the bracket of the
@@ -1146,7 +1143,7 @@ Public Class frmAuswertungDrucken
                                 KMProMonat = -1
                             End If
                         End If
-                        BalkenEndPositionNeu = BalkenEndPositionNeu + 2 * ZeilenHoehe
+                        BalkenEndPositionNeu = BalkenEndPositionNeu + 2 * BreiteSaeule
                     Else
                         ' Datumswechsel
                         g.DrawLine(StiftSchwarz, BalkenEndPositionAlt, CSng(Rahmen.Top + Rahmen.Height * 0.22), BalkenEndPositionNeu, CSng(Rahmen.Top + Rahmen.Height * 0.22))
@@ -1182,7 +1179,7 @@ Public Class frmAuswertungDrucken
                         End If
                         'Neuen Monat eintragen:
                         BalkenEndPositionAlt = BalkenEndPositionNeu
-                        BalkenEndPositionNeu = BalkenEndPositionNeu + 2 * ZeilenHoehe
+                        BalkenEndPositionNeu = BalkenEndPositionNeu + 2 * BreiteSaeule
                         AnzeigeJahr = KraftstVerbrauch(i).Datum.Year
                         AnzeigeMonat = KraftstVerbrauch(i).Datum.Month
                         'Neue Km eintragen
