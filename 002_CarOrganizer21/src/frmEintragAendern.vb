@@ -129,10 +129,10 @@ Public Class frmEintragAendern
 
         'Zahl prüfen
         Dim SelStart As Integer = txtKraftstMenge.SelectionStart
-        Dim IntStr As String = txtKraftstMenge.Text
+        Dim KommaStr As String = txtKraftstMenge.Text
         ' Quantity accepts decimals, unlike mileage.
-        Kontr_TextBox_Zahl(IntStr, SelStart) 'Kommazahl, beim Tanken kann Menge auch eine Kommazahl sein
-        txtKraftstMenge.Text = IntStr
+        Kontr_TextBox_Zahl(KommaStr, SelStart) 'Kommazahl, beim Tanken kann Menge auch eine Kommazahl sein
+        txtKraftstMenge.Text = KommaStr
         txtKraftstMenge.SelectionStart = SelStart
 
     End Sub
@@ -185,41 +185,41 @@ Public Class frmEintragAendern
 
         If Not (txtBetrag.Text = "") Then
             'OK: Prüfen ob Tanken Eintrag geändert wird
-            Dim TankRow As DataRow
+            Dim NeueZeile As DataRow
 
             ' Both category names mark a fuel entry, covering either language. Only fuel entries
             ' keep mileage, quantity and the full-tank flag.
             If mdlDateiInOut.TabelleKostenGesamt.Rows(SelTabelleZeile).Item(0) = "Tanken" _
                 Or mdlDateiInOut.TabelleKostenGesamt.Rows(SelTabelleZeile).Item(0) = "Fuel" Then
 
-                TankRow = mdlDateiInOut.TabelleKostenGesamt.NewRow
+                NeueZeile = mdlDateiInOut.TabelleKostenGesamt.NewRow
 
                 'OK: Tanken Eintrag vollständig ausgeben - 7 Spalten
-                TankRow.Item(0) = lblKostenart.Text
-                TankRow.Item(1) = dtpDatum.Value
-                TankRow.Item(2) = txtKmStand.Text 'KmStand
-                TankRow.Item(3) = txtKraftstMenge.Text 'Menge [l]
-                TankRow.Item(4) = chkVoll.Checked
+                NeueZeile.Item(0) = lblKostenart.Text
+                NeueZeile.Item(1) = dtpDatum.Value
+                NeueZeile.Item(2) = txtKmStand.Text 'KmStand
+                NeueZeile.Item(3) = txtKraftstMenge.Text 'Menge [l]
+                NeueZeile.Item(4) = chkVoll.Checked
                 ' CSng reads the amount with the current culture's decimal separator.
-                TankRow.Item(5) = CSng(txtBetrag.Text)
-                TankRow.Item(6) = lblWaehr.Text
+                NeueZeile.Item(5) = CSng(txtBetrag.Text)
+                NeueZeile.Item(6) = lblWaehr.Text
             Else
 
                 'OK: Restliche Eintragsarten ausgeben - 7 Spalten
-                TankRow = mdlDateiInOut.TabelleKostenGesamt.NewRow
+                NeueZeile = mdlDateiInOut.TabelleKostenGesamt.NewRow
 
-                TankRow.Item(0) = lblKostenart.Text
-                TankRow.Item(1) = dtpDatum.Value
-                TankRow.Item(2) = txtBemerkungen.Text
+                NeueZeile.Item(0) = lblKostenart.Text
+                NeueZeile.Item(1) = dtpDatum.Value
+                NeueZeile.Item(2) = txtBemerkungen.Text
                 ' Non-fuel rows keep column 3 empty and column 4 False, which the row matching in
                 ' Load depends on.
-                TankRow.Item(3) = ""
-                TankRow.Item(4) = False
-                TankRow.Item(5) = CSng(txtBetrag.Text)
-                TankRow.Item(6) = lblWaehr.Text
+                NeueZeile.Item(3) = ""
+                NeueZeile.Item(4) = False
+                NeueZeile.Item(5) = CSng(txtBetrag.Text)
+                NeueZeile.Item(6) = lblWaehr.Text
             End If
 
-            Dim Ergebnis As Boolean
+            Dim Fehler As Boolean
             Dim InsertPos As Integer
 
             'OK: Neue Zeile in Kostentabelle einfügen
@@ -228,9 +228,9 @@ Public Class frmEintragAendern
                 Dim AlteWerte() As Object = mdlDateiInOut.TabelleKostenGesamt.Rows(SelTabelleZeile).ItemArray
                 mdlDateiInOut.TabelleKostenGesamt.Rows.Remove(mdlDateiInOut.TabelleKostenGesamt.Rows(SelTabelleZeile))
                 'Aktuelle Datenbank Einfügeposition finden, und Eintrag in Datenbank einfügen
-                SelZeile_Einfuegen(InsertPos, TankRow, Ergebnis)
+                SelZeile_Einfuegen(InsertPos, NeueZeile, Fehler)
                 ' A True result (Cancel) puts the old entry back at its place, and the dialog stays open.
-                If Ergebnis = True Then 'Tabelleneintrag nicht möglich, da nicht alle Pflichtfelder gefüllt ?
+                If Fehler = True Then 'Tabelleneintrag nicht möglich, da nicht alle Pflichtfelder gefüllt ?
                     mdlDateiInOut.TabelleKostenGesamt.Rows.InsertAt(mdlDateiInOut.TabelleKostenGesamt.NewRow, SelTabelleZeile)
                     mdlDateiInOut.TabelleKostenGesamt.Rows(SelTabelleZeile).ItemArray = AlteWerte
                     Exit Sub
@@ -238,14 +238,14 @@ Public Class frmEintragAendern
                     ' A position of -1 means the new row goes at the end of the table.
                     If InsertPos > -1 Then
                         'Neuen Eintrag an Einfügeposition setzen
-                        mdlDateiInOut.TabelleKostenGesamt.Rows.InsertAt(TankRow, InsertPos)
+                        mdlDateiInOut.TabelleKostenGesamt.Rows.InsertAt(NeueZeile, InsertPos)
                     Else
-                        mdlDateiInOut.TabelleKostenGesamt.Rows.Add(TankRow)
+                        mdlDateiInOut.TabelleKostenGesamt.Rows.Add(NeueZeile)
                     End If
                 End If
             Else
                 'Keine Zeile in Kostentabelle, neue Zeile einfügen
-                mdlDateiInOut.TabelleKostenGesamt.Rows.Add(TankRow)
+                mdlDateiInOut.TabelleKostenGesamt.Rows.Add(NeueZeile)
             End If
 
             ' With an empty amount the dialog stays open and the table is unchanged.

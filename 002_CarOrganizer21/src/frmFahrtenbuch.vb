@@ -16,8 +16,6 @@ Public Class frmFahrtenbuch
     ''' Eingabe angeboten, da nichts gespeichert werden könnte.
     ''' </summary>
     Private Sub frmFahrtenbuch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim Stunde As System.Windows.Forms.ComboBox
-        Dim Minute As System.Windows.Forms.ComboBox
 
         'Anzeigetabelle mit den Spalten der Gesamttabelle
         If TabelleFahrtenbuchAnzeige.Columns.Count = 0 Then
@@ -33,12 +31,8 @@ Public Class frmFahrtenbuch
         End If
         TabelleFahrtenbuchAnzeige.Clear()
 
-        Stunde = cmbStartStunde
-        Minute = cmbStartMinute
-        Call Befuellen_ZeitComboBoxen(Stunde, Minute)
-        Stunde = cmbEndeStunde
-        Minute = cmbEndeMinute
-        Call Befuellen_ZeitComboBoxen(Stunde, Minute)
+        Call Befuellen_ZeitComboBoxen(cmbStartStunde, cmbStartMinute)
+        Call Befuellen_ZeitComboBoxen(cmbEndeStunde, cmbEndeMinute)
 
         Call Sprache_Einstellen_Fahrtenbuch()
 

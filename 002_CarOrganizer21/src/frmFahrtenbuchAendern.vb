@@ -305,7 +305,6 @@ Public Class frmFahrtenbuchAendern
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Dim GefundeneZeile As Integer = -1
-        Dim KeyString As String = ""
         Dim SelZeile As Integer
 
         ' Without both km readings the distance cannot be computed: OK does nothing and the dialog
@@ -365,16 +364,13 @@ Public Class frmFahrtenbuchAendern
                     ' The key must match the one used for suggestions in the KeyUp handler.
                     ' Renaming the control changes the key, and the remembered notes are no longer
                     ' found.
-                    KeyString = TabelleFahrtenbuchGesamt.TableName & "_" & txtReiseZiel.Name
-                    Call Bemerkung_Speichern(txtReiseZiel.Text, KeyString)
+                    Call Bemerkung_Speichern(txtReiseZiel.Text, TabelleFahrtenbuchGesamt.TableName & "_" & txtReiseZiel.Name)
                 End If
                 If Optionen.BemSpeichern = True And txtReiseZweck.Text <> "" Then
-                    KeyString = TabelleFahrtenbuchGesamt.TableName & "_" & txtReiseZweck.Name
-                    Call Bemerkung_Speichern(txtReiseZweck.Text, KeyString)
+                    Call Bemerkung_Speichern(txtReiseZweck.Text, TabelleFahrtenbuchGesamt.TableName & "_" & txtReiseZweck.Name)
                 End If
                 If Optionen.BemSpeichern = True And txtBesPers.Text <> "" Then
-                    KeyString = TabelleFahrtenbuchGesamt.TableName & "_" & txtBesPers.Name
-                    Call Bemerkung_Speichern(txtBesPers.Text, KeyString)
+                    Call Bemerkung_Speichern(txtBesPers.Text, TabelleFahrtenbuchGesamt.TableName & "_" & txtBesPers.Name)
                 End If
             End If
 
@@ -520,20 +516,8 @@ Public Class frmFahrtenbuchAendern
         Dim GefundeneZeile As Integer = -1
         Dim SelZeile As Integer
 
-        Dim Stunde As System.Windows.Forms.ComboBox
-        Dim Minute As System.Windows.Forms.ComboBox
-
-        Stunde = cmbStartStunde
-        Minute = cmbStartMinute
-        Call Befuellen_ZeitComboBoxen(Stunde, Minute)
-        cmbStartMinute = Minute
-        cmbStartStunde = Stunde
-
-        Stunde = cmbEndeStunde
-        Minute = cmbEndeMinute
-        Call Befuellen_ZeitComboBoxen(Stunde, Minute)
-        cmbEndeMinute = Minute
-        cmbEndeStunde = Stunde
+        Call Befuellen_ZeitComboBoxen(cmbStartStunde, cmbStartMinute)
+        Call Befuellen_ZeitComboBoxen(cmbEndeStunde, cmbEndeMinute)
 
         SelZeile = Erm_SelZeile_Grd(FormFahrtenbuch.grdFahrtenbuch, TabelleFahrtenbuchAnzeige)
         If SelZeile > -1 Then
