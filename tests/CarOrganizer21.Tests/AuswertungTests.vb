@@ -1,5 +1,5 @@
 ''' <summary>
-''' Auswertung 2.1 (issue 7): frmAuswertung aus 2.0 mit der Verknüpfung von 2.1, Druck über
+''' Auswertung 2.1: frmAuswertung aus 2.0 mit der Verknüpfung von 2.1, Druck über
 ''' frmAuswertungDrucken, Diagrammoptionen. Beispieldaten (EUR, l/100km): Tankungen 20.02.2024
 ''' 9400 km 30 l voll 45,00; 01.03. 10000 km 40 l voll 60,00; 15.03. 10600 km 45 l voll 72,00;
 ''' 29.03. 11100 km 20 l nicht voll 33,00; 30.03. 11200 km 28 l voll 44,80; Service 05.03. 120,00;

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Hauptfenster 2.1 (issue 6): je Aufgabe ein Test durch frmHaupt, danach die Regeln, auf denen
+''' Hauptfenster 2.1: je Aufgabe ein Test durch frmHaupt, danach die Regeln, auf denen
 ''' die Aufgaben ruhen.
 ''' </summary>
 Public Class HauptTests

@@ -40,7 +40,7 @@ Public Class OptionenTests
         IO.File.WriteAllText(HomePfad & Pfad, "x")
     End Sub
 
-    Private Function Datei(ByVal Pfad As String) As Boolean
+    Private Function Datei_Vorhanden(ByVal Pfad As String) As Boolean
         Return IO.File.Exists(HomePfad & Pfad)
     End Function
 
@@ -91,7 +91,7 @@ Public Class OptionenTests
         Assert.Equal("Polo GTI", Fenster.lstFzg.Items(1))
         Fenster.lstFzg.SelectedIndex = 0
         Fenster.cmdFzgLoeschen.PerformClick()
-        Assert.True(Datei("Costs\" & GolfID & "_Kosten.csv"))
+        Assert.True(Datei_Vorhanden("Costs\" & GolfID & "_Kosten.csv"))
         Fenster.cmdOK.PerformClick()
 
         Assert.Equal(0, UBound(Fahrzeuge))
@@ -220,7 +220,7 @@ Public Class OptionenTests
         Assert.Equal("English", Optionen.Sprache)
         Assert.Equal("l/100km", Optionen.EinheitVerbrauch)
         Assert.Equal(0, Waehrung.GetUpperBound(0))
-        Assert.True(Datei("Costs\" & GolfID & "_Kosten.csv"))
+        Assert.True(Datei_Vorhanden("Costs\" & GolfID & "_Kosten.csv"))
         Assert.Equal(OptionenDatei, IO.File.ReadAllText(HomePfad & "Preferences\Optionen.km"))
     End Sub
 
@@ -262,7 +262,7 @@ Public Class OptionenTests
         Del_AlteDaten("DriverLog", ".csv")
         LoeschenFzgID = Nothing
         Assert.Empty(IO.Directory.GetFiles(HomePfad & "Costs"))
-        Assert.True(Datei("DriverLog\3_Fahrtenbuch.csv"))
+        Assert.True(Datei_Vorhanden("DriverLog\3_Fahrtenbuch.csv"))
     End Sub
 
 End Class
