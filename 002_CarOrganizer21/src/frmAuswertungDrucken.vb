@@ -140,11 +140,11 @@ Public Class frmAuswertungDrucken
         RahmenTabelle = New Rectangle(LinkerRand, CInt(KopfZeile.Bottom + Hoehe * 0.02), KopfZeile.Width, CInt(Hoehe - ObererRand - KopfZeile.Height - Hoehe * 0.02 - UntererRand - Hoehe * 0.05))
 
         'Schriften festlegen
-        Dim SchriftArielN10 As New Font("Arial", 10, FontStyle.Regular)
-        Dim SchriftArielN12 As New Font("Arial", 12, FontStyle.Regular)
-        Dim SchriftArielF12 As New Font("Arial", 12, FontStyle.Bold)
-        Dim SchriftArielN14 As New Font("Arial", 14, FontStyle.Regular)
-        Dim SchriftArielF16 As New Font("Arial", 16, FontStyle.Bold)
+        Dim SchriftArialN10 As New Font("Arial", 10, FontStyle.Regular)
+        Dim SchriftArialN12 As New Font("Arial", 12, FontStyle.Regular)
+        Dim SchriftArialF12 As New Font("Arial", 12, FontStyle.Bold)
+        Dim SchriftArialN14 As New Font("Arial", 14, FontStyle.Regular)
+        Dim SchriftArialF16 As New Font("Arial", 16, FontStyle.Bold)
 
         'Stift + Pinsel
         Dim PinselSchwarz As New SolidBrush(Color.Black)
@@ -166,7 +166,7 @@ Public Class frmAuswertungDrucken
         ' The base line height is 1.2 times the height of "X" in Arial 12. The month heading,
         ' column heads and sum line use it. Content rows use the measured height from
         ' Drucken_ZeilenHoehe_Ermitteln instead.
-        ZeilenHoehe = CSng(e.Graphics.MeasureString("X", SchriftArielN12).Height * 1.2)
+        ZeilenHoehe = CSng(e.Graphics.MeasureString("X", SchriftArialN12).Height * 1.2)
         Dim AngezeigterZeitraum As String
 
         ' Any language other than "English" falls back to German. The dates are built from the
@@ -184,7 +184,7 @@ Public Class frmAuswertungDrucken
         e.Graphics.DrawRectangle(StiftSchwarz, KopfZeile)
         ' The title is centred horizontally in the printable width and vertically in the header
         ' band. A title wider than the band is not clipped or shrunk.
-        e.Graphics.DrawString(AngezeigterZeitraum, SchriftArielF16, PinselSchwarz, LinkerRand + (Breite - LinkerRand - RechterRand - e.Graphics.MeasureString(AngezeigterZeitraum, SchriftArielF16).Width) / 2, ObererRand + (KopfZeile.Height - e.Graphics.MeasureString(AngezeigterZeitraum, SchriftArielF16).Height) / 2)
+        e.Graphics.DrawString(AngezeigterZeitraum, SchriftArialF16, PinselSchwarz, LinkerRand + (Breite - LinkerRand - RechterRand - e.Graphics.MeasureString(AngezeigterZeitraum, SchriftArialF16).Width) / 2, ObererRand + (KopfZeile.Height - e.Graphics.MeasureString(AngezeigterZeitraum, SchriftArialF16).Height) / 2)
 
         ' DiaY is the top of the next item on this page. It starts just below the header on every
         ' page and moves down by each frame plus a 2% gap.
@@ -409,7 +409,7 @@ Public Class frmAuswertungDrucken
                                 ' ends with AktZeile still 0, and the same month starts fresh on
                                 ' the next page.
                                 If RestPlatz <= RahmenTabelle.Bottom Then
-                                    e.Graphics.DrawString(Format(TempMonat, "00") & "." & TempJahr, SchriftArielF12, PinselSchwarz, DiaX, DiaY)
+                                    e.Graphics.DrawString(Format(TempMonat, "00") & "." & TempJahr, SchriftArialF12, PinselSchwarz, DiaX, DiaY)
                                     DiaY += ZeilenHoehe
 
                                     'Tabellenkopf ausgeben
@@ -419,9 +419,9 @@ Public Class frmAuswertungDrucken
                                     For i = 0 To 3
                                         e.Graphics.DrawRectangle(StiftSchwarz, RahmenTabelle.Left + DatenBreite, DiaY, SpaltenBreite_Zelle(i), ZeilenHoehe)
                                         If i = 0 Then
-                                            e.Graphics.DrawString(TabelleKostenAnzeige.Columns(i).Caption, SchriftArielN12, PinselSchwarz, RahmenTabelle.Left + DatenBreite, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArielN12).Height / 2)
+                                            e.Graphics.DrawString(TabelleKostenAnzeige.Columns(i).Caption, SchriftArialN12, PinselSchwarz, RahmenTabelle.Left + DatenBreite, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArialN12).Height / 2)
                                         Else
-                                            e.Graphics.DrawString(TabelleKostenAnzeige.Columns(i + 1).Caption, SchriftArielN12, PinselSchwarz, RahmenTabelle.Left + DatenBreite, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArielN12).Height / 2)
+                                            e.Graphics.DrawString(TabelleKostenAnzeige.Columns(i + 1).Caption, SchriftArialN12, PinselSchwarz, RahmenTabelle.Left + DatenBreite, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArialN12).Height / 2)
                                         End If
                                         DatenBreite += SpaltenBreite_Zelle(i)
                                     Next
@@ -495,7 +495,7 @@ Public Class frmAuswertungDrucken
                                     Texte(3) = CStr(TabelleKostenFilterViewTemp(AktZeile).Item(6))
 
                                     'Passt die Zeile überhaupt noch auf die Seite?
-                                    ZeilenHoehe_Inhalt = Drucken_ZeilenHoehe_Ermitteln(SpaltenBreite_Zelle, Texte, SchriftArielN12, sender, e)
+                                    ZeilenHoehe_Inhalt = Drucken_ZeilenHoehe_Ermitteln(SpaltenBreite_Zelle, Texte, SchriftArialN12, sender, e)
                                     ' If the row does not fit, the page ends with AktZeile still
                                     ' on this row, so the next page starts with it.
                                     RestPlatz = DiaY + ZeilenHoehe_Inhalt
@@ -505,7 +505,7 @@ Public Class frmAuswertungDrucken
                                         ZuschneideFlag = True
                                         Exit While
                                     End If
-                                    Drucken_Zeile(DiaX, DiaY, SchriftArielN12, Texte, SpaltenBreite_Zelle, False, sender, e)
+                                    Drucken_Zeile(DiaX, DiaY, SchriftArialN12, Texte, SpaltenBreite_Zelle, False, sender, e)
                                 End If
                                 AktZeile += 1
                             End While
@@ -529,22 +529,22 @@ Public Class frmAuswertungDrucken
                                         ' next to the amounts. The sum itself ends at the right
                                         ' edge of the amount column, and the currency name starts
                                         ' in the last column.
-                                        e.Graphics.DrawString("Summe:", SchriftArielN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) - e.Graphics.MeasureString("Summe:", SchriftArielN12).Width, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArielN12).Height / 2)
+                                        e.Graphics.DrawString("Summe:", SchriftArialN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) - e.Graphics.MeasureString("Summe:", SchriftArialN12).Width, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArialN12).Height / 2)
                                     ElseIf Optionen.Sprache = "English" Then
-                                        e.Graphics.DrawString("Total:", SchriftArielN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) - e.Graphics.MeasureString("Total:", SchriftArielN12).Width, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArielN12).Height / 2)
+                                        e.Graphics.DrawString("Total:", SchriftArialN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) - e.Graphics.MeasureString("Total:", SchriftArialN12).Width, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArialN12).Height / 2)
                                     Else
-                                        e.Graphics.DrawString("Summe:", SchriftArielN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) - e.Graphics.MeasureString("Summe:", SchriftArielN12).Width, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArielN12).Height / 2)
+                                        e.Graphics.DrawString("Summe:", SchriftArialN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) - e.Graphics.MeasureString("Summe:", SchriftArialN12).Width, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArialN12).Height / 2)
                                     End If
                                     If SummeMonat > -1 Then
-                                        e.Graphics.DrawString(Format(SummeMonat, "0.00"), SchriftArielN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) + SpaltenBreite_Zelle(2) - e.Graphics.MeasureString(Format(SummeMonat, "0.00"), SchriftArielN12).Width, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArielN12).Height / 2)
-                                        e.Graphics.DrawString(Optionen.StdWaehrung.Name, SchriftArielN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) + SpaltenBreite_Zelle(2), DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArielN12).Height / 2)
+                                        e.Graphics.DrawString(Format(SummeMonat, "0.00"), SchriftArialN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) + SpaltenBreite_Zelle(2) - e.Graphics.MeasureString(Format(SummeMonat, "0.00"), SchriftArialN12).Width, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArialN12).Height / 2)
+                                        e.Graphics.DrawString(Optionen.StdWaehrung.Name, SchriftArialN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) + SpaltenBreite_Zelle(2), DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArialN12).Height / 2)
                                     Else
                                         If Optionen.Sprache = "Deutsch" Then
-                                            e.Graphics.DrawString("Fehler", SchriftArielN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) + SpaltenBreite_Zelle(2) - e.Graphics.MeasureString("Fehler", SchriftArielN12).Width, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArielN12).Height / 2)
+                                            e.Graphics.DrawString("Fehler", SchriftArialN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) + SpaltenBreite_Zelle(2) - e.Graphics.MeasureString("Fehler", SchriftArialN12).Width, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArialN12).Height / 2)
                                         ElseIf Optionen.Sprache = "English" Then
-                                            e.Graphics.DrawString("Error", SchriftArielN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) + SpaltenBreite_Zelle(2) - e.Graphics.MeasureString("Error", SchriftArielN12).Width, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArielN12).Height / 2)
+                                            e.Graphics.DrawString("Error", SchriftArialN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) + SpaltenBreite_Zelle(2) - e.Graphics.MeasureString("Error", SchriftArialN12).Width, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArialN12).Height / 2)
                                         Else
-                                            e.Graphics.DrawString("Fehler", SchriftArielN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) + SpaltenBreite_Zelle(2) - e.Graphics.MeasureString("Fehler", SchriftArielN12).Width, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArielN12).Height / 2)
+                                            e.Graphics.DrawString("Fehler", SchriftArialN12, PinselSchwarz, RahmenTabelle.Left + SpaltenBreite_Zelle(0) + SpaltenBreite_Zelle(1) + SpaltenBreite_Zelle(2) - e.Graphics.MeasureString("Fehler", SchriftArialN12).Width, DiaY + ZeilenHoehe / 2 - e.Graphics.MeasureString("X", SchriftArialN12).Height / 2)
                                         End If
                                     End If
                                     ' After the sum the cursor moves on one month, and December
@@ -593,13 +593,13 @@ Public Class frmAuswertungDrucken
             ' right-aligned at the right margin. Both sit 1.5% of the page height above the bottom
             ' margin, at 1051 for the A4 example.
             If Optionen.Sprache = "Deutsch" Then
-                e.Graphics.DrawString("Seite " & SeitenNr + 1, SchriftArielN10, PinselSchwarz, LinkerRand, Hoehe - UntererRand - Hoehe * 0.015)
+                e.Graphics.DrawString("Seite " & SeitenNr + 1, SchriftArialN10, PinselSchwarz, LinkerRand, Hoehe - UntererRand - Hoehe * 0.015)
             ElseIf Optionen.Sprache = "English" Then
-                e.Graphics.DrawString("Page " & SeitenNr + 1, SchriftArielN10, PinselSchwarz, LinkerRand, Hoehe - UntererRand - Hoehe * 0.015)
+                e.Graphics.DrawString("Page " & SeitenNr + 1, SchriftArialN10, PinselSchwarz, LinkerRand, Hoehe - UntererRand - Hoehe * 0.015)
             Else
-                e.Graphics.DrawString("Seite " & SeitenNr + 1, SchriftArielN10, PinselSchwarz, LinkerRand, Hoehe - UntererRand - Hoehe * 0.015)
+                e.Graphics.DrawString("Seite " & SeitenNr + 1, SchriftArialN10, PinselSchwarz, LinkerRand, Hoehe - UntererRand - Hoehe * 0.015)
             End If
-            e.Graphics.DrawString("www.carorganizer.example", SchriftArielN10, PinselSchwarz, Breite - RechterRand - e.Graphics.MeasureString("www.carorganizer.example", SchriftArielN10).Width, Hoehe - UntererRand - Hoehe * 0.015)
+            e.Graphics.DrawString("www.carorganizer.example", SchriftArialN10, PinselSchwarz, Breite - RechterRand - e.Graphics.MeasureString("www.carorganizer.example", SchriftArialN10).Width, Hoehe - UntererRand - Hoehe * 0.015)
 
             'Weiterdrucken?
             If LetzteSeite = True Then
@@ -614,7 +614,7 @@ Public Class frmAuswertungDrucken
             End If
         End If
         'Zeichenmittel freigeben
-        SchriftArielN10.Dispose() : SchriftArielN12.Dispose() : SchriftArielF12.Dispose() : SchriftArielN14.Dispose() : SchriftArielF16.Dispose()
+        SchriftArialN10.Dispose() : SchriftArialN12.Dispose() : SchriftArialF12.Dispose() : SchriftArialN14.Dispose() : SchriftArialF16.Dispose()
         PinselSchwarz.Dispose() : PinselGrau.Dispose() : StiftSchwarz.Dispose()
     End Sub
 
@@ -684,9 +684,9 @@ Public Class frmAuswertungDrucken
         'Festlegen der Farben und Größen
         Dim FarbeKostenart(3) As Color
         Dim StiftSchwarz As New Pen(Color.Black)
-        Dim SchriftArielF14 As New Font("Arial", 14, FontStyle.Bold)
-        Dim SchriftArielN12 As New Font("Arial", 12)
-        Dim SchriftArielF12 As New Font("Arial", 12, FontStyle.Bold)
+        Dim SchriftArialF14 As New Font("Arial", 14, FontStyle.Bold)
+        Dim SchriftArialN12 As New Font("Arial", 12)
+        Dim SchriftArialF12 As New Font("Arial", 12, FontStyle.Bold)
         Dim PinselSchwarz As New SolidBrush(Color.Black)
         Dim PinselAusfuellen As New SolidBrush(Color.Gray)
 
@@ -695,11 +695,11 @@ Public Class frmAuswertungDrucken
 
         'Überschrift
         If Optionen.Sprache = "Deutsch" Then
-            g.DrawString("Übersicht aller Ausgaben", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
+            g.DrawString("Übersicht aller Ausgaben", SchriftArialF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
         ElseIf Optionen.Sprache = "English" Then
-            g.DrawString("Overview of all costs", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
+            g.DrawString("Overview of all costs", SchriftArialF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
         Else
-            g.DrawString("Übersicht aller Ausgaben", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
+            g.DrawString("Übersicht aller Ausgaben", SchriftArialF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
         End If
 
         ' A value of -1 in any of the four sums means there is no valid sum, and then only the
@@ -751,35 +751,35 @@ Public Class frmAuswertungDrucken
                         g.DrawRectangle(StiftSchwarz, X_Pos, Y_Pos, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
 
                         If Optionen.Sprache = "Deutsch" Then
-                            g.DrawString(Kostenarten_De(w), SchriftArielN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
+                            g.DrawString(Kostenarten_De(w), SchriftArialN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
                         ElseIf Optionen.Sprache = "English" Then
-                            g.DrawString(Kostenarten_Eng(w), SchriftArielN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
+                            g.DrawString(Kostenarten_Eng(w), SchriftArialN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
                         Else
-                            g.DrawString(Kostenarten_De(w), SchriftArielN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
+                            g.DrawString(Kostenarten_De(w), SchriftArialN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
                         End If
 
                         If GrafikOptionen.Check_WerteAnzeigen_Gesamt = True Then
                             'Betrag:
-                            g.DrawString(Format(BetragKostenart(w), "0.00"), SchriftArielN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.33 - g.MeasureString(Format(BetragKostenart(w), "0.00"), SchriftArielN12).Width), Y_Pos)
+                            g.DrawString(Format(BetragKostenart(w), "0.00"), SchriftArialN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.33 - g.MeasureString(Format(BetragKostenart(w), "0.00"), SchriftArialN12).Width), Y_Pos)
                             'Währung:
-                            g.DrawString(Optionen.StdWaehrung.Name & " (" & Format(BetragKostenart(w) / Summe * 100, "0") & " %)", SchriftArielN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.34), Y_Pos)
+                            g.DrawString(Optionen.StdWaehrung.Name & " (" & Format(BetragKostenart(w) / Summe * 100, "0") & " %)", SchriftArialN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.34), Y_Pos)
                         Else
-                            g.DrawString(Format(BetragKostenart(w) / Summe * 100, "0") & " %", SchriftArielN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.34), Y_Pos)
+                            g.DrawString(Format(BetragKostenart(w) / Summe * 100, "0") & " %", SchriftArialN12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.34), Y_Pos)
                         End If
-                        Y_Pos += g.MeasureString("X", SchriftArielN12).Height * 2
+                        Y_Pos += g.MeasureString("X", SchriftArialN12).Height * 2
                     Next w
                     g.DrawLine(StiftSchwarz, X_Pos, Y_Pos, CSng(X_Pos + Rahmen.Width * 0.5), Y_Pos)
-                    Y_Pos += g.MeasureString("X", SchriftArielN12).Height
+                    Y_Pos += g.MeasureString("X", SchriftArialN12).Height
 
                     If Optionen.Sprache = "Deutsch" Then
-                        g.DrawString("Summe:", SchriftArielF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
+                        g.DrawString("Summe:", SchriftArialF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
                     ElseIf Optionen.Sprache = "English" Then
-                        g.DrawString("Sum:", SchriftArielF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
+                        g.DrawString("Sum:", SchriftArialF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
                     Else
-                        g.DrawString("Summe:", SchriftArielF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
+                        g.DrawString("Summe:", SchriftArialF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.07), Y_Pos)
                     End If
-                    g.DrawString(Format(Summe, "0.00"), SchriftArielF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.33 - g.MeasureString(Format(Summe, "0.00"), SchriftArielF12).Width), Y_Pos)
-                    g.DrawString(Optionen.StdWaehrung.Name, SchriftArielF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.34), Y_Pos)
+                    g.DrawString(Format(Summe, "0.00"), SchriftArialF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.33 - g.MeasureString(Format(Summe, "0.00"), SchriftArialF12).Width), Y_Pos)
+                    g.DrawString(Optionen.StdWaehrung.Name, SchriftArialF12, PinselSchwarz, CSng(X_Pos + Rahmen.Width * 0.34), Y_Pos)
                 End If
             Else
                 ' Säulendiagramm drucken:
@@ -795,18 +795,18 @@ Public Class frmAuswertungDrucken
                     For w = 0 To 3
                         'Beschriftung
                         If Optionen.Sprache = "Deutsch" Then
-                            g.DrawString(Kostenarten_De(w), SchriftArielN12, PinselSchwarz, X_Pos, CSng(Rahmen.Top + Rahmen.Height * 0.92))
+                            g.DrawString(Kostenarten_De(w), SchriftArialN12, PinselSchwarz, X_Pos, CSng(Rahmen.Top + Rahmen.Height * 0.92))
                         ElseIf Optionen.Sprache = "English" Then
-                            g.DrawString(Kostenarten_Eng(w), SchriftArielN12, PinselSchwarz, X_Pos, CSng(Rahmen.Top + Rahmen.Height * 0.92))
+                            g.DrawString(Kostenarten_Eng(w), SchriftArialN12, PinselSchwarz, X_Pos, CSng(Rahmen.Top + Rahmen.Height * 0.92))
                         Else
-                            g.DrawString(Kostenarten_De(w), SchriftArielN12, PinselSchwarz, X_Pos, CSng(Rahmen.Top + Rahmen.Height * 0.92))
+                            g.DrawString(Kostenarten_De(w), SchriftArialN12, PinselSchwarz, X_Pos, CSng(Rahmen.Top + Rahmen.Height * 0.92))
                         End If
                         'Säule
                         PinselAusfuellen.Color = FarbeKostenart(w)
                         ' Bars stand on a baseline at 90% of the frame height. Their full height
                         ' is 85% of the frame, minus the title height, minus 10%. Example: a frame
                         ' 351 high with a title 22 high gives 298.35 - 22 - 35.1 = 241.25.
-                        Y_Pos = CSng(Rahmen.Top + Rahmen.Height * 0.9 - BetragKostenart(w) / Skala * (Rahmen.Height * 0.85 - g.MeasureString("X", SchriftArielF14).Height - Rahmen.Height * 0.1))
+                        Y_Pos = CSng(Rahmen.Top + Rahmen.Height * 0.9 - BetragKostenart(w) / Skala * (Rahmen.Height * 0.85 - g.MeasureString("X", SchriftArialF14).Height - Rahmen.Height * 0.1))
                         g.FillRectangle(PinselAusfuellen, X_Pos, Y_Pos, BreiteSaeule, CSng(Rahmen.Top + Rahmen.Height * 0.9 - Y_Pos))
                         g.DrawRectangle(StiftSchwarz, X_Pos, Y_Pos, BreiteSaeule, CSng(Rahmen.Top + Rahmen.Height * 0.9 - Y_Pos))
 
@@ -815,14 +815,14 @@ Public Class frmAuswertungDrucken
                         Else
                             gesamtstr = Format(BetragKostenart(w) / Summe * 100, "0") & " %"
                         End If
-                        g.DrawString(gesamtstr, SchriftArielN12, PinselSchwarz, X_Pos, CSng(Y_Pos - g.MeasureString("X", SchriftArielN12).Height - Rahmen.Height * 0.01))
+                        g.DrawString(gesamtstr, SchriftArialN12, PinselSchwarz, X_Pos, CSng(Y_Pos - g.MeasureString("X", SchriftArialN12).Height - Rahmen.Height * 0.01))
                         X_Pos += (Rahmen.Width - AbstandLinks - AbstandRechts) / 5
                     Next w
                 End If
             End If
         End If
         'Zeichenmittel freigeben
-        StiftSchwarz.Dispose() : SchriftArielF14.Dispose() : SchriftArielN12.Dispose() : SchriftArielF12.Dispose()
+        StiftSchwarz.Dispose() : SchriftArialF14.Dispose() : SchriftArialN12.Dispose() : SchriftArialF12.Dispose()
         PinselSchwarz.Dispose() : PinselAusfuellen.Dispose()
     End Sub
 
@@ -855,10 +855,10 @@ Public Class frmAuswertungDrucken
         'Festlegen der Farben und Größen
         Dim StiftSchwarz As New Pen(Color.Black)
         Dim Stiftrot As New Pen(Color.Red)
-        Dim SchriftArielF14 As New Font("Arial", 14, FontStyle.Bold)
-        Dim SchriftArielN12 As New Font("Arial", 12)
-        Dim SchriftArielF12 As New Font("Arial", 12, FontStyle.Bold)
-        Dim SchriftArielN10 As New Font("Arial", 10)
+        Dim SchriftArialF14 As New Font("Arial", 14, FontStyle.Bold)
+        Dim SchriftArialN12 As New Font("Arial", 12)
+        Dim SchriftArialF12 As New Font("Arial", 12, FontStyle.Bold)
+        Dim SchriftArialN10 As New Font("Arial", 10)
         Dim PinselSchwarz As New SolidBrush(Color.Black)
         Dim PinselGrau As New SolidBrush(Color.Gray)
 
@@ -867,14 +867,14 @@ Public Class frmAuswertungDrucken
 
         'Kraftstoff-Überblick Beschriftung setzen:
         If Optionen.Sprache = "Deutsch" Then
-            g.DrawString("Kraftstoffverbrauch in " & Optionen.EinheitVerbrauch, SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
-            g.DrawString("Kosten pro Liter", SchriftArielF14, PinselSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.5))
+            g.DrawString("Kraftstoffverbrauch in " & Optionen.EinheitVerbrauch, SchriftArialF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
+            g.DrawString("Kosten pro Liter", SchriftArialF14, PinselSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.5))
         ElseIf Optionen.Sprache = "English" Then
-            g.DrawString("Fuel consumption in " & Optionen.EinheitVerbrauch, SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
-            g.DrawString("Cost per liter", SchriftArielF14, PinselSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.5))
+            g.DrawString("Fuel consumption in " & Optionen.EinheitVerbrauch, SchriftArialF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
+            g.DrawString("Cost per liter", SchriftArialF14, PinselSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.5))
         Else
-            g.DrawString("Kraftstoffverbrauch in " & Optionen.EinheitVerbrauch, SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
-            g.DrawString("Kosten pro Liter", SchriftArielF14, PinselSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.5))
+            g.DrawString("Kraftstoffverbrauch in " & Optionen.EinheitVerbrauch, SchriftArialF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
+            g.DrawString("Kosten pro Liter", SchriftArialF14, PinselSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.5))
         End If
 
         g.DrawLine(StiftSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.45), Rahmen.Left + Rahmen.Width - AbstandRechts, CSng(Rahmen.Top + Rahmen.Height * 0.45))
@@ -898,7 +898,7 @@ Public Class frmAuswertungDrucken
             If MinVerbr > SkalaMax Then SkalaMax = MinVerbr
 
             'Y-Skala zeichnen
-            Zeichne_YSkalaDiagramm(g, SkalaAnzeige, SkalaMax, CSng(Rahmen.Top + Rahmen.Height * 0.45), CSng(Rahmen.Top + Rahmen.Height * 0.15), Rahmen.Left + BreiteMaßstab, StiftSchwarz, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Width * 0.01))
+            Zeichne_YSkalaDiagramm(g, SkalaAnzeige, SkalaMax, CSng(Rahmen.Top + Rahmen.Height * 0.45), CSng(Rahmen.Top + Rahmen.Height * 0.15), Rahmen.Left + BreiteMaßstab, StiftSchwarz, SchriftArialN12, PinselSchwarz, CSng(Rahmen.Width * 0.01))
 
             'Säulendiagramm Kraftsoff:
             If SkalaMax > 0 Then
@@ -915,24 +915,24 @@ Public Class frmAuswertungDrucken
                         g.DrawRectangle(StiftSchwarz, x, CSng(Rahmen.Top + Rahmen.Height * 0.45 - KraftstVerbrauch(i).KraftstVerbr / SkalaAnzeige * MaxHoeche), BreiteSaeule, KraftstVerbrauch(i).KraftstVerbr / SkalaAnzeige * MaxHoeche)
 
                         ' Values are written only when "XX.XX" in Arial 10 fits within two slots.
-                        If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And g.MeasureString("XX.XX", SchriftArielN10).Width <= 2 * BreiteSaeule Then
+                        If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And g.MeasureString("XX.XX", SchriftArialN10).Width <= 2 * BreiteSaeule Then
                             'Ausgabewerte zeichnen:
-                            g.DrawString(Format(KraftstVerbrauch(i).KraftstVerbr, "0.00"), SchriftArielN10, PinselSchwarz, x, CSng(Rahmen.Top + Rahmen.Height * 0.45 - KraftstVerbrauch(i).KraftstVerbr / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN10).Height))
+                            g.DrawString(Format(KraftstVerbrauch(i).KraftstVerbr, "0.00"), SchriftArialN10, PinselSchwarz, x, CSng(Rahmen.Top + Rahmen.Height * 0.45 - KraftstVerbrauch(i).KraftstVerbr / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArialN10).Height))
                         End If
                     End If
                     x += 2 * BreiteSaeule
                 Next i
-                If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And g.MeasureString("XX.XX", SchriftArielN12).Width > 2 * BreiteSaeule Then
+                If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And g.MeasureString("XX.XX", SchriftArialN12).Width > 2 * BreiteSaeule Then
                     'Mittelwert, aber nur, wenn schön groß:
                     PinselGrau.Color = Color.White
-                    g.FillRectangle(PinselGrau, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelwertKraftst / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN12).Height * 0.75), g.MeasureString("Mittelwert: XX.XX l / 100 km", SchriftArielN12).Width, CSng(g.MeasureString("X", SchriftArielN12).Height * 1.5))
+                    g.FillRectangle(PinselGrau, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelwertKraftst / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArialN12).Height * 0.75), g.MeasureString("Mittelwert: XX.XX l / 100 km", SchriftArialN12).Width, CSng(g.MeasureString("X", SchriftArialN12).Height * 1.5))
                     'Mittelwert zeichnen:
                     If Optionen.Sprache = "Deutsch" Then
-                        g.DrawString("Mittelwert: " & Format(MittelwertKraftst, "0.00") & " " & Optionen.EinheitVerbrauch, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelwertKraftst / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN12).Height / 2))
+                        g.DrawString("Mittelwert: " & Format(MittelwertKraftst, "0.00") & " " & Optionen.EinheitVerbrauch, SchriftArialN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelwertKraftst / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArialN12).Height / 2))
                     ElseIf Optionen.Sprache = "English" Then
-                        g.DrawString("Average: " & Format(MittelwertKraftst, "0.00") & " " & Optionen.EinheitVerbrauch, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelwertKraftst / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN12).Height / 2))
+                        g.DrawString("Average: " & Format(MittelwertKraftst, "0.00") & " " & Optionen.EinheitVerbrauch, SchriftArialN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelwertKraftst / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArialN12).Height / 2))
                     Else
-                        g.DrawString("Mittelwert: " & Format(MittelwertKraftst, "0.00") & " " & Optionen.EinheitVerbrauch, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelwertKraftst / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN12).Height / 2))
+                        g.DrawString("Mittelwert: " & Format(MittelwertKraftst, "0.00") & " " & Optionen.EinheitVerbrauch, SchriftArialN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.43 - MittelwertKraftst / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArialN12).Height / 2))
                     End If
                 End If
             End If
@@ -948,7 +948,7 @@ Public Class frmAuswertungDrucken
             Next i
             'Skalieren:
             SkalaMax = SkalaMax / Optionen.StdWaehrung.Faktor
-            Zeichne_YSkalaDiagramm(g, SkalaAnzeige, SkalaMax, CSng(Rahmen.Top + Rahmen.Height * 0.9), CSng(Rahmen.Top + Rahmen.Height * 0.6), Rahmen.Left + BreiteMaßstab, StiftSchwarz, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Width * 0.01))
+            Zeichne_YSkalaDiagramm(g, SkalaAnzeige, SkalaMax, CSng(Rahmen.Top + Rahmen.Height * 0.9), CSng(Rahmen.Top + Rahmen.Height * 0.6), Rahmen.Left + BreiteMaßstab, StiftSchwarz, SchriftArialN12, PinselSchwarz, CSng(Rahmen.Width * 0.01))
 
             ' Liniendiagramm Kraftsoff-Kosten:
             If SkalaMax > 0 Then
@@ -967,12 +967,12 @@ Public Class frmAuswertungDrucken
                         g.FillEllipse(PinselGrau, CSng(x - DurchmesserOel / 2), CSng(Rahmen.Top + Rahmen.Height * 0.9 - y / SkalaAnzeige * MaxHoeche - DurchmesserOel / 2), DurchmesserOel, DurchmesserOel)
                         g.DrawEllipse(Stiftrot, CSng(x - DurchmesserOel / 2), CSng(Rahmen.Top + Rahmen.Height * 0.9 - y / SkalaAnzeige * MaxHoeche - DurchmesserOel / 2), DurchmesserOel, DurchmesserOel)
 
-                        If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And g.MeasureString("X.XX", SchriftArielN10).Width <= 2 * BreiteSaeule Then
-                            g.DrawString(Format(y, "0.00"), SchriftArielN10, PinselSchwarz, CSng(x - g.MeasureString("X.XX", SchriftArielN10).Width / 2), CSng(Rahmen.Top + Rahmen.Height * 0.9 - y / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArielN10).Height - 2))
+                        If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And g.MeasureString("X.XX", SchriftArialN10).Width <= 2 * BreiteSaeule Then
+                            g.DrawString(Format(y, "0.00"), SchriftArialN10, PinselSchwarz, CSng(x - g.MeasureString("X.XX", SchriftArialN10).Width / 2), CSng(Rahmen.Top + Rahmen.Height * 0.9 - y / SkalaAnzeige * MaxHoeche - g.MeasureString("X", SchriftArialN10).Height - 2))
                         End If
                     End If
-                    If g.MeasureString("XX.XX.", SchriftArielN10).Width <= 2 * BreiteSaeule Then
-                        g.DrawString(Format(KraftstVerbrauch(i).Datum.Day, "00") & "." & Format(KraftstVerbrauch(i).Datum.Month, "00") & ".", SchriftArielN10, PinselSchwarz, x - BreiteSaeule / 2, CSng(Rahmen.Top + Rahmen.Height * 0.91))
+                    If g.MeasureString("XX.XX.", SchriftArialN10).Width <= 2 * BreiteSaeule Then
+                        g.DrawString(Format(KraftstVerbrauch(i).Datum.Day, "00") & "." & Format(KraftstVerbrauch(i).Datum.Month, "00") & ".", SchriftArialN10, PinselSchwarz, x - BreiteSaeule / 2, CSng(Rahmen.Top + Rahmen.Height * 0.91))
                     End If
                     x += 2 * BreiteSaeule
                 Next i
@@ -999,19 +999,19 @@ Public Class frmAuswertungDrucken
 
                     'Mittelwert beschreiben
                     PinselGrau.Color = Color.White
-                    g.FillRectangle(PinselGrau, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.9 - MittelWertKosten / SkalaAnzeige * MaxHoeche + g.MeasureString("X", SchriftArielN12).Height * 0.3), g.MeasureString("Mittelwert: X.XX XXX/l", SchriftArielN12).Width, g.MeasureString("X", SchriftArielN12).Height)
+                    g.FillRectangle(PinselGrau, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.9 - MittelWertKosten / SkalaAnzeige * MaxHoeche + g.MeasureString("X", SchriftArialN12).Height * 0.3), g.MeasureString("Mittelwert: X.XX XXX/l", SchriftArialN12).Width, g.MeasureString("X", SchriftArialN12).Height)
                     If Optionen.Sprache = "Deutsch" Then
-                        g.DrawString("Mittelwert: " & Format(MittelWertKosten, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", SchriftArielN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.9 - MittelWertKosten / SkalaAnzeige * MaxHoeche + g.MeasureString("X", SchriftArielN12).Height * 0.3))
+                        g.DrawString("Mittelwert: " & Format(MittelWertKosten, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", SchriftArialN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.9 - MittelWertKosten / SkalaAnzeige * MaxHoeche + g.MeasureString("X", SchriftArialN12).Height * 0.3))
                     ElseIf Optionen.Sprache = "English" Then
-                        g.DrawString("Average: " & Format(MittelWertKosten, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", SchriftArielN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.9 - MittelWertKosten / SkalaAnzeige * MaxHoeche + g.MeasureString("X", SchriftArielN12).Height * 0.3))
+                        g.DrawString("Average: " & Format(MittelWertKosten, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", SchriftArialN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.9 - MittelWertKosten / SkalaAnzeige * MaxHoeche + g.MeasureString("X", SchriftArialN12).Height * 0.3))
                     Else
-                        g.DrawString("Mittelwert: " & Format(MittelWertKosten, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", SchriftArielN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.9 - MittelWertKosten / SkalaAnzeige * MaxHoeche + g.MeasureString("X", SchriftArielN12).Height * 0.3))
+                        g.DrawString("Mittelwert: " & Format(MittelWertKosten, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", SchriftArialN12, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.62), CSng(Rahmen.Top + Rahmen.Height * 0.9 - MittelWertKosten / SkalaAnzeige * MaxHoeche + g.MeasureString("X", SchriftArialN12).Height * 0.3))
                     End If
                 End If
             End If
         End If
         'Zeichenmittel freigeben
-        StiftSchwarz.Dispose() : Stiftrot.Dispose() : SchriftArielF14.Dispose() : SchriftArielN12.Dispose() : SchriftArielF12.Dispose() : SchriftArielN10.Dispose()
+        StiftSchwarz.Dispose() : Stiftrot.Dispose() : SchriftArialF14.Dispose() : SchriftArialN12.Dispose() : SchriftArialF12.Dispose() : SchriftArialN10.Dispose()
         PinselSchwarz.Dispose() : PinselGrau.Dispose()
     End Sub
 
@@ -1051,10 +1051,10 @@ Public Class frmAuswertungDrucken
         StiftSchwarz = New Pen(Color.Black)
 
         'Definieren
-        Dim SchriftArielF14 As New Font("Arial", 14, FontStyle.Bold)
-        Dim SchriftArielN12 As New Font("Arial", 12)
-        Dim SchriftArielF12 As New Font("Arial", 12, FontStyle.Bold)
-        Dim SchriftArielN10 As New Font("Arial", 10)
+        Dim SchriftArialF14 As New Font("Arial", 14, FontStyle.Bold)
+        Dim SchriftArialN12 As New Font("Arial", 12)
+        Dim SchriftArialF12 As New Font("Arial", 12, FontStyle.Bold)
+        Dim SchriftArialN10 As New Font("Arial", 10)
         Dim PinselSchwarz As New SolidBrush(Color.Black)
         Dim PinselGrau As New SolidBrush(Color.Gray)
 
@@ -1063,11 +1063,11 @@ Public Class frmAuswertungDrucken
 
         'Fahrtstrecken-Überblick Beschriftung setzen:
         If Optionen.Sprache = "Deutsch" Then
-            g.DrawString("Fahrtstrecke in km", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
+            g.DrawString("Fahrtstrecke in km", SchriftArialF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
         ElseIf Optionen.Sprache = "English" Then
-            g.DrawString("Mileage in km", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
+            g.DrawString("Mileage in km", SchriftArialF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
         Else
-            g.DrawString("Fahrtstrecke in km", SchriftArielF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
+            g.DrawString("Fahrtstrecke in km", SchriftArialF14, PinselSchwarz, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.05))
         End If
 
         g.DrawLine(StiftSchwarz, Rahmen.Left + BreiteMaßstab, CSng(Rahmen.Top + Rahmen.Height * 0.9), Rahmen.Left + Rahmen.Width - AbstandRechts, CSng(Rahmen.Top + Rahmen.Height * 0.9))
@@ -1089,7 +1089,7 @@ Public Class frmAuswertungDrucken
                 End If
             Next i
             ' Skalierung machen:
-            Zeichne_YSkalaDiagramm(g, KMAnzeigeSkala, KMMax, CSng(Rahmen.Top + Rahmen.Height * 0.9), CSng(Rahmen.Top + Rahmen.Height * 0.25), Rahmen.Left + BreiteMaßstab, StiftSchwarz, SchriftArielN12, PinselSchwarz, CSng(Rahmen.Width * 0.01))
+            Zeichne_YSkalaDiagramm(g, KMAnzeigeSkala, KMMax, CSng(Rahmen.Top + Rahmen.Height * 0.9), CSng(Rahmen.Top + Rahmen.Height * 0.25), Rahmen.Left + BreiteMaßstab, StiftSchwarz, SchriftArialN12, PinselSchwarz, CSng(Rahmen.Width * 0.01))
 
             ' Säulendiagramm Kilometer:
             If KMMax > 0 Then
@@ -1118,14 +1118,14 @@ Public Class frmAuswertungDrucken
 
                         If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True Then
                             hstr = Format(KraftstVerbrauch(i).KMGefahren, "0")
-                            If g.MeasureString(hstr, SchriftArielN10).Width <= 2 * BreiteSaeule Then
-                                g.DrawString(hstr, SchriftArielN10, PinselSchwarz, CSng(MonatsBalkenPosistionX + BreiteSaeule * 0.5 - g.MeasureString(hstr, SchriftArielN10).Width / 2), CSng(Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(i).KMGefahren / KMAnzeigeSkala * (Rahmen.Height * 0.65)) - g.MeasureString("X", SchriftArielN10).Height)
+                            If g.MeasureString(hstr, SchriftArialN10).Width <= 2 * BreiteSaeule Then
+                                g.DrawString(hstr, SchriftArialN10, PinselSchwarz, CSng(MonatsBalkenPosistionX + BreiteSaeule * 0.5 - g.MeasureString(hstr, SchriftArialN10).Width / 2), CSng(Rahmen.Top + Rahmen.Height * 0.9 - KraftstVerbrauch(i).KMGefahren / KMAnzeigeSkala * (Rahmen.Height * 0.65)) - g.MeasureString("X", SchriftArialN10).Height)
                             End If
                         End If
                     End If
                     hstr = Format(KraftstVerbrauch(i).Datum.Day, "00") & "." & Format(KraftstVerbrauch(i).Datum.Month, "00") & "."
-                    If g.MeasureString(hstr, SchriftArielN10).Width <= 2 * BreiteSaeule Then
-                        g.DrawString(hstr, SchriftArielN10, PinselSchwarz, CSng(MonatsBalkenPosistionX + BreiteSaeule * 0.5 - g.MeasureString(hstr, SchriftArielN10).Width / 2), CSng(Rahmen.Top + Rahmen.Height * 0.91))
+                    If g.MeasureString(hstr, SchriftArialN10).Width <= 2 * BreiteSaeule Then
+                        g.DrawString(hstr, SchriftArialN10, PinselSchwarz, CSng(MonatsBalkenPosistionX + BreiteSaeule * 0.5 - g.MeasureString(hstr, SchriftArialN10).Width / 2), CSng(Rahmen.Top + Rahmen.Height * 0.91))
                     End If
 
                     MonatsBalkenPosistionX = MonatsBalkenPosistionX + 2 * BreiteSaeule
@@ -1153,29 +1153,29 @@ Public Class frmAuswertungDrucken
                         ' heights above the line, and the km total is 1.1 text heights below the
                         ' name. Example: with a text height of 16, the name sits 35.2 units and
                         ' the total 17.6 units above the line.
-                        LinienPositionBeschriftungY = CSng(CSng(Rahmen.Top + Rahmen.Height * 0.22) - (g.MeasureString("X", SchriftArielN10).Height * 2) * 1.1)
+                        LinienPositionBeschriftungY = CSng(CSng(Rahmen.Top + Rahmen.Height * 0.22) - (g.MeasureString("X", SchriftArialN10).Height * 2) * 1.1)
                         'Beschriftungs-Optionen wählen
-                        If g.MeasureString(Erm_MonatsName(AnzeigeMonat, 1), SchriftArielN10).Width <= BalkenEndPositionNeu - BalkenEndPositionAlt Then
+                        If g.MeasureString(Erm_MonatsName(AnzeigeMonat, 1), SchriftArialN10).Width <= BalkenEndPositionNeu - BalkenEndPositionAlt Then
                             ' Uses the first month-name form from Erm_MonatsName if it fits the
                             ' bracket, otherwise the second form, otherwise no name.
-                            g.DrawString(Erm_MonatsName(AnzeigeMonat, 1), SchriftArielN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString(Erm_MonatsName(AnzeigeMonat, 1), SchriftArielN10).Width / 2, LinienPositionBeschriftungY)
+                            g.DrawString(Erm_MonatsName(AnzeigeMonat, 1), SchriftArialN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString(Erm_MonatsName(AnzeigeMonat, 1), SchriftArialN10).Width / 2, LinienPositionBeschriftungY)
                         Else
-                            If g.MeasureString(Erm_MonatsName(AnzeigeMonat, 2), SchriftArielN10).Width <= BalkenEndPositionNeu - BalkenEndPositionAlt Then
-                                g.DrawString(Erm_MonatsName(AnzeigeMonat, 2), SchriftArielN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString(Erm_MonatsName(AnzeigeMonat, 2), SchriftArielN10).Width / 2, LinienPositionBeschriftungY)
+                            If g.MeasureString(Erm_MonatsName(AnzeigeMonat, 2), SchriftArialN10).Width <= BalkenEndPositionNeu - BalkenEndPositionAlt Then
+                                g.DrawString(Erm_MonatsName(AnzeigeMonat, 2), SchriftArialN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString(Erm_MonatsName(AnzeigeMonat, 2), SchriftArialN10).Width / 2, LinienPositionBeschriftungY)
                             End If
                         End If
-                        LinienPositionBeschriftungY = CSng(LinienPositionBeschriftungY + g.MeasureString("X", SchriftArielN10).Height * 1.1)
+                        LinienPositionBeschriftungY = CSng(LinienPositionBeschriftungY + g.MeasureString("X", SchriftArialN10).Height * 1.1)
                         'Eintragen:
                         If KMProMonat > 0 Then
                             ' A total that does not fit the bracket is shown as "...", and totals
                             ' of 0 or less show "-".
-                            If g.MeasureString(Format(KMProMonat, "0"), SchriftArielN10).Width <= BalkenEndPositionNeu - BalkenEndPositionAlt Then
-                                g.DrawString(Format(KMProMonat, "0"), SchriftArielN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString(Format(KMProMonat, "0"), SchriftArielN10).Width / 2, LinienPositionBeschriftungY)
+                            If g.MeasureString(Format(KMProMonat, "0"), SchriftArialN10).Width <= BalkenEndPositionNeu - BalkenEndPositionAlt Then
+                                g.DrawString(Format(KMProMonat, "0"), SchriftArialN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString(Format(KMProMonat, "0"), SchriftArialN10).Width / 2, LinienPositionBeschriftungY)
                             Else
-                                g.DrawString("...", SchriftArielN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString("...", SchriftArielN10).Width / 2, LinienPositionBeschriftungY)
+                                g.DrawString("...", SchriftArialN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString("...", SchriftArialN10).Width / 2, LinienPositionBeschriftungY)
                             End If
                         Else
-                            g.DrawString("-", SchriftArielN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString("-", SchriftArielN10).Width / 2, LinienPositionBeschriftungY)
+                            g.DrawString("-", SchriftArialN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString("-", SchriftArialN10).Width / 2, LinienPositionBeschriftungY)
                         End If
                         'Neuen Monat eintragen:
                         BalkenEndPositionAlt = BalkenEndPositionNeu
@@ -1198,32 +1198,32 @@ Public Class frmAuswertungDrucken
                         g.DrawLine(StiftSchwarz, BalkenEndPositionAlt, CSng(Rahmen.Top + Rahmen.Height * 0.22), BalkenEndPositionAlt, CSng(Rahmen.Top + Rahmen.Height * 0.24))
                         g.DrawLine(StiftSchwarz, BalkenEndPositionNeu, CSng(Rahmen.Top + Rahmen.Height * 0.22), BalkenEndPositionNeu, CSng(Rahmen.Top + Rahmen.Height * 0.24))
 
-                        LinienPositionBeschriftungY = CSng(CSng(Rahmen.Top + Rahmen.Height * 0.22) - (g.MeasureString("X", SchriftArielN10).Height * 2) * 1.1)
+                        LinienPositionBeschriftungY = CSng(CSng(Rahmen.Top + Rahmen.Height * 0.22) - (g.MeasureString("X", SchriftArialN10).Height * 2) * 1.1)
                         'Beschriftungs-Optionen wählen
-                        If g.MeasureString(Erm_MonatsName(AnzeigeMonat, 1), SchriftArielN10).Width <= BalkenEndPositionNeu - BalkenEndPositionAlt Then
-                            g.DrawString(Erm_MonatsName(AnzeigeMonat, 1), SchriftArielN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString(Erm_MonatsName(AnzeigeMonat, 1), SchriftArielN10).Width / 2, LinienPositionBeschriftungY)
+                        If g.MeasureString(Erm_MonatsName(AnzeigeMonat, 1), SchriftArialN10).Width <= BalkenEndPositionNeu - BalkenEndPositionAlt Then
+                            g.DrawString(Erm_MonatsName(AnzeigeMonat, 1), SchriftArialN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString(Erm_MonatsName(AnzeigeMonat, 1), SchriftArialN10).Width / 2, LinienPositionBeschriftungY)
                         Else
-                            If g.MeasureString(Erm_MonatsName(AnzeigeMonat, 2), SchriftArielN10).Width <= BalkenEndPositionNeu - BalkenEndPositionAlt Then
-                                g.DrawString(Erm_MonatsName(AnzeigeMonat, 2), SchriftArielN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString(Erm_MonatsName(AnzeigeMonat, 2), SchriftArielN10).Width / 2, LinienPositionBeschriftungY)
+                            If g.MeasureString(Erm_MonatsName(AnzeigeMonat, 2), SchriftArialN10).Width <= BalkenEndPositionNeu - BalkenEndPositionAlt Then
+                                g.DrawString(Erm_MonatsName(AnzeigeMonat, 2), SchriftArialN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString(Erm_MonatsName(AnzeigeMonat, 2), SchriftArialN10).Width / 2, LinienPositionBeschriftungY)
                             End If
                         End If
-                        LinienPositionBeschriftungY = CSng(LinienPositionBeschriftungY + g.MeasureString("X", SchriftArielN10).Height * 1.1)
+                        LinienPositionBeschriftungY = CSng(LinienPositionBeschriftungY + g.MeasureString("X", SchriftArialN10).Height * 1.1)
                         'Eintragen:
                         If KMProMonat > 0 Then
-                            If g.MeasureString(Format(KMProMonat, "0"), SchriftArielN10).Width <= BalkenEndPositionNeu - BalkenEndPositionAlt Then
-                                g.DrawString(Format(KMProMonat, "0"), SchriftArielN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString(Format(KMProMonat, "0"), SchriftArielN10).Width / 2, LinienPositionBeschriftungY)
+                            If g.MeasureString(Format(KMProMonat, "0"), SchriftArialN10).Width <= BalkenEndPositionNeu - BalkenEndPositionAlt Then
+                                g.DrawString(Format(KMProMonat, "0"), SchriftArialN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString(Format(KMProMonat, "0"), SchriftArialN10).Width / 2, LinienPositionBeschriftungY)
                             Else
-                                g.DrawString("...", SchriftArielN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString("...", SchriftArielN10).Width / 2, LinienPositionBeschriftungY)
+                                g.DrawString("...", SchriftArialN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString("...", SchriftArialN10).Width / 2, LinienPositionBeschriftungY)
                             End If
                         Else
-                            g.DrawString("-", SchriftArielN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString("-", SchriftArielN10).Width / 2, LinienPositionBeschriftungY)
+                            g.DrawString("-", SchriftArialN10, PinselSchwarz, BalkenEndPositionAlt + (BalkenEndPositionNeu - BalkenEndPositionAlt) / 2 - g.MeasureString("-", SchriftArialN10).Width / 2, LinienPositionBeschriftungY)
                         End If
                     End If
                 Next i
             End If
         End If
         'Zeichenmittel freigeben
-        StiftSchwarz.Dispose() : SchriftArielF14.Dispose() : SchriftArielN12.Dispose() : SchriftArielF12.Dispose() : SchriftArielN10.Dispose()
+        StiftSchwarz.Dispose() : SchriftArialF14.Dispose() : SchriftArialN12.Dispose() : SchriftArialF12.Dispose() : SchriftArialN10.Dispose()
         PinselSchwarz.Dispose() : PinselGrau.Dispose()
     End Sub
 End Class
