@@ -13,16 +13,16 @@ Partial Public Class frmAuswertung
                                 ByVal Rahmen As Rectangle)
 
         'Seitenränder:
-        Dim AbstandLinks As Single                    'Abstand links
-        Dim AbstandRechts As Single                    'Abstand rechts
-        Dim DiagrammHoehe As Single                    'Höhe der Diagramme
+        Dim AbstandLinks As Single          'Abstand links
+        Dim AbstandRechts As Single         'Abstand rechts
+        Dim DiagrammHoehe As Single         'Höhe der Diagramme
         Dim BreiteLiniensymbol As Single    'Breite/Höhe der ellipsenförmigen Liniensymbole
 
         ' The same height is used for both charts. Each baseline (45% and 90%) lies 25% below the
         ' top of its chart.
-        DiagrammHoehe = Rahmen.Height * 0.25                               '(25% der Seitenhöhe)
-        AbstandLinks = Rahmen.Width * 0.05                                'linker Rand (5%)
-        AbstandRechts = Rahmen.Width * 0.05                                'rechter Rand (5%)
+        DiagrammHoehe = Rahmen.Height * 0.25                    '(25% der Seitenhöhe)
+        AbstandLinks = Rahmen.Width * 0.05                      'linker Rand (5%)
+        AbstandRechts = Rahmen.Width * 0.05                     'rechter Rand (5%)
         ' Point symbols scale with the page height, so they keep their proportions on any paper
         ' size.
         BreiteLiniensymbol = Rahmen.Height * 0.02                '(2% der Seitenhöhe)
@@ -99,8 +99,8 @@ Partial Public Class frmAuswertung
                 Skala_Hoechstwert = 5
                 'Skalenstriche und Beschriftung:
                 For X = 1 To 5
-                    ' The lower chart has its baseline at 45% of the height and is DiagrammHoehe (25%) tall.
-                    ' With a height of 1000 the scale-5 ticks sit at 400, 350 … 200 from the top.
+                    ' The lower chart has its baseline at 45% of the height and is DiagrammHoehe (25%)
+                    ' tall. With a height of 1000 the scale-5 ticks sit at 400, 350 … 200 from the top.
                     PosY = Rahmen.Top + (Rahmen.Height * 0.45 - DiagrammHoehe / 5 * X)
                     Oberflaeche.DrawLine(schwarzerStift, Rahmen.Left + AbstandLinks, PosY, Rahmen.Left + AbstandLinks + Rahmen.Width * 0.01F, PosY)
                     Oberflaeche.DrawString(X, Schriftart, PinselSchrift, Rahmen.Left + AbstandLinks - Oberflaeche.MeasureString("X", Schriftart).Width, PosY - Oberflaeche.MeasureString("X", Schriftart).Height / 2)

@@ -12,8 +12,9 @@ Public Class frmAuswertungVergleich
     'Private Variablen
     Private GesamtKostenFahrzeuge() As Uebers
     ''' <summary>
-    ''' Holds one average consumption per vehicle, taken from DurchSchnVerbr of Kraftstoffverbrauch. A
-    ''' value of 0 means no bar is drawn for that vehicle, but its name is still written.
+    ''' Holds one average consumption per vehicle, taken from DurchSchnVerbr of
+    ''' Kraftstoffverbrauch. A value of 0 means no bar is drawn for that vehicle, but its name is
+    ''' still written.
     ''' </summary>
     Private DurchschnVebrFahrzeuge() As Single
 
@@ -805,10 +806,10 @@ Public Class frmAuswertungVergleich
     ''' <summary>
     ''' Rebuilds both per-vehicle arrays. For each vehicle in Fahrzeuge it loads the cost entries
     ''' and sets the period. The fuel entries in that period are passed to Kraftstoffverbrauch, and
-    ''' only DurchSchnVerbr is kept, as the average. All entries in the period are then summed per cost
-    ''' type, converted to the standard currency. The columns of Daten are, by position: 0 cost
-    ''' type, 1 date, 2 and 3 remarks, 4 amount, 5 currency name. Fuel entries carry the km reading
-    ''' in column 2 and the litres in column 3.
+    ''' only DurchSchnVerbr is kept, as the average. All entries in the period are then summed per
+    ''' cost type, converted to the standard currency. The columns of Daten are, by position: 0
+    ''' cost type, 1 date, 2 and 3 remarks, 4 amount, 5 currency name. Fuel entries carry the km
+    ''' reading in column 2 and the litres in column 3.
     ''' </summary>
     Private Sub Ermittle_Daten()
 
