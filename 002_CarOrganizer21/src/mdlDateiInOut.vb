@@ -335,9 +335,10 @@ Module mdlDateiInOut
     End Sub
     Public Sub Read_GrafikOptionen()
         Dim Pfad As String = HomePfad & "\Preferences\GrafikOptionen.km"
+        Dim Reader As StreamReader = Nothing
         Try
             Dim InFile As New FileStream(Pfad, FileMode.Open, FileAccess.Read)
-            Dim Reader As New StreamReader(InFile)
+            Reader = New StreamReader(InFile)
             GrafikOptionen.Farbe_Hintergrund_Kraftst = ColorTranslator.FromHtml(Reader.ReadLine.TrimEnd)
             GrafikOptionen.Farbe_Saeule_KraftstVerbr = ColorTranslator.FromHtml(Reader.ReadLine.TrimEnd)
             GrafikOptionen.Farbe_Linie_Mittelwert = ColorTranslator.FromHtml(Reader.ReadLine.TrimEnd)
@@ -360,6 +361,7 @@ Module mdlDateiInOut
             GrafikOptionen.Check_Vergl_GesamtkostAuft = CBool(Reader.ReadLine.TrimEnd)
             Reader.Close()
         Catch Ex As Exception
+            If Not Reader Is Nothing Then Reader.Close() 'sonst bleibt die Datei für Write_GrafikOptionen gesperrt
             GrafikOptionen.Farbe_Hintergrund_Kraftst = Color.White
             GrafikOptionen.Farbe_Saeule_KraftstVerbr = Color.Gray
             GrafikOptionen.Farbe_Linie_Mittelwert = Color.Red

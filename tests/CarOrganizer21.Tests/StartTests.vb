@@ -20,4 +20,15 @@ Public Class StartTests
         Assert.Equal(42, IO.File.ReadAllLines(HomePfad & "Preferences\Optionen.km").Length)
     End Sub
 
+    <Fact>
+    Public Sub GrafikOptionen_von_2_0_geben_die_Vorgaben_und_die_Datei_bleibt_frei()
+        Neuer_HomePfad()
+        IO.File.WriteAllLines(HomePfad & "Preferences\GrafikOptionen.km", {"White", "Gray", "Red", "Black", "True", "White", "Gray", "Green", "Blue", "Yellow", "True", "False", "White", "Red", "Green", "Blue", "Yellow", "True", "True"})
+        GrafikOptionen = Nothing
+        Read_GrafikOptionen()
+        Assert.Equal(Drawing.Color.Gray, GrafikOptionen.Farbe_Saeule_Fahrstrecke) 'nicht umwandelbar: Vorgaben
+        Write_GrafikOptionen()
+        Assert.Equal(20, IO.File.ReadAllLines(HomePfad & "Preferences\GrafikOptionen.km").Length)
+    End Sub
+
 End Class
